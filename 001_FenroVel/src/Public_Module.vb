@@ -1,0 +1,50 @@
+Imports System.Data.OleDb
+Imports HyDrawSystem.Utility
+Imports HyDrawSystem.Utility.CGlobals
+Imports VestLocalization
+
+Namespace FenroVel
+Module Public_Module
+    Private resManager As New ResManager()
+    Public IsLoginFailMsgShownSubSys As Boolean = False
+
+    Public Function RunExecuteScalar(ByVal query As String, ByVal oConn As OleDbConnection) As Boolean
+        Try
+            Dim command As New OleDbCommand(query, oConn)
+            ' A missing row or a query error yields False, so callers cannot tell a failed query
+            ' from a false result.
+            RunExecuteScalar = CBool(command.ExecuteScalar())
+        Catch ex As Exception
+            Return False
+        Finally
+            'Dispose and close the connection object
+            oConn.Close()
+            oConn.Dispose()
+            oConn = Nothing
+        End Try
+    End Function
+
+    Public Function CheckDBExistence(ByVal dbName As String, ByVal plainTextUserName As String, ByVal plainTextPwd As String) As Boolean
+        Try
+            Dim cnBuilder As New OleDbConnectionStringBuilder()
+            cnBuilder("Provider") = "MSOLEDBSQL"
+            cnBuilder("Data Source") = SQLServerName
+            cnBuilder("User id") = plainTextUserName
+            cnBuilder("Password") = plainTextPwd
+            Dim cnStr As String = cnBuilder.ConnectionString
+            Dim oConn As OleDbConnection = New OleDbConnection(cnStr)
+            oConn.Open()
+            ' Doubling single quotes keeps dbName inside the SQL string literal.
+            Dim query As String = "SELECT database_id FROM sys.databases WHERE Name = '" & Replace(dbName, "'", "''") & "'"
+            If RunExecuteScalar(query, oConn) = False Then
+                MsgBox(dbName + " " + resManager.GetString("DoesNotExist") + " " + resManager.GetString("PleaseChooseACorrectDatabase"), MsgBoxStyle.OkOnly, "HyDraw Library Manager " + outility.ReleaseYear)
+                Return False
+            End If
+            Return True
+        Catch ex As Exception
+            ' A login or connection failure returns False without showing the message.
+            Return False
+        End Try
+    End Function
+End Module
+End Namespace

@@ -1,0 +1,905 @@
+/*
+ * Fills a thumbnail list view with the symbol records under a clicked tree folder and lets the
+ * user select and replace them. A folder click collects that node's Tag and every descendant's
+ * Tag, maps them through the new-symbol or modified-symbol data table and the matching lookup
+ * dictionary in PublicModule, and stores the matches in PublicModule.SelectedFolderImageDataCol.
+ * PopulateImages then filters those records into per-folder dictionaries, sizes one shared
+ * thumbnail cell from the largest padded image (capped at 200 by 200), and draws each symbol into
+ * a bitmap of that size, with an edit icon on user-modified ones. Check events keep CollDrgNames
+ * and the toolbar buttons in step with the selection, and a right-click replace looks up the
+ * focused item in SelectedFolderImageDataCol and asks before overwriting a user-modified symbol.
+ * Every populate replaces the shared PublicModule collections, so later steps always see the most
+ * recently clicked folder.
+ */
+using System;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Data;
+using System.Drawing;
+using System.IO;
+using System.Linq;
+using System.Runtime.CompilerServices;
+using System.ServiceModel;
+using System.Windows.Forms;
+using FenroVel;
+using HyDrawOnlineService;
+using Microsoft.VisualBasic;
+using Microsoft.VisualBasic.CompilerServices;
+using VestLocalization;
+
+namespace GarleFen
+{
+    [DesignerGenerated]
+    public partial class UpdateLibrary : Form
+    {
+
+        /// <summary>
+        /// Set to true whenever a TVAdd click passes the position check; the code here never sets
+        /// it back to false.
+        /// </summary>
+        private bool IsNewSymbol;
+        /// <summary>
+        /// While this worker is busy, check events on thumbnails deselect the item instead of
+        /// updating the selection bookkeeping.
+        /// </summary>
+        private BackgroundWorker backgrndWorker;
+
+
+
+        /// <summary>
+        /// Shared source of localized captions, tooltips, status text and prompts; being static, it
+        /// serves every instance of the form.
+        /// </summary>
+        private static ResManager resManager;
+
+
+        internal ComboBox ComLibrary;
+
+        internal ToolStripMenuItem SelectAllToolStripMenuItem;
+
+        internal ToolStripButton BtnUpSelectedSymbols;
+
+        internal ToolStripButton butSelectAll;
+
+        internal ToolStripButton CompareButton;
+
+        internal ToolStripStatusLabel statuslbl;
+
+
+        internal TreeView TVAdd;
+
+        internal ListView LstViewImages;
+
+        internal Button butCheckUpdates;
+
+
+
+
+
+
+
+        /// <summary>
+        /// Drawing names of the selected thumbnails, each stored with itself as key so Contains and
+        /// Remove work by name; emptied whenever the list is rebuilt.
+        /// </summary>
+        private Collection CollDrgNames;
+        /// <summary>
+        /// Reset to 0 on each folder click; the Compare button is enabled on selection only when
+        /// this equals 1.
+        /// </summary>
+        private int cnt;
+        /// <summary>
+        /// Incremented once for each right-click replacement.
+        /// </summary>
+        private int EnableRep;
+        /// <summary>
+        /// Accumulates the names of replaced drawings across right-click replacements; the whole
+        /// collection, earlier names included, is passed to PublicModule.GetReplaceDrName each
+        /// time.
+        /// </summary>
+        private List<string> CollForRemoveFromListViewImages;
+
+        /// <summary>
+        /// Clears the thumbnails when the sending tree is about to select a node whose Tag differs
+        /// from the current one. The sender is reached through dynamic, and the Tags are compared
+        /// with Visual Basic late-bound rules using binary, case-sensitive text comparison.
+        /// </summary>
+        private void TVModify_BeforeSelect(object sender, TreeViewCancelEventArgs e)
+        {
+            if ((object)((dynamic)sender).SelectedNode != null && Conversions.ToBoolean(Operators.ConditionalCompareObjectNotEqual(e.Node.Tag, ((dynamic)sender).SelectedNode.Tag, false)))
+                LstViewImages.Items.Clear();
+        }
+
+        /// <summary>
+        /// Handles a click on a TVAdd folder: selects the node first so a right-click also moves
+        /// the selection, clears the thumbnails, then loads the folder's new symbols.
+        /// </summary>
+        private void TVAdd_NodeMouseClick(object sender, TreeNodeMouseClickEventArgs e)
+        {
+            e.Node.TreeView.SelectedNode = e.Node;
+            LstViewImages.Items.Clear();
+            if (TVAdd.SelectedNode is not null && Conversions.ToBoolean(Operators.ConditionalCompareObjectNotEqual(e.Node.Tag, TVAdd.SelectedNode.Tag, false)))
+                LstViewImages.Items.Clear();
+            // Bounds is the node label's rectangle, so only clicks from 3 pixels left of the label
+            // onward load images; with a label starting at X = 40, a click at X = 38 loads, while
+            // a click on the expand glyph further left does not.
+            var obj = e.Node.Bounds;
+            if (e.Location.X > obj.Location.X - 3)
+            {
+                // Selection-dependent state is reset before loading because the rebuilt list
+                // starts with nothing selected.
+                IsNewSymbol = true;
+                cnt = 0;
+                BtnUpSelectedSymbols.Enabled = false;
+                try
+                {
+                    // A node without a Tag has nothing to look up; returning here also skips the
+                    // caption reset and Compare disabling below, although the list is already
+                    // cleared.
+                    if (e.Node.Tag is null)
+                        return;
+                    // Clicks on this tree always load from the new-symbol table.
+                    PopulateImages(e.Node, true);
+                }
+                catch (Exception ex)
+                {
+                }
+
+                // The caption goes back to Select All because the rebuilt list has no selection
+                // yet.
+                SelectAllToolStripMenuItem.Text = resManager.GetString("SelectAll");
+                CompareButton.Enabled = false;
+            }
+        }
+
+        /// <summary>
+        /// Appends this node's Tag and then, depth-first in pre-order, the Tags of all its
+        /// descendants to nodeTags. Items are added without keys, so repeated Tags are kept as
+        /// separate entries.
+        /// </summary>
+        private void GetNodeTages(TreeNode node, ref Collection nodeTags)
+        {
+            nodeTags.Add(RuntimeHelpers.GetObjectValue(RuntimeHelpers.GetObjectValue( node.Tag)), (string)null, (object)null, (object)null);
+            if (node.Nodes.Count > 0)
+            {
+                foreach (TreeNode treeNode in node.Nodes)
+                    GetNodeTages(treeNode, ref nodeTags);
+            }
+        }
+
+        /// <summary>
+        /// Rebuilds PublicModule.SelectedFolderImageDataCol from the node IDs in nodeTags. For each
+        /// ID it finds the rows of NewsymbolDT (IsNewFlag true) or ModifiedSymbolDT (false), then
+        /// uses each row's column 0 as a key into NewTempdic or ModifiedTempdic; rows whose key is
+        /// absent are skipped. Results come out in nodeTags order, so a folder's own symbols
+        /// precede its subfolders'.
+        /// </summary>
+        public void getImageDataByNodeID(Collection nodeTags, bool IsNewFlag)
+        {
+            checked
+            {
+                try
+                {
+                    DataRow dataRow1;
+                    DataRow[]? dataRowArray1 = null;
+                    // A fresh list is assigned before any lookup, so records from an earlier
+                    // folder never carry over, even when every lookup below fails.
+                    PublicModule.SelectedFolderImageDataCol = new BindingList<ImageData>();
+                    string str1;
+                    int num = 1;
+                    int count = nodeTags.Count;
+                    // Visual Basic Collection indexes start at 1, so num runs from 1 to Count
+                    // inclusive.
+                    for (; num <= count; num++)
+                    {
+                        if (IsNewFlag)
+                        {
+                            try
+                            {
+                                // The ID is written as a quoted string literal in the DataTable
+                                // filter, with single quotes doubled so it still parses; an ID of
+                                // O'Ring becomes 'O''Ring'.
+                                dataRowArray1 = PublicModule.NewsymbolDT.Select($"NodeID = '{Convert.ToString(RuntimeHelpers.GetObjectValue(nodeTags[num])).Replace("'", "''")}'");
+                            }
+                            catch (Exception ex)
+                            {
+                            }
+
+                            if (dataRowArray1.Length != 0)
+                            {
+                                int index = 0;
+                                int length = dataRowArray1.Length - 1;
+                                for (; index <= length; ++index)
+                                {
+                                    dataRow1 = (DataRow)dataRowArray1.GetValue(index);
+                                    // Column 0 of the matched row is the key into the lookup
+                                    // dictionary.
+                                    str1 = dataRow1[0].ToString();
+                                    if (PublicModule.NewTempdic.ContainsKey(str1))
+                                    {
+                                        var imageData = PublicModule.NewTempdic[str1];
+                                        PublicModule.SelectedFolderImageDataCol.Add(imageData);
+                                    }
+                                }
+                            }
+                        }
+                        else
+                        {
+                            try
+                            {
+                                dataRowArray1 = PublicModule.ModifiedSymbolDT.Select($"NodeId = {RuntimeHelpers.GetObjectValue(nodeTags[num])}");
+                                // Rows are matched by comparing NodeId and the tag as strings, so
+                                // a numeric NodeId of 12 matches a tag of "12" whatever the column
+                                // type; a DBNull NodeId becomes an empty string and matches only
+                                // an empty tag.
+                                var filteredRows = new List<DataRow>();
+                                foreach (DataRow row in PublicModule.ModifiedSymbolDT.Rows)
+                                {
+                                    if (row["NodeId"] != null && row["NodeId"].ToString() == nodeTags[num].ToString())
+                                    {
+                                        filteredRows.Add(row);
+                                    }
+                                }
+                                dataRowArray1 = filteredRows.ToArray();
+                            }
+                            catch (Exception ex)
+                            {
+                            }
+
+                            if (dataRowArray1.Length != 0)
+                            {
+                                int index = 0;
+                                int length = dataRowArray1.Length - 1;
+                                for (; index <= length; ++index)
+                                {
+                                    dataRow1 = (DataRow)dataRowArray1.GetValue(index);
+                                    str1 = dataRow1[0].ToString();
+                                    if (PublicModule.ModifiedTempdic.ContainsKey(str1))
+                                    {
+                                        var imageData = PublicModule.ModifiedTempdic[str1];
+                                        PublicModule.SelectedFolderImageDataCol.Add(imageData);
+                                    }
+                                }
+                            }
+                        }
+                    }
+                }
+                catch (Exception ex)
+                {
+                    // The error is recorded in the Visual Basic Err object and cleared at once, so
+                    // the caller gets no error and keeps whatever records were added before the
+                    // failure.
+                    ProjectData.SetProjectError(ex);
+                    ProjectData.ClearProjectError();
+                }
+            }
+        }
+
+        /// <summary>
+        /// Loads the records for node and all its descendants, then rebuilds the thumbnail list in
+        /// two passes. The first pass keeps records that are not IsUpdated and whose IsNewSymbols
+        /// equals IsNewFlag, stores them by drawing name in NewImageList or ModifiedImageList, and
+        /// grows the shared cell size; the second draws each kept image into a cell-sized bitmap
+        /// and adds a matching list item. IsNewFlag picks both the source table and the filter.
+        /// </summary>
+        public void PopulateImages(TreeNode node, bool IsNewFlag)
+        {
+            checked
+            {
+                try
+                {
+                    Collection nodeTags = new Collection();
+                    // The node's own Tag goes first, followed by its descendants in pre-order
+                    // through GetNodeTages.
+                    nodeTags.Add(RuntimeHelpers.GetObjectValue(node.Tag), null, null, null);
+                    if(node.Nodes.Count > 0)
+                    {
+                        foreach (TreeNode item in node.Nodes)
+                            GetNodeTages(item, ref nodeTags);
+                    }
+                    // Fills SelectedFolderImageDataCol, which both passes below read, so it has to
+                    // run before them.
+                    getImageDataByNodeID(nodeTags, IsNewFlag);
+                    statuslbl.Text = resManager.GetString("PopulatingImages");
+                    // DoEvents lets the status text paint before the image work blocks the UI
+                    // thread.
+                    Application.DoEvents();
+                    Cursor = Cursors.WaitCursor;
+                    // Clearing the list also drops its selection, so CollDrgNames is emptied
+                    // alongside to stay in step.
+                    LstViewImages.Clear();
+                    CollDrgNames.Clear();
+                    // Running image index; each list item points at the bitmap added just before
+                    // it, so items and images stay aligned because both are added together inside
+                    // one try block.
+                    int index1 = 0;
+                    LstViewImages.OwnerDraw = false;
+                    int num1 = 0;
+                    int num2 = 0;
+                    // num3 and num4 hold the shared cell width and height, starting at 16 by 16
+                    // and only growing; num1 and num2 hold each image's padded size.
+                    int num3 = 16;
+                    int num4 = 16;
+                    ImageList imageList = new ImageList();
+                    // These shared collections are replaced with new instances rather than
+                    // cleared, so anything still holding the old instances keeps the previous
+                    // folder's data.
+                    PublicModule.userModifiedImgColl = new List<string>();
+                    PublicModule.NewImageList = new Dictionary<string, ImageData>();
+                    PublicModule.ModifiedImageList = new Dictionary<string, ImageData>();
+                    PublicModule.UserModifiedImageList = new BindingList<ImageData>();
+                    try
+                    {
+                        if(IsNewFlag)
+                        {
+                            int index2 = 0;
+                            int count = PublicModule.SelectedFolderImageDataCol.Count - 1;
+                            for (; index2 <= count; ++index2)
+                            {
+                                var imageData = PublicModule.SelectedFolderImageDataCol[index2];
+                                var drawingName = PublicModule.SelectedFolderImageDataCol[index2].DrawingName;
+                                bool isUpdated = true;
+                                // Records already marked IsUpdated are left out of the list.
+                                if (!imageData.IsUpdated)
+                                {
+                                    if (imageData.IsNewSymbols == IsNewFlag)
+                                    {
+                                        // Dictionary.Add throws on a repeated drawing name; the
+                                        // outer catch then skips the rest of this pass and the
+                                        // whole drawing pass, so no thumbnails are listed.
+                                        PublicModule.NewImageList.Add(drawingName, imageData);
+                                        try
+                                        {
+                                            byte[] image = imageData.Image;
+                                            var memoryStream = new MemoryStream(image);
+                                            var image1 = Image.FromStream(memoryStream);
+                                            // A cell is the image plus 10 pixels of width and 50
+                                            // of height, each capped at 200; a 120 by 170 image
+                                            // gives 130 by 220, then 130 by 200 after the cap.
+                                            num1 = image1.Width + 10;
+                                            num2 = image1.Height + 50;
+                                            var bitmap = RemoveWhiteSpaceFromImage(image1);
+                                            if (num1 > 200)
+                                                num1 = 200;
+                                            if (num2 > 200)
+                                                num2 = 200;
+                                            // The cell only grows, so it ends as the per-axis
+                                            // maximum, and its width and height may come from
+                                            // different images.
+                                            if (num1 > num3)
+                                                num3 = num1;
+                                            if (num2 > num4)
+                                                num4 = num2;
+                                        }
+                                        catch (Exception ex)
+                                        {
+                                            ProjectData.SetProjectError(ex);
+                                            ProjectData.ClearProjectError();
+                                        }
+                                    }
+                                }
+                            }
+                        }
+                        else 
+                        {
+                            int index2 = 0;
+                            int count = PublicModule.SelectedFolderImageDataCol.Count - 1;
+                            for (; index2 <= count; ++index2)
+                            {
+                                var imageData = PublicModule.SelectedFolderImageDataCol[index2];
+                                var drawingName = PublicModule.SelectedFolderImageDataCol[index2].DrawingName;
+
+                                // Populate TagIsUserModify before filtering
+                                AddTagToUserModifiedSymbols(ref imageData);
+
+                                bool isUpdated = true;
+                                if (!imageData.IsUpdated)
+                                {
+                                    // Filter symbols based on the IsNewFlag
+                                    if (imageData.IsNewSymbols == IsNewFlag)
+                                    {
+                                        PublicModule.ModifiedImageList.Add(drawingName, imageData);
+                                        // User-modified records are also collected in
+                                        // UserModifiedImageList and userModifiedImgColl; their
+                                        // sizing is the same as for other records.
+                                        if (imageData.IsUserModify)
+                                        {
+                                            PublicModule.UserModifiedImageList.Add(imageData);
+                                            PublicModule.userModifiedImgColl.Add(drawingName);
+                                            try
+                                            {
+                                                byte[] image = imageData.Image;
+                                                var memoryStream = new MemoryStream(image);
+                                                var image1 = Image.FromStream(memoryStream);
+                                                num1 = image1.Width + 10;
+                                                num2 = image1.Height + 50;
+                                                var bitmap = RemoveWhiteSpaceFromImage(image1);
+                                                if (num1 > 200)
+                                                    num1 = 200;
+                                                if (num2 > 200)
+                                                    num2 = 200;
+                                                if (num1 > num3)
+                                                    num3 = num1;
+                                                if (num2 > num4)
+                                                    num4 = num2;
+                                            }
+                                            catch (Exception ex)
+                                            {
+                                                ProjectData.SetProjectError(ex);
+                                                ProjectData.ClearProjectError();
+                                            }
+                                        }
+                                        else
+                                        {
+                                            try
+                                            {
+                                                byte[] image = imageData.Image;
+                                                var memoryStream = new MemoryStream(image);
+                                                var image1 = Image.FromStream(memoryStream);
+                                                num1 = image1.Width + 10;
+                                                num2 = image1.Height + 50;
+                                                var bitmap = RemoveWhiteSpaceFromImage(image1);
+                                                if (num1 > 200)
+                                                    num1 = 200;
+                                                if (num2 > 200)
+                                                    num2 = 200;
+                                                if (num1 > num3)
+                                                    num3 = num1;
+                                                if (num2 > num4)
+                                                    num4 = num2;
+                                            }
+                                            catch (Exception ex)
+                                            {
+                                                ProjectData.SetProjectError(ex);
+                                                ProjectData.ClearProjectError();
+                                            }
+                                        }
+                                    }
+                                }
+                            }
+                        }
+                        // One size for every thumbnail, because an ImageList holds images of a
+                        // single size.
+                        imageList.ImageSize = new Size(num3, num4);
+
+
+                        if (IsNewFlag)
+                        {
+                            foreach (var kvp in PublicModule.NewImageList)
+                            {
+                                var imageData = kvp.Value;
+                                var drawingName = kvp.Key;
+                                try
+                                {
+                                    byte[] image = imageData.Image;
+                                    var memoryStream = new MemoryStream(image);
+                                    var image1 = Image.FromStream(memoryStream);
+                                    var image2 = My.Resources.Resources.edit;
+                                    // Each thumbnail goes into a fresh cell-sized bitmap, anchored
+                                    // at the top-left, so a smaller image leaves the rest of the
+                                    // cell transparent.
+                                    var editbitmap = new Bitmap(num3, num4);
+                                    var graphics = Graphics.FromImage(editbitmap);
+                                    // An image that fits the cell is drawn at its own size; & is a
+                                    // non-short-circuit AND here, which gives the same result as
+                                    // && for these two comparisons.
+                                    if (image1.Width <= num3 & image1.Height <= num4)
+                                    {
+                                        graphics.DrawImage(image1, 0, 0);
+                                    }
+                                    else
+                                    {
+                                        // The scale factor is the smaller of the width and height
+                                        // ratios so the image fits both ways; a 400 by 100 image
+                                        // in a 200 by 200 cell gives min(0.5, 2.0) = 0.5 and is
+                                        // drawn at 199 by 49.
+                                        double num7 = (double)num3 / image1.Width;
+                                        if (num7 > (double)num4 / image1.Height)
+                                        {
+                                            num7 = (double)num4 / image1.Height;
+                                        }
+                                        graphics.DrawImage(image1, 0, 0, (int)Math.Round(image1.Width * num7) - 1, (int)Math.Round(image1.Height * num7) - 1);
+                                    }
+                                    imageList.Images.Add(editbitmap);
+                                    // The item shows no text, only the image at index1, the bitmap
+                                    // added just before it.
+                                    var item = new ListViewItem("", index1);
+                                    // Tag and Name both carry the drawing name, which the check
+                                    // handler and the right-click replace read back.
+                                    item.Tag = imageData.DrawingName;
+                                    LstViewImages.Items.Add(item);
+                                    ++index1;
+                                    item.Name = Conversions.ToString(item.Tag);
+                                }
+                                catch (Exception ex)
+                                {
+                                    ProjectData.SetProjectError(ex);
+                                    ProjectData.ClearProjectError();
+                                }
+                            }
+                        }
+                        else
+                        {
+                            foreach (var kvp in PublicModule.ModifiedImageList)
+                            {
+                                var imageData = kvp.Value;
+                                var drawingName= kvp.Key;
+                                // User-modified symbols get the edit icon drawn at the top edge,
+                                // starting 20 pixels in from the right edge of the cell.
+                                if (imageData.IsUserModify)
+                                {
+                                    try
+                                    {
+                                        byte [] image = imageData.Image;
+                                        var memoryStream = new MemoryStream(image);
+                                        var image1 = Image.FromStream(memoryStream);
+                                        var image2 = My.Resources.Resources.edit;
+                                        var editbitmap = new Bitmap(num3, num4);
+                                        var graphics = Graphics.FromImage(editbitmap);
+                                        if (image1.Width <= num3 & image1.Height <= num4)
+                                        {
+                                            graphics.DrawImage(image1, 0, 0);
+                                            graphics.DrawImage(image2, editbitmap.Width - 20, 0);
+                                        }
+                                        else
+                                        {
+                                            double num7 = (double)num3 / image1.Width;
+                                            if (num7 > (double)num4 / image1.Height)
+                                            {
+                                                num7 = (double)num4 / image1.Height;
+                                            }
+                                            graphics.DrawImage(image1, 0, 0, (int)Math.Round(image1.Width * num7) - 1, (int)Math.Round(image1.Height * num7) - 1);
+                                            graphics.DrawImage(image2, editbitmap.Width - 20, 0);
+                                        }
+                                        imageList.Images.Add(editbitmap);
+                                        var item = new ListViewItem("", index1);
+                                        item.Tag = imageData.DrawingName;
+                                        LstViewImages.Items.Add(item);
+                                        ++index1;
+                                        item.Name = Conversions.ToString(item.Tag);
+                                    }
+                                    catch (Exception ex)
+                                    {
+                                        ProjectData.SetProjectError(ex);
+                                        ProjectData.ClearProjectError();
+                                    }
+                                }
+                                else
+                                {
+                                    try
+                                    {
+                                        byte[] image = imageData.Image;
+                                        var memoryStream = new MemoryStream(image);
+                                        var image1 = Image.FromStream(memoryStream);
+                                        var editbitmap = new Bitmap(num3, num4);
+                                        var graphics = Graphics.FromImage(editbitmap);
+                                        if (image1.Width <= num3 & image1.Height <= num4)
+                                        {
+                                            graphics.DrawImage(image1, 0, 0);
+                                        }
+                                        else
+                                        {
+                                            double num7 = (double)num3 / image1.Width;
+                                            if (num7 > (double)num4 / image1.Height)
+                                            {
+                                                num7 = (double)num4 / image1.Height;
+                                            }
+                                            graphics.DrawImage(image1, 0, 0, (int)Math.Round(image1.Width * num7) - 1, (int)Math.Round(image1.Height * num7) - 1);
+                                        }
+                                        imageList.Images.Add(editbitmap);
+                                        var item = new ListViewItem("", index1);
+                                        item.Tag = imageData.DrawingName;
+                                        LstViewImages.Items.Add(item);
+                                        ++index1;
+                                        item.Name = Conversions.ToString(item.Tag);
+                                    }
+                                    catch (Exception ex)
+                                    {
+                                        ProjectData.SetProjectError(ex);
+                                        ProjectData.ClearProjectError();
+                                    }
+                                }
+                            }
+                        }
+                    }
+                    catch (Exception ex)
+                    {
+                        ProjectData.SetProjectError(ex);
+                        ProjectData.ClearProjectError();
+                        // On failure the cursor is restored here and the steps below still run, so
+                        // the list shows whatever items were added before the error.
+                        Cursor = Cursors.Default;
+                    }
+                    
+                    // Select All is offered only when at least one thumbnail was added.
+                    if (LstViewImages.Items.Count > 0)
+                    {
+                        butSelectAll.Enabled = true;
+                    }
+                    else
+                    {
+                        butSelectAll.Enabled = false;
+                    }
+                    // The image list is attached after all items exist, so every item's image
+                    // index resolves against the complete set.
+                    LstViewImages.LargeImageList = imageList;
+                    Cursor = Cursors.Default;
+                    statuslbl.Text = string.Empty;
+                    Application.DoEvents();
+                }
+                catch (Exception ex)
+                {
+                    ProjectData.SetProjectError(ex);
+                    ProjectData.ClearProjectError();
+                }
+            }
+        }
+
+
+        /// <summary>
+        /// Crops a copy of the image to the box around its non-white pixels, found by scanning in
+        /// from the top, left, bottom and right. The rectangle is left, top, right minus left,
+        /// bottom minus top; content in columns 5 to 20 and rows 3 to 10 gives a 15 by 7 crop at
+        /// (5, 3). An all-white image yields 0 from every scan and so a zero-size rectangle.
+        /// </summary>
+        private Bitmap RemoveWhiteSpaceFromImage(Image myImage)
+        {
+            var bmpImage = new Bitmap((System.Drawing.Image)myImage);
+            var num1 = GetNonWhitePixel(bmpImage, 1);
+            var num2 = GetNonWhitePixel(bmpImage, 2);
+            var num3 = GetNonWhitePixel(bmpImage, 3);
+            var num4 = GetNonWhitePixel(bmpImage, 4);
+            var rectangle = new Rectangle(num2, num1, num4 - num2, num3 - num1);
+            return bmpImage.Clone(rectangle, ((Image)bmpImage).PixelFormat);
+        }
+
+        /// <summary>
+        /// Returns the first row or column holding a non-white pixel, scanning by iPixelType: 1
+        /// rows from the top down, 2 columns from the left, 3 rows from the bottom up, 4 columns
+        /// from the right. Returns 0 when every pixel is white or iPixelType is not 1 to 4. Alpha
+        /// is ignored, so a fully transparent pixel with white colour counts as white.
+        /// </summary>
+        public int GetNonWhitePixel(Bitmap objBmp, int iPixelType)
+        {
+            Color pixel;
+            int width;
+            int height;
+            checked
+            {
+                switch (iPixelType)
+                {
+                    case 1:
+                        int num1 = ((Image)objBmp).Height - 1;
+                        height = 0;
+                        while (height <= num1)
+                        {
+                            int num2 = ((Image)objBmp).Width - 1;
+                            width = 0;
+                            while (width <= num2)
+                            {
+                                pixel = objBmp.GetPixel(width, height);
+                                // Conversion.Hex adds no leading zero, so the six-character
+                                // "FFFFFF" appears only when R, G and B are all 255; 15, 255, 255
+                                // gives "FFFFF" and counts as non-white.
+                                if (Conversion.Hex(pixel.R) + Conversion.Hex(pixel.G) + Conversion.Hex(pixel.B) != "FFFFFF")
+                                    return height;
+                                width = unchecked(width + 1);
+                            }
+                            height = unchecked(height + 1);
+                        }
+                        break;
+                    case 2:
+                        int num3 = ((Image)objBmp).Width - 1;
+                        width = 0;
+                        while (width <= num3)
+                        {
+                            int num2 = ((Image)objBmp).Height - 1;
+                            height = 0;
+                            while (height <= num2)
+                            {
+                                pixel = objBmp.GetPixel(width, height);
+                                if (Conversion.Hex(pixel.R) + Conversion.Hex(pixel.G) + Conversion.Hex(pixel.B) != "FFFFFF")
+                                    return width;
+                                height = unchecked(height + 1);
+                            }
+                            width = unchecked(width + 1);
+                        }
+                        break;
+                    case 3:
+                        height = ((Image)objBmp).Height - 1;
+                        for (; height >= 0; height = unchecked(height - 1))
+                        {
+                            int num2 = ((Image)objBmp).Width - 1;
+                            width = 0;
+                            while (width <= num2)
+                            {
+                                pixel = objBmp.GetPixel(width, height);
+                                if (Conversion.Hex(pixel.R) + Conversion.Hex(pixel.G) + Conversion.Hex(pixel.B) != "FFFFFF")
+                                    return height;
+                                width = unchecked(width + 1);
+                            }
+                        }
+                        break;
+                    case 4:
+                        width = ((Image)objBmp).Width - 1;
+                        while (width >= 0)
+                        {
+                            int num2 = ((Image)objBmp).Height - 1;
+                            height = 0;
+                            while (height <= num2)
+                            {
+                                pixel = objBmp.GetPixel(width, height);
+                                if (Conversion.Hex(pixel.R) + Conversion.Hex(pixel.G) + Conversion.Hex(pixel.B) != "FFFFFF")
+                                    return width;
+                                height = unchecked(height + 1);
+                            }
+                            width = unchecked(width - 1);
+                        }
+                        break;
+                }
+                return 0;
+            }
+        }
+
+        /// <summary>
+        /// Runs when a thumbnail's check state changes but works from the item's Selected state,
+        /// keeping CollDrgNames, the Select All captions and the replace and compare buttons in
+        /// step with the selection.
+        /// </summary>
+        private void LstViewImages_ItemChecked(object sender, ItemCheckedEventArgs e)
+        {
+            // While the background worker runs, the item is deselected and nothing else is
+            // updated.
+            if (backgrndWorker.IsBusy)
+            {
+                e.Item.Selected = false;
+            }
+            else
+            {
+                // A new collection wrapper over the same list view, so indexing it by e.Item.Index
+                // returns the changed item itself.
+                ListView.ListViewItemCollection listViewItemCollection = new ListView.ListViewItemCollection(LstViewImages);
+                string text = Conversions.ToString(listViewItemCollection[e.Item.Index].Tag);
+                // Items without a Name get no bookkeeping but still count toward the button state
+                // below.
+                if (!string.IsNullOrEmpty(e.Item.Name))
+                {
+                    if (e.Item.Selected)
+                    {
+                        checked
+                        {
+                            int num = LstViewImages.SelectedItems.Count - 1;
+                            for (int i = 0; i <= num; i++)
+                            {
+                                // The name is its own key, so checking Contains first avoids the
+                                // duplicate-key error Add would raise.
+                                if (!CollDrgNames.Contains(text))
+                                {
+                                    CollDrgNames.Add(text, text, null, null);
+                                }
+                            }
+                        }
+                    }
+                    else
+                    {
+                        e.Item.Selected = false;
+                        // Removal goes by key only when present, because removing a missing key
+                        // throws.
+                        if (CollDrgNames.Contains(text))
+                        {
+                            CollDrgNames.Remove(text);
+                        }
+                    }
+                }
+                if (LstViewImages.SelectedItems.Count > 0)
+                {
+                    BtnUpSelectedSymbols.Enabled = true;
+                    // Compare is enabled only when cnt is 1; every folder click resets cnt to 0.
+                    if (cnt == 1)
+                    {
+                        CompareButton.Enabled = true;
+                    }
+                    // When every item is selected, the Select All captions and tooltip switch to
+                    // Deselect All.
+                    if (LstViewImages.Items.Count == LstViewImages.SelectedItems.Count)
+                    {
+                        butSelectAll.Text = resManager.GetString("DeselectAll");
+                        butSelectAll.ToolTipText = resManager.GetString("DeselectAllSymbols");
+                        SelectAllToolStripMenuItem.Text = resManager.GetString("DeselectAll");
+                    }
+                }
+                else
+                {
+                    // With nothing selected, the captions revert and the replace and compare
+                    // buttons are disabled.
+                    butSelectAll.Text = resManager.GetString("SelectAll");
+                    butSelectAll.ToolTipText = resManager.GetString("SelectAllSymbols");
+                    SelectAllToolStripMenuItem.Text = resManager.GetString("SelectAll");
+                    BtnUpSelectedSymbols.Enabled = false;
+                    CompareButton.Enabled = false;
+                }
+            }
+        }
+
+
+        /// <summary>
+        /// Replaces the symbol of the single focused thumbnail, so FocusedItem must be set when
+        /// this is called. It finds the first record in SelectedFolderImageDataCol with the same
+        /// drawing name; a user-modified record gets a Yes/No warning first, and answering No skips
+        /// the replacement but still re-enables the controls.
+        /// </summary>
+        public void ReplaceItemsAndUpdateThroughRightClick()
+        {
+            // Name holds the drawing name, set when PopulateImages added the item.
+            string name = LstViewImages.Items[LstViewImages.FocusedItem.Index].Name;
+            checked
+            {
+                int num = PublicModule.SelectedFolderImageDataCol.Count - 1;
+                for (int i = 0; i <= num; i++)
+                {
+                    if (name == PublicModule.SelectedFolderImageDataCol[i].DrawingName)
+                    {
+                        if (PublicModule.SelectedFolderImageDataCol[i].IsUserModify)
+                        {
+                            string prompt = resManager.GetString("IfYouReplaceSymbolsThatYouModifiedThenYouWillPermanentlyLoseYourModificationsAreYouSureYouWantToReplaceTheSymbols");
+                            object buttons = MsgBoxStyle.YesNo | MsgBoxStyle.DefaultButton3;
+                            object obj = Interaction.MsgBox(prompt, (MsgBoxStyle)Conversions.ToInteger(buttons), PublicModule.DialogCaption);
+                            List<string> list = new List<string>();
+                            // The MsgBox result comes back as an object, so it is compared with
+                            // Yes through Visual Basic late-bound comparison.
+                            if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(RuntimeHelpers.GetObjectValue(obj), MsgBoxResult.Yes, false)))
+                            {
+                                // The user-modified tag is removed before ReplaceDoWork runs, and
+                                // GetReplaceDrName receives the accumulated name list only after
+                                // the replacement.
+                                StartProgressBar();
+                                EnableRep++;
+                                // RepCount is 1 because exactly one drawing is replaced here.
+                                PublicModule.RepCount = 1;
+                                RemoveTagIsUserModifyFoc();
+                                CollForRemoveFromListViewImages.Add(name);
+                                list.Add(name);
+                                ReplaceDoWork(list);
+                                PublicModule.GetReplaceDrName(CollForRemoveFromListViewImages);
+                            }
+                            list = null;
+                            // The controls are re-enabled and the progress bar stopped whichever
+                            // answer was given.
+                            ComLibrary.Enabled = true;
+                            butCheckUpdates.Enabled = true;
+                            StopProgressBar();
+                            // Runs only for user-modified records, after either answer.
+                            CheckForUserModifiedSymbol();
+                            if (LstViewImages.Items.Count > 0)
+                            {
+                                butSelectAll.Enabled = true;
+                            }
+                        }
+                        else
+                        {
+                            StartProgressBar();
+                            List<string> list = new List<string>();
+                            EnableRep++;
+                            PublicModule.RepCount = 1;
+                            CollForRemoveFromListViewImages.Add(name);
+                            list.Add(name);
+                            ReplaceDoWork(list);
+                            PublicModule.GetReplaceDrName(CollForRemoveFromListViewImages);
+                            list = null;
+                            ComLibrary.Enabled = true;
+                            butCheckUpdates.Enabled = true;
+                            StopProgressBar();
+                            if (LstViewImages.Items.Count > 0)
+                            {
+                                butSelectAll.Enabled = true;
+                            }
+                        }
+                        // Stops at the first matching record, so only one replacement happens even
+                        // if the drawing name appears more than once.
+                        break;
+                    }
+                }
+            }
+        }
+    }
+}
