@@ -5,8 +5,6 @@
  * property grid sees one editable property per item. Change events from each item are re-raised as
  * collection events, with the collection as sender.
  */
-using EditLang = HyDrawEditOrifices;
-using HyDrawEditOrifices;
 using System;
 using System.Collections;
 using System.ComponentModel;

@@ -6,6 +6,7 @@
  * handlers and raised again as this accessory's own events, with the accessory as sender. All
  * other descriptor queries fall back to the default TypeDescriptor answer for the instance.
  */
+using System;
 using System.ComponentModel;
 using System.Drawing.Design;
 using VestLocalization;

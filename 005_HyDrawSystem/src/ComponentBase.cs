@@ -7,6 +7,7 @@
  * part is replaced. Application, component type, symbol name and library are read from the
  * internal properties, with a semicolon-separated Free10 value as the fallback.
  */
+using System;
 using System.ComponentModel;
 
 namespace HyDrawSystem;
@@ -358,7 +359,7 @@ public class ComponentBase
     /// </summary>
     private string GetValueSemiColnSeprtdString(string Input, int Position)
     {
-        var SemiColSeprtdArr = Input.Split(";");
+        var SemiColSeprtdArr = Input.Split(';');
         if (SemiColSeprtdArr.Length > Position)
             return SemiColSeprtdArr[Position];
         return string.Empty;

@@ -8,7 +8,6 @@
  * EnvelopeDescriptor property, so a property grid shows one editable row per item; the other
  * descriptor members use the default TypeDescriptor results.
  */
-using HyDrawEditOrifices;
 using Microsoft.VisualBasic.CompilerServices;
 using System;
 using System.Collections.Generic;

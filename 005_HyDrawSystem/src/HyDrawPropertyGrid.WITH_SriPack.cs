@@ -6,7 +6,6 @@
  */
 using System.Windows.Forms;
 
-using HyDrawEditOrifices;
 using System;
 
 namespace HyDrawSystem

@@ -1,7 +1,7 @@
 /*
  * Lets a property grid open the separate orifice editor: GetEditStyle reports a modal dialog when
  * there is an instance, and EditValue, once an editor service is found, passes the value by
- * reference with PublicModule.oApp to HyDraw_EditOrifices.EditOrifice.Edit.
+ * reference to EditOrifice.Edit.
  */
 using System;
 using System.ComponentModel;
@@ -22,7 +22,8 @@ internal class OrificeEditor : UITypeEditor
             service = (IWindowsFormsEditorService)provider.GetService(typeof(IWindowsFormsEditorService));
             if (service is not null)
             {
-                HyDraw_EditOrifices.EditOrifice.Edit(ref value, PublicModule.oApp);
+                Orifices orifices = (Orifices)value;
+                EditOrifice.Edit(ref orifices);
             }
         }
 

@@ -36,6 +36,24 @@ namespace HyDrawSystem
 
         #endregion
 
+        /// <summary>
+        /// The default property, so that Visual Basic callers can write props("Name") or props(i)
+        /// for Item("Name") or Item(i).
+        /// </summary>
+        [System.Runtime.CompilerServices.IndexerName("Items")]
+        public PropertySpec this[string InternalName]
+        {
+            get => Item(InternalName);
+            set => Item(InternalName, value);
+        }
+
+        [System.Runtime.CompilerServices.IndexerName("Items")]
+        public PropertySpec this[int index]
+        {
+            get => Item(index);
+            set => Item(index, value);
+        }
+
         #region /// Methods ///
         /// <summary>
         /// Returns null for an index at or past the end, and for any index when the list is empty.

@@ -16,6 +16,7 @@ namespace HyDrawSystem
     {
         private PropertySpec Prop;
         private ResManager oResManager;
+        internal PropertySpec Item => Prop;
 
         public PropertySpecDescriptor(ref PropertySpec Item, Attribute[] attrs) : base(Item.Name, attrs)
         {

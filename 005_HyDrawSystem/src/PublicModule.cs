@@ -9,7 +9,6 @@ using System;
 using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices;
 using System.Windows.Forms;
-using HyDrawEditOrifices;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 

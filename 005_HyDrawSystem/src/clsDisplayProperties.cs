@@ -8,6 +8,7 @@
  * by using its Description attribute as a resource key.
  */
 using System;
+using System.Collections;
 using System.ComponentModel;
 using VestLocalization;
 using Microsoft.CSharp.RuntimeBinder;
