@@ -879,7 +879,9 @@ namespace HyDrawSystem
             // Iterate through each child control
             foreach (System.Windows.Forms.Control ctrl in propgrid.Controls)
                 ctrl.MouseClick += new System.Windows.Forms.MouseEventHandler(OnChildControlMouseDown);
-            propgrid.Controls[2].Controls[1].KeyDown += new System.Windows.Forms.KeyEventHandler(OnChildControlKeyDown);
+            // The grid's edit box, found in InitializeComponent by its type name (absent on Mono).
+            if (m_PropertyGridViewEdit != null)
+                m_PropertyGridViewEdit.KeyDown += new System.Windows.Forms.KeyEventHandler(OnChildControlKeyDown);
         }
 
         // Called when a mouse is clicked on any property grid child control.
@@ -1072,7 +1074,9 @@ namespace HyDrawSystem
         {
             System.Windows.Forms.Control propertyGridPage = propgrid.Controls[2];
             System.Type t = propertyGridPage.GetType();
-            RunInstanceMethod(t, "MoveSplitterTo", propertyGridPage, new object[] { width });
+            // Mono's grid has no MoveSplitterTo; there the label column keeps its own width.
+            if (t.GetMethod("MoveSplitterTo", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic) != null)
+                RunInstanceMethod(t, "MoveSplitterTo", propertyGridPage, new object[] { width });
         }
 
         private static object RunInstanceMethod(System.Type t, string strMethod, object objInstance, object[] aobjParams)
