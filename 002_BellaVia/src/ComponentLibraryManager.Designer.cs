@@ -39,7 +39,7 @@ namespace BellaVia
         }
         private void LibraryManager_Load(object sender, EventArgs e)
         {
-            MExplorer.oUtility = new JalnoVikLibraryManager_Utility.CUtility();
+            MExplorer.oUtility = new HyDrawLibraryManager_Utility.CUtility();
             MExplorer.myLibrary = new CLibraryList();
 
             SymbolLibraryUI1.EditSymbolsOnly = SymbolEditMode;

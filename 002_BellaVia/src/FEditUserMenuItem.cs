@@ -20,7 +20,7 @@ using Microsoft.VisualBasic;
 using System.Data.Common;
 using System.Drawing;
 using Microsoft.Win32;
-using Symbol_Library_Manager.Utility;
+using HyDrawLibraryManager_Utility;
 using System.Text;
 using System.Runtime.CompilerServices;
 

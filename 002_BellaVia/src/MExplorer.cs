@@ -35,7 +35,7 @@ namespace BellaVia
         /// PopulateDefaultTreeView creates this on first use and it is then shared. Its
         /// UseSQLLibrary flag decides whether the database path must name an existing file.
         /// </summary>
-        public static JalnoVikLibraryManager_Utility.CUtility oUtility;
+        public static HyDrawLibraryManager_Utility.CUtility oUtility;
 
         public static short showmsg = 0;
 
@@ -57,7 +57,7 @@ namespace BellaVia
             string strDatabaseName = GetDatabaseNamebyLibraryName(SelectedLibraryName, ref strDataLibrary, ref strDatabasePath);
             strConn = strDatabasePath;
             if (oUtility == null)
-                oUtility = new JalnoVikLibraryManager_Utility.CUtility();
+                oUtility = new HyDrawLibraryManager_Utility.CUtility();
             // For an Access library the path must name an existing file. With UseSQLLibrary set,
             // the check is skipped and the path goes to LibrariesData unchanged.
             if (!oUtility.UseSQLLibrary)
