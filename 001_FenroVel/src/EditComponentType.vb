@@ -121,7 +121,7 @@ Public Class EditComponentType
         populateComponentType()
 
         If IsSubSystem = True Then
-            Text = resManager.GetString("EditSubsystemType")
+            Text = resManager.GetString("EditSubSystemType")
             Label1.Text = resManager.GetString("SubSystemType")
         End If
 

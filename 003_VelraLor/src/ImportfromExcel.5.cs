@@ -628,7 +628,7 @@ namespace VelraLor
                         {
                             // An unknown component type shows a message for each such row and
                             // marks the row with the error icon, without setting the cell Tag.
-                            MessageBox.Show(resManager.GetString("Componenttype") + " " + ctype + " " + resManager.GetString("DoesnotExistInTheLibrary"), MsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Warning);
+                            MessageBox.Show(resManager.GetString("ComponentType") + " " + ctype + " " + resManager.GetString("DoesnotExistInTheLibrary"), MsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Warning);
                             dgvModelList.Rows[rowIndex].Cells[0].Value = My.Resources.Resources.NetErr;
                         }
 
