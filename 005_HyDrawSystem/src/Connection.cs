@@ -169,7 +169,7 @@ namespace HyDrawSystem
                 PropAccessories = myAc;
                 pdt.Add(coldesAc);
             }
-            if (PropLinkedData.LinkedDocuments != null | PropLinkedData.LinkedDocuments != null)
+            if (PropLinkedData.LinkedDocuments != null | PropLinkedData.LinkedGeometries != null)
             {
                 Attribute[] my_attributesldoc = new Attribute[]
                 {

@@ -121,7 +121,7 @@ public class EditOrifice : Form
         if (e.ColumnIndex == 1 && Conversions.ToBoolean(Operators.ConditionalCompareObjectNotEqual(DataGridViewOrifice.Rows[e.RowIndex].Cells[1].Value, OrificeType.Items[0], false)))
         {
             DataGridViewOrifice.Rows[e.RowIndex].Cells[2].Value = "";
-            DataGridViewOrifice.Rows[e.RowIndex].Cells[1].ReadOnly = true;
+            DataGridViewOrifice.Rows[e.RowIndex].Cells[2].ReadOnly = true;
         }
     }
 

@@ -298,7 +298,6 @@ namespace HyDrawSystem
 							PropNetListGrid.Visible = true;
 							PropNetListGrid.SelectedObject = netProps;
 						}
-						AcessoryGridVisible = false;
 						PropLinkedCADFiles.Visible = false;
 						PropLinkedDocument.Visible = false;
 						PropModelDataGrid.FetchButton.Enabled = true;
@@ -459,10 +458,10 @@ namespace HyDrawSystem
 						var loopTo = Conversions.ToInteger(Operators.SubtractObject(((dynamic)value).Count, 1));
 						for (int i = 0; i <= loopTo; i++)
 						{
-							designDatatable[i] = (DesignData)((dynamic)value).Item(i).DesignData;
-							modelDatatable[i] = (ModelData)((dynamic)value).Item(i).ModelData;
-							accessoryDatatable[i] = (Accessories)((dynamic)value).Item(i).Accessories;
-							symboltable[i] = (Symbol)((dynamic)value).Item(i).Symbol;
+							designDatatable[i] = (DesignData)((dynamic)((System.Collections.IList)value)[i]).DesignData;
+							modelDatatable[i] = (ModelData)((dynamic)((System.Collections.IList)value)[i]).ModelData;
+							accessoryDatatable[i] = (Accessories)((dynamic)((System.Collections.IList)value)[i]).Accessories;
+							symboltable[i] = (Symbol)((dynamic)((System.Collections.IList)value)[i]).Symbol;
 						}
 
 						PropSymbolGrid.SelectedObjects = symboltable;
@@ -508,7 +507,7 @@ namespace HyDrawSystem
 					{
 						PropModelDataGrid.SaveButtonVisible = false;
 					}
-					if (VarAcessGridVisible)
+					if (VarAcessGridVisible & !(value is Connection))
 					{
 						PropAccessoriesGrid.Visible = true;
 						PanelAccessories.Visible = true;

@@ -646,7 +646,7 @@ namespace HyDrawSystem
 
             PropDesignReqrmentGrid.ToolTip1.SetToolTip(PropDesignReqrmentGrid.NoteButton, tPropSavetoDBtoolTipforDesignReq);
 
-            PropDesignReqrmentGrid.ToolTip1.SetToolTip(PropModelDataGrid.BtnEditData, PropNote);
+            PropDesignReqrmentGrid.ToolTip1.SetToolTip(PropDesignReqrmentGrid.BtnEditData, PropNote);
 
             PropModelDataGrid.ToolTip1.SetToolTip(PropModelDataGrid.SaveButton, tPropSavetoDBtoolTip);
             PropModelDataGrid.ToolTip1.SetToolTip(PropModelDataGrid.FetchButton, tPropFetchtheCartridgeSchematicBlocktoolTip);

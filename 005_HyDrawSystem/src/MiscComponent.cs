@@ -195,10 +195,10 @@ namespace HyDrawSystem
                 oProps.Add(pd);
             }
 
-            // The linked-document entry depends on LinkedDocuments being present; PropLinkedData
+            // The linked-data entry depends on linked documents or CAD models being present; PropLinkedData
             // itself is dereferenced here, so it must already be set when the grid asks for
             // properties.
-            if (PropLinkedData.LinkedDocuments is object | PropLinkedData.LinkedDocuments is object)
+            if (PropLinkedData.LinkedDocuments is object | PropLinkedData.LinkedGeometries is object)
             {
                 Attribute[] linkedAttributes = new Attribute[2];
                 linkedAttributes[0] = new EditorAttribute(typeof(BlockEditorButtons).AssemblyQualifiedName, typeof(System.Drawing.Design.UITypeEditor));

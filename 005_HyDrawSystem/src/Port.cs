@@ -220,7 +220,7 @@ namespace HyDrawSystem
             }
             // PropLinkedData itself must be non-null, because its LinkedDocuments member is read
             // here. This entry carries only a converter and no editor attribute.
-            if (PropLinkedData.LinkedDocuments != null || PropLinkedData.LinkedDocuments != null)
+            if (PropLinkedData.LinkedDocuments != null || PropLinkedData.LinkedGeometries != null)
             { 
                 Attribute[] oLinkedDoc = { 
                                      new TypeConverterAttribute(typeof(AccessoriesColConverter))

@@ -341,7 +341,7 @@ internal static class PublicModule {
                 if (IsNumeric(TextToSplit.Substring((int)index2, TextToSplit.Length - (int)index2)))
                 {
                     SecondPart = TextToSplit.Substring((int)index2, TextToSplit.Length - (int)index2);
-                    FirstPart = TextToSplit.Substring(0, TextToSplit.Length - (int)index2);
+                    FirstPart = TextToSplit.Substring(0, (int)index2);
                     break;
                 }
             }
