@@ -2,7 +2,8 @@
 // OLE DB provider exists here, and Mono's own OleDb is not implemented, so these types hand the work to SQLite
 // through Mono.Data.Sqlite. An Access file (Data Source=...\X.mdb) is one SQLite database file; a SQL Server
 // catalog (Data Source=<server>; Initial Catalog=<db>) is the SQLite file <db>.mdf in the folder that the
-// environment variable HYDRAW_SQLSERVER_FOLDER names (default: ~/HyDrawSQLServer/<server>). SqlDialect turns the
+// environment variable HYDRAW_SQLSERVER_FOLDER names (default: "SQL Server" in the library folder, $HYDRAW_LIBRARY or
+// ~/HyDraw Library, as library/make-library.sh lays it out), whatever the server's name. SqlDialect turns the
 // Access SQL / T-SQL of the program into SQLite. Only the members that the program calls are here.
 using System.Collections.Generic;
 using System.IO;
@@ -36,7 +37,11 @@ namespace System.Data.OleDb
                 SqlServer = true;
                 ServerFolder = Environment.GetEnvironmentVariable("HYDRAW_SQLSERVER_FOLDER");
                 if (string.IsNullOrEmpty(ServerFolder))
-                    ServerFolder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "HyDrawSQLServer", settings.DataSource);
+                {
+                    string library = Environment.GetEnvironmentVariable("HYDRAW_LIBRARY");
+                    if (string.IsNullOrEmpty(library)) library = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "HyDraw Library");
+                    ServerFolder = Path.Combine(library, "SQL Server");
+                }
                 string catalog = settings.Get("Initial Catalog");
                 if (string.IsNullOrEmpty(catalog)) file = ":memory:";
                 else

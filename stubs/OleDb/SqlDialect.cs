@@ -5,6 +5,7 @@ using System.Globalization;
 using System.IO;
 using System.Linq;
 using System.Text;
+using System.Text.RegularExpressions;
 using Mono.Data.Sqlite;
 
 namespace System.Data.OleDb
@@ -23,6 +24,7 @@ namespace System.Data.OleDb
             public override string ToString() => Text;
         }
 
+        private static readonly Regex DateText = new Regex(@"^'\s*(\d{1,2}/\d{1,2}/\d{4}( \d{1,2}:\d{1,2}(:\d{1,2})?( [AP]M)?)?|\d{4}-\d{1,2}-\d{1,2}([ T]\d{1,2}:\d{1,2}:\d{1,2}(\.\d+)?)?)\s*'$");
         private static readonly string[] TextTypes = { "TEXT", "VARCHAR", "NVARCHAR", "CHAR", "NCHAR", "MEMO", "LONGTEXT", "STRING", "NTEXT" };
         private static readonly string[] Constraints = { "CONSTRAINT", "PRIMARY", "UNIQUE", "NOT", "NULL", "DEFAULT", "CHECK", "REFERENCES", "COLLATE" };
 
@@ -88,6 +90,9 @@ namespace System.Data.OleDb
                 sql.Append(token.Lead);
                 if (token.Is("N") && next != null && next.Kind == Kind.Text && next.Lead.Length == 0) text = "";
                 else if (token.Kind == Kind.Date) text = "'" + ParseDate(text.Trim('#')).ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture) + "'";
+                else if (token.Kind == Kind.Text && DateText.IsMatch(text))
+                    // Both engines read a date written as text into a date; SQLite keeps text, so it is kept in the one form.
+                    text = "'" + ParseDate(text.Trim('\'')).ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture) + "'";
                 else if (!connection.SqlServer && (token.Is("TRUE") || token.Is("FALSE"))) text = token.Is("TRUE") ? "-1" : "0";
                 else if (token.Is("TOP") && next != null && next.Kind == Kind.Number && previous != null && (previous.Is("SELECT") || previous.Is("DISTINCT")))
                 {
@@ -198,7 +203,7 @@ namespace System.Data.OleDb
 
         private static DateTime ParseDate(string text)
         {
-            string[] formats = { "M/d/yyyy H:m:s", "M/d/yyyy h:m:s tt", "M/d/yyyy", "yyyy-M-d H:m:s", "yyyy-M-d" };
+            string[] formats = { "M/d/yyyy H:m:s", "M/d/yyyy h:m:s tt", "M/d/yyyy H:m", "M/d/yyyy h:m tt", "M/d/yyyy", "yyyy-M-d H:m:s", "yyyy-M-d H:m:s.FFFFFFF", "yyyy-M-dTH:m:s", "yyyy-M-dTH:m:s.FFFFFFF", "yyyy-M-d" };
             return DateTime.ParseExact(text.Trim(), formats, CultureInfo.InvariantCulture, DateTimeStyles.AllowWhiteSpaces);
         }
 
