@@ -64,6 +64,12 @@ namespace System.Data.OleDb
                     Execute(connection, Translate("ALTER TABLE " + words[2].Text + " ADD " + Join(columns[i], 0, columns[i].Count), connection));
                 return Rewrite(Lex("ALTER TABLE " + words[2].Text + " ADD " + Join(columns.Last(), 0, columns.Last().Count), !connection.SqlServer), connection);
             }
+            if (Word(0) == "DELETE" && Word(1) != "FROM")
+            {
+                // Access takes "DELETE *" or a column list before FROM, and deletes whole rows.
+                int from = words.FindIndex(t => t.Is("FROM"));
+                if (from > 1) words.RemoveRange(1, from - 1);
+            }
             return Rewrite(words, connection);
         }
 
