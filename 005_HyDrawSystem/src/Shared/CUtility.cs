@@ -91,8 +91,7 @@ namespace HyDrawLibraryManager_Utility
         /// </summary>
         public string GlobalSettingsPath
         {
-            get { return GetValue("GlobalSettingsPath", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Settings")); }
-            set { SetValue("GlobalSettingsPath", value); }
+            get { return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Settings"); }
         }
 
         private string SettingsFile
