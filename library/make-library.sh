@@ -11,10 +11,13 @@
 set -euo pipefail
 here="$(cd "$(dirname "$0")" && pwd)"
 dest="${1:?usage: make-library.sh DEST [PROGRAM_DIR]}"
-make() { # make FILE SCHEMA
+make() { # make FILE SCHEMA: Access keeps True as -1, SQL Server (a .mdf catalog) as 1
   [ -e "$1" ] && return 0
   mkdir -p "$(dirname "$1")"
-  sqlite3 "$1" < "$here/$2"
+  case "$1" in
+    *.mdf) sed -E 's/(^|[ ,(])-1([,)])/\11\2/g' "$here/$2" | sqlite3 "$1" ;;
+    *) sqlite3 "$1" < "$here/$2" ;;
+  esac
 }
 make "$dest/Data/ComponentData.mdb" ComponentData.sql
 make "$dest/Data/HyDrawData.mdb" HyDrawData.sql
