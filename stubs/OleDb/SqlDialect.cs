@@ -50,6 +50,27 @@ namespace System.Data.OleDb
                 SqliteConnection.CreateFile(file);
                 return null;
             }
+            if (Word(0) == "DROP" && Word(1) == "DATABASE" && connection.SqlServer)
+            {
+                string file = connection.CatalogFile(Unquote(words[2].Text));
+                if (!File.Exists(file)) throw new OleDbException("Cannot drop the database '" + Unquote(words[2].Text) + "', because it does not exist or you do not have permission.");
+                File.Delete(file);
+                return null;
+            }
+            if (Word(0) == "ALTER" && Word(1) == "DATABASE" && Word(3) == "MODIFY" && Word(4) == "NAME" && connection.SqlServer)
+            {
+                string file = connection.CatalogFile(Unquote(words[2].Text)), renamed = connection.CatalogFile(Unquote(words[6].Text));
+                if (!File.Exists(file)) throw new OleDbException("Database '" + Unquote(words[2].Text) + "' does not exist.");
+                if (File.Exists(renamed)) throw new OleDbException("The database '" + Unquote(words[6].Text) + "' already exists.");
+                File.Move(file, renamed);
+                return null;
+            }
+            int into = words.FindIndex(t => t.Is("INTO"));
+            if (Word(0) == "SELECT" && into > 0)
+            {
+                SelectInto(connection, words, into);
+                return null;
+            }
             if (Word(0) == "ALTER" && Word(1) == "TABLE" && Word(3) == "ALTER" && Word(4) == "COLUMN")
             {
                 AlterColumn(connection, Unquote(words[2].Text), Unquote(words[5].Text), Join(words, 6, words.Count));
@@ -164,6 +185,43 @@ namespace System.Data.OleDb
                     return "(" + string.Join(" UNION ALL ", catalogs.Select((f, i) => "SELECT " + (i + 5) + " AS database_id, '" + Path.GetFileNameWithoutExtension(f).Replace("'", "''") + "' AS name")) + ")";
             }
             throw new OleDbException("Invalid object name 'sys." + name + "'.");
+        }
+
+        /// <summary>
+        /// SELECT * INTO target FROM source [WHERE ...]: a new table with the source's columns and the rows selected. In SQL
+        /// Server mode either name may be [catalog].dbo.[table], and the catalog's file is attached for the statement.
+        /// </summary>
+        private static void SelectInto(OleDbConnection connection, List<Token> words, int into)
+        {
+            int from = words.FindIndex(into, t => t.Is("FROM"));
+            if (Join(words, 1, into) != "*" || from < 0) throw new OleDbException("Only SELECT * INTO is supported here.");
+            var attached = new List<string>();
+            string Name(int start, int end)
+            {
+                if (end - start == 1) return "[" + Unquote(words[start].Text) + "]";
+                string catalog = Unquote(words[start].Text), schema = "c" + attached.Count;
+                string file = connection.CatalogFile(catalog);
+                if (!connection.SqlServer || !File.Exists(file)) throw new OleDbException("Database '" + catalog + "' does not exist.");
+                Execute(connection, "ATTACH DATABASE '" + file.Replace("'", "''") + "' AS " + schema);
+                attached.Add(schema);
+                return schema + ".[" + Unquote(words[end - 1].Text) + "]";
+            }
+            int sourceEnd = words.FindIndex(from, t => t.Is("WHERE"));
+            if (sourceEnd < 0) sourceEnd = words.Count;
+            try
+            {
+                string target = Name(into + 1, from), source = Name(from + 1, sourceEnd);
+                string schemaOfSource = source.Contains(".") ? source.Substring(0, source.IndexOf('.')) + "." : "";
+                string table = source.Substring(source.IndexOf('[') + 1).TrimEnd(']');
+                string create = Convert.ToString(Scalar(connection, "SELECT sql FROM " + schemaOfSource + "sqlite_master WHERE type = 'table' AND name = '" + table.Replace("'", "''") + "' COLLATE NOCASE"));
+                if (create.Length == 0) throw new OleDbException("Invalid object name '" + table + "'.");
+                Execute(connection, "CREATE TABLE " + target + " " + create.Substring(create.IndexOf('(')));
+                Execute(connection, "INSERT INTO " + target + " SELECT * FROM " + source + " " + Translate(Join(words, sourceEnd, words.Count), connection));
+            }
+            finally
+            {
+                foreach (string schema in attached) Execute(connection, "DETACH DATABASE " + schema);
+            }
         }
 
         /// <summary>SQLite changes no column type, so the table is built anew with the column's new type and its rows copied.</summary>
