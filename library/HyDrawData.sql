@@ -1,5 +1,6 @@
 -- HyDrawData.mdb: connection lines (types, properties, pipes and tubes), as the SQL of ConnectionLineData reads and
--- writes them, and the general data of HyDrawGenData: applications, units, property data types, symbol libraries. Access types; the OleDb stand-in (stubs/OleDb) keeps the file as SQLite. Text compares without case.
+-- writes them, the general data of HyDrawGenData (applications, units, property data types, symbol libraries) and
+-- the external ports of ExternalPortData. Access types; the OleDb stand-in (stubs/OleDb) keeps the file as SQLite. Text compares without case.
 -- Each connection property with its own values has a table TableName<property> (LineID, value), which
 -- ConnectionLineData creates with the property.
 CREATE TABLE ConnectionType (ConnectionTypeID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, ConnectionType TEXT(50) COLLATE NOCASE,
@@ -30,6 +31,16 @@ CREATE TABLE UnitCategory (UnitCategoryID INTEGER CONSTRAINT PrimaryKey PRIMARY 
 CREATE TABLE LinkedUnits (UnitCategoryID long, UnitID long);
 CREATE TABLE Libraries (ID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, LibraryName TEXT(255) COLLATE NOCASE, DatabaseName TEXT(255) COLLATE NOCASE, LibraryPath TEXT(255) COLLATE NOCASE,
   IsUserData YESNO, IsDefaultData YESNO, IsSubSystem YESNO, ParentLibraryID long);
+CREATE TABLE PortType (PortTypeID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, PortType TEXT(50) COLLATE NOCASE);
+CREATE TABLE ExternalPort (PortID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, PortSize TEXT(50) COLLATE NOCASE, Description TEXT(255) COLLATE NOCASE, PortType TEXT(50) COLLATE NOCASE,
+  RatedPressure DOUBLE, PressureLineMaxFlow DOUBLE, ReturnLineMaxFlow DOUBLE, Mounting TEXT(50) COLLATE NOCASE, NominalID DOUBLE, WithOring YESNO, WithThroughBoltHoles YESNO,
+  UnitType long, CavityName TEXT(100) COLLATE NOCASE);
+CREATE TABLE PortProperty (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE,
+  PropertyDataType long, UnitCategory long, DisplayProperty YESNO, SortKey long);
+CREATE TABLE PortDesignProperty (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE,
+  PropertyDataType long, UnitCategory long, DisplayProperty YESNO, SortKey long);
+CREATE TABLE PortDisplayProperties (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE);
+CREATE TABLE PortDisplayPropertyInfo (DisplayPropID long, PropertyID long, isDesignProperty LOGICAL, Prefix TEXT(20) COLLATE NOCASE, Suffix TEXT(20) COLLATE NOCASE, ShowUnit LOGICAL, PropIndex Integer);
 
 -- The rows looked up by name: applications, property data types, the unit system (0 metric), a few units, and the
 -- libraries that make-library.sh lays out. ConversionFactor turns a value into the category's base unit.
@@ -46,6 +57,7 @@ INSERT INTO Libraries (ID, LibraryName, DatabaseName, LibraryPath, IsUserData, I
 
 -- The rows a new connection line starts from. Applications: 1 Hydraulic, 2 Pneumatic, 3 Electrical.
 INSERT INTO ConnectionLineType (LineTypeID, LineType, LineTypeInternalName) VALUES (1, 'Pipe', 'Pipe'), (2, 'Tube', 'Tube'), (3, 'Hose', 'Hose');
+INSERT INTO PortType (PortTypeID, PortType) VALUES (1, 'Pressure'), (2, 'Tank'), (3, 'Work');
 INSERT INTO PipeNTubeMaterial (MaterialID, Material) VALUES (1, 'Steel');
 INSERT INTO ConnectionType (ConnectionTypeID, InternalName, ConnectionType, Layer, Color, LinePattern, LineWeight, ApplicationID, AllowEdit) VALUES
   (1, 'Pressure', 'Pressure', 'Pressure', '1', 'Continuous', '0.5', 1, 0),

@@ -127,6 +127,11 @@ namespace System.Data.OleDb
                     i++;
                     continue;
                 }
+                else if (connection.SqlServer && (token.Is("dbo") || token.Text.Equals("[dbo]", StringComparison.OrdinalIgnoreCase)) && next != null && next.Text == ".")
+                {
+                    i++; // the catalog has one schema: dbo.X is X
+                    continue;
+                }
                 else if (token.Is("sys") && next != null && next.Text == "." && i + 2 < words.Count)
                 {
                     text = SystemView(words[i + 2].Text, connection);
