@@ -9,7 +9,6 @@ using System;
 using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices;
 using System.Windows.Forms;
-using HyDrawEditOrifices;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 
@@ -342,7 +341,7 @@ internal static class PublicModule {
                 if (IsNumeric(TextToSplit.Substring((int)index2, TextToSplit.Length - (int)index2)))
                 {
                     SecondPart = TextToSplit.Substring((int)index2, TextToSplit.Length - (int)index2);
-                    FirstPart = TextToSplit.Substring(0, TextToSplit.Length - (int)index2);
+                    FirstPart = TextToSplit.Substring(0, (int)index2);
                     break;
                 }
             }
