@@ -16,7 +16,6 @@ Partial Public Class ComponentData
 
 #Region " Variables "
 
-    Private mvarJalnoVikGenData As JalnoVikGenData
 
 #End Region
 
@@ -681,8 +680,8 @@ ExitFunction:
                                                     ByVal dataType As String, ByVal unitCategory As String, ByVal ModelProperty As String, _
                                                     ByVal SearchOperator As String, ByVal searchLimit As String, ByRef strMsg As String) As Boolean
 
-        Dim dataTypeID As Integer = mvarJalnoVikGenData.GetPropDataTypeID(dataType)
-        Dim unitCatID As Integer = mvarJalnoVikGenData.GetUnitCategoryID(unitCategory)
+        Dim dataTypeID As Integer = mvarHyDrawGenData.GetPropDataTypeID(dataType)
+        Dim unitCatID As Integer = mvarHyDrawGenData.GetUnitCategoryID(unitCategory)
         Dim strSQL As String = "Update DesignProperties Set "
         Dim propID As Integer
 

@@ -6,7 +6,7 @@ Namespace FenroVel
 Partial Public Class ComponentData
     Implements IDisposable
 
-    Dim oConn As OleDb.OleDbConnection
+    Public oConn As OleDb.OleDbConnection
 
     Dim connectionString As String
     Private dataPath As String
@@ -67,7 +67,7 @@ Partial Public Class ComponentData
             Return mvarErrorInConnection
         End Get
     End Property
-    Public Sub New(Optional ByVal DataFolder As String = "", Optional ByVal HydrawUtility As Object = Nothing)
+    Public Sub New(Optional ByVal DataFolder As String = "", Optional ByVal HydrawUtility As Object = Nothing, Optional ByVal Mode As Integer = 0)
         Dim sCurComp As String = "ComponentData"
 
         Try

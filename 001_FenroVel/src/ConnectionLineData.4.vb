@@ -7,7 +7,7 @@ Partial Public Class ConnectionLineData
     Implements IDisposable
 
     Public Function GetConnectionPropertiesWCF(ByVal ConnectionTypeIntName As String, ByVal unitType As HyDrawSystem.Utilities.EnumUnitType) As PropertySpec()
-        GetConnectionPropertiesWCF = Nothing
+        Dim PropertySpecs() As PropertySpec = Nothing
         'ConnectionTypeIntName is now coming as internal name
         Dim strConnectionProperty As String
         Dim ConnectionPropertiesTable As DataTable
@@ -37,12 +37,12 @@ Partial Public Class ConnectionLineData
             objPropertySpec.SortKey = Integer.Parse(ConnectionPropertiesTable.Rows(intCount)("SortKey"))
 
             objPropertySpec.Value = String.Empty
-            ReDim Preserve GetConnectionPropertiesWCF(intIndex)
-            GetConnectionPropertiesWCF(intIndex) = objPropertySpec
+            ReDim Preserve PropertySpecs(intIndex)
+            PropertySpecs(intIndex) = objPropertySpec
             intIndex = intIndex + 1
             objPropertySpec = Nothing
         Next
-
+        Return PropertySpecs
     End Function
 
     Public Function IsPropertyCurencyType(ByVal InternalName As String) As Boolean

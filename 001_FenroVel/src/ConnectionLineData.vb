@@ -82,7 +82,7 @@ Partial Public Class ConnectionLineData
     ''' HydrawUtility is late bound: its members are resolved at run time, and any missing member or
     ''' failed read lands in the Catch below.
     ''' </summary>
-    Sub New(Optional ByVal DataFolder As String = "", Optional ByVal HydrawUtility As Object = Nothing)
+    Sub New(Optional ByVal DataFolder As String = "", Optional ByVal HydrawUtility As Object = Nothing, Optional ByVal Mode As Integer = 0)
         Dim HyDrawData As String = "HyDrawData"
         Try
             If HydrawUtility Is Nothing Then

@@ -9,7 +9,6 @@ Imports VestLocalization
 Imports HydrawSystem.Serialization.Configuration
 Imports HyDrawConstants.LibraryConstants
 Imports HyDrawConstants
-Imports HydrawSystem
 Imports HydrawSystem.BaseModelObject
 Imports HydrawSystem.Connectors
 Imports HydrawSystem.DIMs

@@ -11,7 +11,7 @@ Namespace FenroVel
 ''' </summary>
 Public Class LibrariesData
     Implements IDisposable
-    Private oConn As OleDbConnection
+    Public oConn As OleDbConnection
     Private mvarHyDrawGenData As HyDrawGenData
     Private oResManager As VestLocalization.ResManager
     Private disposed As Boolean = False
@@ -64,7 +64,7 @@ Public Class LibrariesData
     ''' the catalog. When the open fails, the constructor returns early and mvarHyDrawGenData stays
     ''' Nothing.
     ''' </summary>
-    Public Sub New(ByVal libraryDataPath As String, ByVal DataFolder As String, Optional ByVal HydrawUtility As Object = Nothing)
+    Public Sub New(ByVal libraryDataPath As String, Optional ByVal DataFolder As String = "", Optional ByVal HydrawUtility As Object = Nothing, Optional ByVal Mode As Integer = 0)
 
 
         mvrDataFolder = DataFolder

@@ -4,9 +4,31 @@ Imports HyDrawSystem.Utility.CGlobals
 Imports VestLocalization
 
 Namespace FenroVel
-Module Public_Module
+Public Module Public_Module
     Private resManager As New ResManager()
     Public IsLoginFailMsgShownSubSys As Boolean = False
+    ''' <summary>The application that the model screens have selected.</summary>
+    Public SelApplicationID As Integer
+
+    ''' <summary>
+    ''' After the library changes: gives the document table and the CAD file table their primary
+    ''' key where the library has none (the ALTER fails where it has one).
+    ''' </summary>
+    Public Sub CheckPKForDocNCAD()
+        Dim oComp As New ComponentData("", Nothing)
+        AddPrimaryKey(oComp.oConn, "Document", "DocumentID")
+        oComp.Dispose()
+        Dim oGeometry As New HyDrawLibraryManager_AddGeometry.GeometryData("", Nothing)
+        AddPrimaryKey(oGeometry.oConn, "CADFile", "CADFileID")
+        oGeometry.Dispose()
+    End Sub
+    Private Sub AddPrimaryKey(ByVal oConn As OleDbConnection, ByVal Table As String, ByVal Column As String)
+        Try
+            Dim command As New OleDbCommand("ALTER TABLE " & Table & " ADD CONSTRAINT PK_" & Table & " PRIMARY KEY (" & Column & ")", oConn)
+            command.ExecuteNonQuery()
+        Catch ex As Exception
+        End Try
+    End Sub
 
     Public Function RunExecuteScalar(ByVal query As String, ByVal oConn As OleDbConnection) As Boolean
         Try
