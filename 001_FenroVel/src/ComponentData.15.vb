@@ -284,7 +284,7 @@ Namespace FenroVel
                 ''Data
                 PropData.Datatype = CType(DataTable1.Rows(i).Item("PropertyDataType"), HyDrawSystem.PropertySpec.EnumDataType)
                 ''UnitCategory
-                If PropData.Datatype = HyDrawSystem.PropertySpec.EnumDataType.DataTypeReal Then
+                If PropData.Datatype = HyDrawSystem.PropertySpec.EnumDataType.kNumber Then
                     Dim intUnitCategory As Integer = CType(DataTable1.Rows(i).Item("UnitCategory"), Integer)
                     Dim strDefaultUnit As String
                     ' mvarHyDrawGenData must be set before this call. For real-number properties

@@ -211,7 +211,7 @@ Partial Public Class ComponentData : Implements IDisposable
             oProperty.Visible = xRow("IsVisible")
             oProperty.SortKey = xRow("SortKey")
             oProperty.Datatype = xRow("PropertyDataType")
-            If oProperty.Datatype = PropertySpec.EnumDataType.Value Then
+            If oProperty.Datatype = PropertySpec.EnumDataType.kNumber Then
                 Dim unitCat As Integer = xRow("UnitCategory")
                 Dim UnitVal As String = mvarHyDrawGenData.GetDefaultUnit(unitCat, unitType)
                 If UnitVal.Trim = String.Empty Then
@@ -315,7 +315,7 @@ Partial Public Class ComponentData : Implements IDisposable
             oProperty.SortKey = xRow("SortKey")
             oProperty.Datatype = xRow("PropertyDataType")
             oProperty.UnitCategory = xRow("UnitCategory")
-            If oProperty.Datatype = PropertySpec.EnumDataType.Value Then
+            If oProperty.Datatype = PropertySpec.EnumDataType.kNumber Then
                 Dim unitCat As Integer = xRow("UnitCategory")
                 Dim UnitVal As String = mvarHyDrawGenData.GetDefaultUnit(unitCat, unitType)
                 If UnitVal.Trim = String.Empty Then
@@ -335,7 +335,7 @@ Partial Public Class ComponentData : Implements IDisposable
                     ' Only the first row of the model data is read, so the table must hold a row
                     ' whenever it has the column.
                     Dim sValue As String = tempDataTable.Rows(0)(oProperty.InternalName)
-                    If oProperty.Datatype = PropertySpec.EnumDataType.Value Then
+                    If oProperty.Datatype = PropertySpec.EnumDataType.kNumber Then
                         ' Only Value properties are converted to the user's units. The converted
                         ' number is put back into a String.
                         sValue = ConvertValueFromDBUnitToCurrentUnit(mvarHyDrawGenData, oProperty.InternalName, sValue, unitType)
@@ -476,7 +476,7 @@ Partial Public Class ComponentData : Implements IDisposable
             oProperty.Visible = xRow("IsVisible")
             oProperty.SortKey = xRow("SortKey")
             oProperty.Datatype = xRow("PropertyDataType")
-            If oProperty.Datatype = PropertySpec.EnumDataType.Value Then
+            If oProperty.Datatype = PropertySpec.EnumDataType.kNumber Then
                 Dim unitCat As Integer = xRow("UnitCategory")
                 Dim UnitVal As String = mvarHyDrawGenData.GetDefaultUnit(unitCat, unitType)
                 If UnitVal.Trim = String.Empty Then

@@ -142,17 +142,17 @@ Partial Public Class ComponentData
         Dim Description As String
         Dim BaseModel As String = String.Empty
 
-        modelCode = oCompData.ModelCode
+        modelCode = oCompData("ModelCode").Value
 
-        manufacturer = oCompData.Manufacturer
+        manufacturer = oCompData("Manufacturer").Value
 
-        Description = oCompData.Description()
+        Description = oCompData("Description").Value
         Dim modelCodeForDB As String
         modelCodeForDB = modelCode.Replace("'", "''")
         Description = Description.Replace("'", "''")
 
         Try
-            BaseModel = oCompData.BaseModel()
+            BaseModel = oCompData("BaseModel").Value
             BaseModel = BaseModel.Replace("'", "''")
         Catch ex As Exception
             'do nothing

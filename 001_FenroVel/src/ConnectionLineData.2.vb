@@ -247,7 +247,7 @@ Partial Public Class ConnectionLineData
             prop.Datatype = CType(oData.Rows(Indx).Item("PropertyDataType"), HyDrawSystem.PropertySpec.EnumDataType)
             prop.UnitCategory = oData.Rows(Indx).Item("UnitCategory")
 
-            If prop.Datatype = HyDrawSystem.PropertySpec.EnumDataType.Number Then
+            If prop.Datatype = HyDrawSystem.PropertySpec.EnumDataType.kNumber Then
                 Dim oPrpertyCategory As Integer
                 oPrpertyCategory = oData.Rows(Indx).Item("UnitCategory")
                 Dim strUnit As String

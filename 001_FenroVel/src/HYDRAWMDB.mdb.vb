@@ -187,7 +187,7 @@ Partial Public Class ComponentData
             property_.SortKey = CInt(Table.Rows(i)("SortKey"))
             property_.Datatype = CType(CInt(Table.Rows(i)("PropertyDataType")), PropertySpec.EnumDataType)
             property_.UnitCategory = CInt(Table.Rows(i)("UnitCategory"))
-            If property_.Datatype = PropertySpec.EnumDataType.Unit Then
+            If property_.Datatype = PropertySpec.EnumDataType.kNumber Then
                 Dim UnitCategory As Integer = CInt(Table.Rows(i)("UnitCategory"))
                 Dim DefaultUnit As String = mvarHyDrawGenData.GetDefaultUnit(UnitCategory, unitType)
                 If DefaultUnit.Trim = String.Empty Then

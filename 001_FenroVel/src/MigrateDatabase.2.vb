@@ -240,7 +240,7 @@ Partial Public Class MigrateDatabase
     ''' columns 1 and 4 both True, and old types from GetAllComponentType(3, False). When this step
     ''' is skipped, control passes to BtnElectricalANext_Click.
     ''' </summary>
-    Private Sub BtnElectricalCompNext_Click(sender As Object, e As EventArgs)
+    Private Sub BtnElectricalCompNext_Click(sender As Object, e As EventArgs) Handles BtnElectricalCompNext.Click
         If oPanalPopulated.Contains("Panel9") Then
             If DGVElectricalAccessory.Rows.Count > 0 Then
 
@@ -348,7 +348,7 @@ Partial Public Class MigrateDatabase
     ''' otherwise it calls the handler one step further back. Empty steps are therefore skipped,
     ''' just as Next skips them.
     ''' </summary>
-    Private Sub BtnUnitsBack_Click(sender As Object, e As EventArgs)
+    Private Sub BtnUnitsBack_Click(sender As Object, e As EventArgs) Handles BtnUnitsBack.Click
         If DGVUnitCategory.Rows.Count > 0 Then
 
             Panel1.Visible = False
@@ -372,7 +372,7 @@ Partial Public Class MigrateDatabase
     ''' The reverse order is Panel3, 9, 8, 7, 6, 5, 2, 1. Going back from the unit category step
     ''' lands on the electrical accessory step, not on Panel2.
     ''' </summary>
-    Private Sub BtnUnitCatBack_Click(sender As Object, e As EventArgs)
+    Private Sub BtnUnitCatBack_Click(sender As Object, e As EventArgs) Handles BtnUnitCatBack.Click
         If DGVElectricalAccessory.Rows.Count > 0 Then
 
             Panel1.Visible = False
@@ -392,7 +392,7 @@ Partial Public Class MigrateDatabase
     End Sub
 
 
-    Private Sub BtnEAccBack_Click(sender As Object, e As EventArgs)
+    Private Sub BtnEAccBack_Click(sender As Object, e As EventArgs) Handles BtnEAccBack.Click
         If DGVElectricalComp.Rows.Count > 0 Then
 
             Panel1.Visible = False
@@ -411,7 +411,7 @@ Partial Public Class MigrateDatabase
         End If
     End Sub
 
-    Private Sub BtnEcompBack_Click(sender As Object, e As EventArgs)
+    Private Sub BtnEcompBack_Click(sender As Object, e As EventArgs) Handles BtnEcompBack.Click
         If DGVPneuAccessory.Rows.Count > 0 Then
 
             Panel1.Visible = False
@@ -430,7 +430,7 @@ Partial Public Class MigrateDatabase
         End If
     End Sub
 
-    Private Sub BtnPneABack_Click(sender As Object, e As EventArgs)
+    Private Sub BtnPneABack_Click(sender As Object, e As EventArgs) Handles BtnPneABack.Click
         If DGVPneuComponent.Rows.Count > 0 Then
 
             Panel1.Visible = False
@@ -449,7 +449,7 @@ Partial Public Class MigrateDatabase
         End If
     End Sub
 
-    Private Sub BtnPneCompBack_Click(sender As Object, e As EventArgs)
+    Private Sub BtnPneCompBack_Click(sender As Object, e As EventArgs) Handles BtnPneCompBack.Click
         If DGVHyAccessory.Rows.Count > 0 Then
 
             Panel1.Visible = False
@@ -468,7 +468,7 @@ Partial Public Class MigrateDatabase
         End If
     End Sub
 
-    Private Sub BtnHyABack_Click(sender As Object, e As EventArgs)
+    Private Sub BtnHyABack_Click(sender As Object, e As EventArgs) Handles BtnHyABack.Click
         If DGVCompType.Rows.Count > 0 Then
 
             Panel1.Visible = False
@@ -490,7 +490,7 @@ Partial Public Class MigrateDatabase
     ''' <summary>
     ''' End of the Back chain. It shows Panel1 unconditionally, so the recursion always stops here.
     ''' </summary>
-    Private Sub BtnHyCompBack_Click(sender As Object, e As EventArgs)
+    Private Sub BtnHyCompBack_Click(sender As Object, e As EventArgs) Handles BtnHyCompBack.Click
         Panel1.Visible = True
         Panel2.Visible = False
         Panel3.Visible = False
@@ -605,7 +605,7 @@ Partial Public Class MigrateDatabase
     ''' <summary>
     ''' Same as BtnAssignHA_Click, for the electrical component grid and its Next button.
     ''' </summary>
-    Private Sub BtnECAssign_Click(sender As Object, e As EventArgs)
+    Private Sub BtnECAssign_Click(sender As Object, e As EventArgs) Handles BtnECAssign.Click
         For i As Integer = 0 To DGVElectricalComp.SelectedRows.Count - 1
             If DGVElectricalComp.SelectedRows.Item(i).Cells(0).Value Is Nothing Then
                 Continue For
@@ -635,7 +635,7 @@ Partial Public Class MigrateDatabase
     ''' <summary>
     ''' Same as BtnAssignHA_Click, for the electrical accessory grid and its Next button.
     ''' </summary>
-    Private Sub BtnEAAssign_Click(sender As Object, e As EventArgs)
+    Private Sub BtnEAAssign_Click(sender As Object, e As EventArgs) Handles BtnEAAssign.Click
         For i As Integer = 0 To DGVElectricalAccessory.SelectedRows.Count - 1
             If DGVElectricalAccessory.SelectedRows.Item(i).Cells(0).Value Is Nothing Then
                 Continue For
@@ -669,7 +669,7 @@ Partial Public Class MigrateDatabase
     ''' <summary>
     ''' Cancel on any step closes the whole form, not just the current step.
     ''' </summary>
-    Private Sub BtnHyAccessoryCancel_Click(sender As Object, e As EventArgs) Handles BtnHyAccessoryCancel.Click
+    Private Sub BtnHyAccessoryCancel_Click(sender As Object, e As EventArgs) Handles BtnHyAccessoryCancel.Click, cmdExit.Click, BtnPanelBrowseCancel.Click, BtnPanelCompTypeCancel.Click, BtnPanelUCategoryCancel.Click
         Me.Close()
     End Sub
 
@@ -681,11 +681,11 @@ Partial Public Class MigrateDatabase
         Me.Close()
     End Sub
 
-    Private Sub BtnElectricalCompCancel_Click(sender As Object, e As EventArgs)
+    Private Sub BtnElectricalCompCancel_Click(sender As Object, e As EventArgs) Handles BtnElectricalCompCancel.Click
         Me.Close()
     End Sub
 
-    Private Sub BtnElectricalACancel_Click(sender As Object, e As EventArgs)
+    Private Sub BtnElectricalACancel_Click(sender As Object, e As EventArgs) Handles BtnElectricalACancel.Click
         Me.Close()
     End Sub
 
@@ -715,10 +715,194 @@ Partial Public Class MigrateDatabase
     ''' <summary>
     ''' Commits pending edits in both unit grids when the pointer enters the form itself.
     ''' </summary>
-    Private Sub MigrateDatabase_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub MigrateDatabase_MouseEnter(sender As Object, e As EventArgs) Handles Me.MouseEnter
         DGVUnit.EndEdit()
         DGVUnitCategory.EndEdit()
 
+    End Sub
+
+#End Region
+
+#Region "Steps"
+
+    Public Sub New(ByVal DataPath As String)
+        InitializeComponent()
+        mvarDataPath = DataPath
+        resManager.UpdateFromResourceFile(Me.Controls, Me.Text)
+    End Sub
+
+    Public Shared Sub SetResourceManager(ByVal oResourceManager As VestLocalization.ResManager)
+        resManager = oResourceManager
+    End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then components.Dispose()
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private Sub MigrateDatabase_Load(sender As Object, e As EventArgs) Handles Me.Load
+        objComp = New ComponentData(mvarDataPath)
+        objHyDrawData = New HyDrawGenData(mvarDataPath, Nothing)
+        oPanalPopulated = New Collection
+        ShowPanel(Panel1)
+    End Sub
+
+    Private Sub MigrateDatabase_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        objComp.Dispose()
+        objHyDrawData.Dispose()
+    End Sub
+
+    ''' <summary>Shows one step panel, at the corner where every step sits.</summary>
+    Private Sub ShowPanel(ByVal oPanel As Panel)
+        For Each oStep As Panel In New Panel() {Panel1, Panel2, Panel3, Panel4, Panel5, Panel6, Panel7, Panel8, Panel9}
+            oStep.Visible = oStep Is oPanel
+        Next
+        oPanel.Location = New Point(2, 2)
+    End Sub
+
+    ''' <summary>
+    ''' A component type step, as BtnPneuCompNext_Click fills it: the first visit lists the groups
+    ''' of the application (column iGroupColumn of GetComponentTypeGroup) in the combo and the old
+    ''' types in the grid, with the group proposed by the same rules; a step with no rows goes on to
+    ''' the next one.
+    ''' </summary>
+    Private Sub ShowTypeStep(ByVal oPanel As Panel, ByVal oGrid As DataGridView, ByVal oCombo As ComboBox, ByVal oNext As Button,
+                             ByVal bAccessory As Boolean, ByVal iGroupColumn As Integer, ByVal iApplicationID As Integer, ByVal oSkip As EventHandler, sender As Object, e As EventArgs)
+        If Not oPanalPopulated.Contains(oPanel.Name) Then
+            Dim datCompType As DataTable = objComp.GetComponentTypeGroup
+            For Each oGroup As DataRow In datCompType.Rows
+                If oGroup(1) = bAccessory And oGroup(iGroupColumn) = True And Not oCombo.Items.Contains(oGroup(0)) Then oCombo.Items.Add(oGroup(0))
+            Next
+            For Each oType As DataRow In objComp.GetAllComponentType(iApplicationID, Not bAccessory).Rows
+                Dim intNRow As Integer = oGrid.Rows.Add
+                Dim sOldType As String = oType(1).ToString
+                oGrid.Item(0, intNRow).Value = sOldType
+                For Each oGroup As DataRow In datCompType.Rows
+                    Dim sGroup As String = oGroup(0).ToString
+                    If sOldType.ToUpper.Trim = sGroup.ToUpper.Trim Then
+                        oGrid.Item(1, intNRow).Value = sGroup
+                    ElseIf sOldType.ToUpper.StartsWith(sGroup.ToUpper) Then
+                        If oGrid.Item(1, intNRow).Value Is Nothing OrElse sGroup.ToUpper.Contains(oGrid.Item(1, intNRow).Value.ToString.ToUpper) Then
+                            oGrid.Item(1, intNRow).Value = sGroup
+                        End If
+                    End If
+                Next
+            Next
+            oNext.Enabled = UnassignedRows(oGrid) = 0
+            oPanalPopulated.Add(oPanel.Name, oPanel.Name)
+        End If
+        If oGrid.Rows.Count > 0 Then
+            ShowPanel(oPanel)
+        Else
+            oSkip(sender, e)
+        End If
+    End Sub
+
+    Private Function UnassignedRows(ByVal oGrid As DataGridView) As Integer
+        Dim intCount As Integer = 0
+        For i As Integer = 0 To oGrid.Rows.Count - 1
+            If oGrid.Item(1, i).Value Is Nothing OrElse oGrid.Item(1, i).Value.ToString = "" Then intCount += 1
+        Next
+        Return intCount
+    End Function
+
+    Private Sub cmdBrowse_Click(sender As Object, e As EventArgs) Handles cmdBrowse.Click
+        If FolderBrowserDialog.ShowDialog() = DialogResult.OK Then txtbackupPath.Text = FolderBrowserDialog.SelectedPath
+    End Sub
+
+    ''' <summary>Backup step: the backup folder must exist when the files are to be backed up.</summary>
+    Private Sub BtnPanelBrowseNext_Click(sender As Object, e As EventArgs) Handles BtnPanelBrowseNext.Click
+        If chkBackupFiles.Checked AndAlso (txtbackupPath.Text.Trim = String.Empty OrElse Not IO.Directory.Exists(txtbackupPath.Text.Trim)) Then
+            MsgBox(resManager.GetString("SelectAValidBackupFolder"), MsgBoxStyle.OkOnly, Me.Text)
+            Exit Sub
+        End If
+        ShowTypeStep(Panel2, DGVCompType, cmbCompGroup, BtnPanalCompTypeNext, False, 2, 1, AddressOf BtnPanalCompTypeNext_Click, sender, e)
+    End Sub
+
+    Private Sub BtnPanalCompTypeNext_Click(sender As Object, e As EventArgs) Handles BtnPanalCompTypeNext.Click
+        ShowTypeStep(Panel5, DGVHyAccessory, cmbHyAccessory, BtnHyAccessoryNext, True, 2, 1, AddressOf BtnHyAccessoryNext_Click, sender, e)
+    End Sub
+
+    Private Sub BtnHyAccessoryNext_Click(sender As Object, e As EventArgs) Handles BtnHyAccessoryNext.Click
+        ShowTypeStep(Panel6, DGVPneuComponent, cmbPneuComp, BtnPneuCompNext, False, 3, 2, AddressOf BtnPneuCompNext_Click, sender, e)
+    End Sub
+
+    ''' <summary>Same as BtnAssignHA_Click, for the hydraulic component grid and its Next button.</summary>
+    Private Sub BtnAssign_Click(sender As Object, e As EventArgs) Handles BtnAssign.Click
+        For i As Integer = 0 To DGVCompType.SelectedRows.Count - 1
+            If DGVCompType.SelectedRows.Item(i).Cells(0).Value IsNot Nothing Then DGVCompType.SelectedRows.Item(i).Cells(1).Value = cmbCompGroup.Text
+        Next
+        BtnPanalCompTypeNext.Enabled = UnassignedRows(DGVCompType) = 0
+    End Sub
+
+    ''' <summary>
+    ''' Unit category step: each category of the library with its equivalent, proposed as itself; a
+    ''' library with no categories goes on to the units.
+    ''' </summary>
+    Private Sub BtnElectricalANext_Click(sender As Object, e As EventArgs) Handles BtnElectricalANext.Click
+        If Not oPanalPopulated.Contains("Panel3") Then
+            Dim datCategories As DataTable = objHyDrawData.GetUnitCategories
+            For Each oRow As DataRow In datCategories.Rows
+                EquivalentCategory.Items.Add(oRow("UnitCategory").ToString)
+            Next
+            For Each oRow As DataRow In datCategories.Rows
+                Dim intNRow As Integer = DGVUnitCategory.Rows.Add
+                DGVUnitCategory.Item(0, intNRow).Value = oRow("UnitCategory").ToString
+                DGVUnitCategory.Item(1, intNRow).Value = oRow("UnitCategory").ToString
+            Next
+            oPanalPopulated.Add("Panel3", "Panel3")
+        End If
+        If DGVUnitCategory.Rows.Count > 0 Then
+            ShowPanel(Panel3)
+        Else
+            BtnPanelUCategoryNext_Click(sender, e)
+        End If
+    End Sub
+
+    ''' <summary>Unit step, the last one: the units of every category with their equivalent, proposed as themselves.</summary>
+    Private Sub BtnPanelUCategoryNext_Click(sender As Object, e As EventArgs) Handles BtnPanelUCategoryNext.Click
+        DGVUnitCategory.EndEdit()
+        If Not oPanalPopulated.Contains("Panel4") Then
+            For Each oCategory As DataGridViewRow In DGVUnitCategory.Rows
+                Dim datUnits As DataTable = objHyDrawData.GetUnitsByCategoryID(objHyDrawData.GetUnitCategoryID(oCategory.Cells(0).Value.ToString))
+                For Each oRow As DataRow In datUnits.Rows
+                    If Not DataGridViewComboBoxColumn1.Items.Contains(oRow("Unit").ToString) Then DataGridViewComboBoxColumn1.Items.Add(oRow("Unit").ToString)
+                Next
+            Next
+            For Each sUnit As String In DataGridViewComboBoxColumn1.Items
+                Dim intNRow As Integer = DGVUnit.Rows.Add
+                DGVUnit.Item(0, intNRow).Value = sUnit
+                DGVUnit.Item(1, intNRow).Value = sUnit
+            Next
+            oPanalPopulated.Add("Panel4", "Panel4")
+        End If
+        cmdUpgrade.Enabled = True
+        ShowPanel(Panel4)
+    End Sub
+
+    ''' <summary>
+    ''' Migrate: backs up the component data, adds the component type groups and gives every old
+    ''' type the group chosen for it, then closes with OK. An error is shown and the screen stays.
+    ''' </summary>
+    Private Sub cmdUpgrade_Click(sender As Object, e As EventArgs) Handles cmdUpgrade.Click
+        DGVUnit.EndEdit()
+        Try
+            If chkBackupFiles.Checked Then
+                IO.File.Copy(IO.Path.Combine(mvarDataPath, "ComponentData.mdb"), IO.Path.Combine(txtbackupPath.Text.Trim, "ComponentData.mdb"), True)
+            End If
+            objComp.AddColumnToTableComponentTypes()
+            objComp.UpdateDatabaseForComponentTypeGroup()
+            For Each oGrid As DataGridView In New DataGridView() {DGVCompType, DGVHyAccessory, DGVPneuComponent, DGVPneuAccessory, DGVElectricalComp, DGVElectricalAccessory}
+                For Each oRow As DataGridViewRow In oGrid.Rows
+                    If oRow.Cells(0).Value IsNot Nothing Then objComp.InsertValuesOfCompGroupId(oRow.Cells(0).Value.ToString, oRow.Cells(1).Value)
+                Next
+            Next
+            objComp.AddColumnInTableCompAccessories()
+            Me.DialogResult = DialogResult.OK
+            Me.Close()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, Me.Text)
+        End Try
     End Sub
 
 #End Region
