@@ -1,9 +1,9 @@
 #!/usr/bin/env bash
 # Lays out a library folder for the program from the schema files beside this script:
-#   DEST/Data/ComponentData.mdb, DEST/Data/HyDrawData.mdb
+#   DEST/Data/ComponentData.mdb, DEST/Data/HyDrawData.mdb, DEST/Data/GeometryData.mdb
 #   DEST/Symbol Library/Miscellaneous Symbols/MenuData/Miscellaneous Symbols.mdb (+ Symbols/)
 #   DEST/SubSystems/MenuData/SubsystemData.mdb (+ Symbols/)
-#   DEST/SQL Server/<catalog>.mdf: the same databases as SQL Server catalogs (ComponentData, HyDrawData,
+#   DEST/SQL Server/<catalog>.mdf: the same databases as SQL Server catalogs (ComponentData, HyDrawData, GeometryData,
 #     Miscellaneous Symbols, SubsystemData) for the SQL Server library mode
 # and, with a second argument, the template a new symbol library is copied from: PROGRAM_DIR/Templates/SymbolLibraryTemplate.mdb.
 # Each .mdb/.mdf is a SQLite file, as the OleDb stand-in in stubs/OleDb reads it. Existing files are left as they are.
@@ -18,11 +18,13 @@ make() { # make FILE SCHEMA
 }
 make "$dest/Data/ComponentData.mdb" ComponentData.sql
 make "$dest/Data/HyDrawData.mdb" HyDrawData.sql
+make "$dest/Data/GeometryData.mdb" GeometryData.sql
 make "$dest/Symbol Library/Miscellaneous Symbols/MenuData/Miscellaneous Symbols.mdb" SymbolLibrary.sql
 make "$dest/SubSystems/MenuData/SubsystemData.mdb" SymbolLibrary.sql
 mkdir -p "$dest/Symbol Library/Miscellaneous Symbols/Symbols" "$dest/SubSystems/Symbols"
 make "$dest/SQL Server/ComponentData.mdf" ComponentData.sql
 make "$dest/SQL Server/HyDrawData.mdf" HyDrawData.sql
+make "$dest/SQL Server/GeometryData.mdf" GeometryData.sql
 make "$dest/SQL Server/Miscellaneous Symbols.mdf" SymbolLibrary.sql
 make "$dest/SQL Server/SubsystemData.mdf" SymbolLibrary.sql
 if [ $# -gt 1 ]; then make "$2/Templates/SymbolLibraryTemplate.mdb" SymbolLibrary.sql; fi
