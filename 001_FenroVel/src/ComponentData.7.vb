@@ -200,7 +200,7 @@ Partial Public Class ComponentData
 
         ElseIf PropertyInternalName.ToUpper = "MANUFACTURER" Then
 
-            iID = GetMasterPropertyID("Manufacturer", "Manufacturer", oValue)
+            iID = GetMasterPropertyID("Manufacturer", "Manufacturer", Replace(oValue, "''", "'"))
             sTemp = "ManufacturerID =" & iID
         Else
 
@@ -240,7 +240,7 @@ Partial Public Class ComponentData
 
         ElseIf PropertyInternalName.ToUpper = "MANUFACTURER" Then
 
-            iID = GetMasterPropertyID("Manufacturer", "Manufacturer", oValue)
+            iID = GetMasterPropertyID("Manufacturer", "Manufacturer", Replace(oValue, "''", "'"))
             sSqlString = "Update Components Set ManufacturerID =" & iID & " Where ModelCodeID=" & modelCodeID
         Else
 
