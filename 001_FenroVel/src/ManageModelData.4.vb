@@ -257,10 +257,12 @@ Partial Public Class ManageModelData
         End If
 
         Try
-            ' The shared resource manager is set before the import dialog is built.
-            VelraLor.ImportfromExcel.SetResourceManager(resManager)
+            ' The shared resource manager is set before the import dialog is built. VelraLor uses
+            ' this assembly's data classes, so the dialog is made late-bound, by name.
+            Dim oImportType As Type = Type.GetType("VelraLor.ImportfromExcel, VelraLor", True)
+            oImportType.GetMethod("SetResourceManager").Invoke(Nothing, New Object() {resManager})
 
-            Dim oImportfromExcel As New VelraLor.ImportfromExcel(mvarApplicationID, String.Empty, False, mvarModelWithSymbol)
+            Dim oImportfromExcel As Object = Activator.CreateInstance(oImportType, New Object() {mvarApplicationID, String.Empty, False, mvarModelWithSymbol})
             ' The model list is reloaded only when the import dialog returns OK.
             If oImportfromExcel.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 ListModels()

@@ -135,13 +135,11 @@ Public Class ManagePropertyList
             ' An empty Tag means there is no stored original, so the value is inserted instead of
             ' renamed.
             If txtSelctdPropertyName.Tag = String.Empty Then
-                ' Single quotes are doubled before the value is passed on, e.g. it's becomes
-                ' it''s.
-                If mvarComdata.IsMasterPropertyValueExists(mvarPropertyInternalName, txtSelctdPropertyName.Text.Replace("'", "''")) Then
+                If mvarComdata.IsMasterPropertyValueExists(mvarPropertyInternalName, txtSelctdPropertyName.Text) Then
                     MsgBox(txtSelctdPropertyName.Text & " " & resManager.GetString("AlreadyExistEnterADifferentName"), MsgBoxStyle.OkOnly, Me.Text)
                     Exit Sub
                 Else
-                    mvarComdata.InsertMasterPropertyValue(mvarPropertyInternalName, txtSelctdPropertyName.Text.Replace("'", "''"))
+                    mvarComdata.InsertMasterPropertyValue(mvarPropertyInternalName, txtSelctdPropertyName.Text)
                     oIsPopulating = True
                     lsbProperties.Items.Add(txtSelctdPropertyName.Text)
                 End If
@@ -149,7 +147,7 @@ Public Class ManagePropertyList
                 ' A change of case only, such as steel to Steel, skips the duplicate check.
                 If txtSelctdPropertyName.Tag.ToString().ToLower.Trim <> txtSelctdPropertyName.Text.ToLower.Trim Then
 
-                    If mvarComdata.IsMasterPropertyValueExists(mvarPropertyInternalName, txtSelctdPropertyName.Text.Replace("'", "''")) Then
+                    If mvarComdata.IsMasterPropertyValueExists(mvarPropertyInternalName, txtSelctdPropertyName.Text) Then
                         MsgBox(txtSelctdPropertyName.Text & " " & resManager.GetString("AlreadyExistEnterADifferentName"), MsgBoxStyle.OkOnly, Me.Text)
                         Exit Sub
                     End If
