@@ -3,6 +3,7 @@ Namespace FenroVel
 ''' Shown at start and by the Options dialog when the component data file still has the layout
 ''' of an older release (ComponentData.IsDataAlreadyMigratedInCAD2018 is False). Update adds the
 ''' sub-system columns through ComponentData and closes with OK; Cancel leaves the file as it is.
+''' ComponentData.UpdatetoCAD2019 runs the later step, UpdateforCAD2019, without showing it.
 ''' </summary>
 Public Class FUpdateData
     Inherits System.Windows.Forms.Form
@@ -34,6 +35,18 @@ Public Class FUpdateData
         Me.StartPosition = FormStartPosition.CenterScreen
         Me.Name = "FUpdateData"
         Me.Text = "Update Data"
+    End Sub
+
+    ''' <summary>
+    ''' Adds the medium code of the component type groups (the 2019 layout).
+    ''' </summary>
+    Public Sub UpdateforCAD2019()
+        Dim oComponentData As New ComponentData(mvarDataPath, Nothing)
+        Try
+            oComponentData.UpdateComponentTypeGroupTableForHyDrawCAD2019()
+        Finally
+            oComponentData.Dispose()
+        End Try
     End Sub
 
     Private Sub butUpdate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles butUpdate.Click

@@ -1,5 +1,3 @@
-Imports HyDrawLibraryManager_Utility
-
 Namespace FenroVel
 ''' <summary>
 ''' Picks symbols of one component type from a symbol library, to link them to the model shown in
@@ -80,7 +78,7 @@ Public Class LinkedSymbol
         Dim oLibraryDetail As DataTable = oGenData.GetLibraryDetail(oGenData.GetLibraryID(cmbLibrary.Text))
         oGenData.Dispose()
         If oLibraryDetail.Rows.Count = 0 Then Exit Sub
-        Dim oUtility As New CUtility
+        Dim oUtility As New HyDrawLibraryManager_Utility.CUtility
         Dim oPath As String
         If mvarIsSubSystem Then
             oPath = oUtility.SubSystemDataPath & "\MenuData\" & oLibraryDetail.Rows(0)(2).ToString
