@@ -1,6 +1,5 @@
 -- HyDrawData.mdb: connection lines (types, properties, pipes and tubes), as the SQL of ConnectionLineData reads and
--- writes them, the general data of HyDrawGenData (applications, units, property data types, symbol libraries) and
--- the external ports of ExternalPortData. Access types; the OleDb stand-in (stubs/OleDb) keeps the file as SQLite. Text compares without case.
+-- writes them; below, the general data of HyDrawGenData and the external ports. Access types; the OleDb stand-in (stubs/OleDb) keeps the file as SQLite. Text compares without case.
 -- Each connection property with its own values has a table TableName<property> (LineID, value), which
 -- ConnectionLineData creates with the property.
 CREATE TABLE ConnectionType (ConnectionTypeID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, ConnectionType TEXT(50) COLLATE NOCASE,
@@ -22,42 +21,9 @@ CREATE TABLE LinkedPhysicalConnectionDisplayProperties (LineTypeID long, Propert
 CREATE TABLE PipeNTubeMaterial (MaterialID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, Material TEXT(50) COLLATE NOCASE);
 CREATE TABLE PipesNTubes (LineID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, LineTypeID long, MaterialID long, RatedPressure Double, NominalSize TEXT(20) COLLATE NOCASE,
   ID Double, OD Double, WallThickness Double);
-CREATE TABLE Applications (ApplicationID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, Application TEXT(50) COLLATE NOCASE);
-CREATE TABLE PropertyDataType (PropDataTypeID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, PropDataType TEXT(50) COLLATE NOCASE);
-CREATE TABLE CurrentUnit (UnitType long);
-CREATE TABLE Units (UnitID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, Unit TEXT(50) COLLATE NOCASE, Precision long, ConversionFactor DOUBLE);
-CREATE TABLE UnitCategory (UnitCategoryID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, UnitCategory TEXT(50) COLLATE NOCASE, InternalName TEXT(50) COLLATE NOCASE,
-  ImperialUnitID long, MetricUnitID long, IsUserCategory YESNO);
-CREATE TABLE LinkedUnits (UnitCategoryID long, UnitID long);
-CREATE TABLE Libraries (ID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, LibraryName TEXT(255) COLLATE NOCASE, DatabaseName TEXT(255) COLLATE NOCASE, LibraryPath TEXT(255) COLLATE NOCASE,
-  IsUserData YESNO, IsDefaultData YESNO, IsSubSystem YESNO, ParentLibraryID long);
-CREATE TABLE PortType (PortTypeID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, PortType TEXT(50) COLLATE NOCASE);
-CREATE TABLE ExternalPort (PortID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, PortSize TEXT(50) COLLATE NOCASE, Description TEXT(255) COLLATE NOCASE, PortType TEXT(50) COLLATE NOCASE,
-  RatedPressure DOUBLE, PressureLineMaxFlow DOUBLE, ReturnLineMaxFlow DOUBLE, Mounting TEXT(50) COLLATE NOCASE, NominalID DOUBLE, WithOring YESNO, WithThroughBoltHoles YESNO,
-  UnitType long, CavityName TEXT(100) COLLATE NOCASE);
-CREATE TABLE PortProperty (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE,
-  PropertyDataType long, UnitCategory long, DisplayProperty YESNO, SortKey long);
-CREATE TABLE PortDesignProperty (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE,
-  PropertyDataType long, UnitCategory long, DisplayProperty YESNO, SortKey long);
-CREATE TABLE PortDisplayProperties (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE);
-CREATE TABLE PortDisplayPropertyInfo (DisplayPropID long, PropertyID long, isDesignProperty LOGICAL, Prefix TEXT(20) COLLATE NOCASE, Suffix TEXT(20) COLLATE NOCASE, ShowUnit LOGICAL, PropIndex Integer);
-
--- The rows looked up by name: applications, property data types, the unit system (0 metric), a few units, and the
--- libraries that make-library.sh lays out. ConversionFactor turns a value into the category's base unit.
-INSERT INTO Applications (ApplicationID, Application) VALUES (1, 'Hydraulic'), (2, 'Pneumatic'), (3, 'Electrical');
-INSERT INTO PropertyDataType (PropDataTypeID, PropDataType) VALUES (1, 'Text'), (2, 'Number'), (3, 'Yes/No');
-INSERT INTO CurrentUnit (UnitType) VALUES (0);
-INSERT INTO Units (UnitID, Unit, Precision, ConversionFactor) VALUES (1, 'mm', 2, 1), (2, 'in', 3, 25.4), (3, 'bar', 1, 1), (4, 'psi', 0, 0.0689476), (5, 'l/min', 1, 1), (6, 'gpm', 2, 3.78541);
-INSERT INTO UnitCategory (UnitCategoryID, UnitCategory, InternalName, ImperialUnitID, MetricUnitID, IsUserCategory) VALUES
-  (1, 'Length', 'Length', 2, 1, 0), (2, 'Pressure', 'Pressure', 4, 3, 0), (3, 'Flow', 'Flow', 6, 5, 0);
-INSERT INTO LinkedUnits (UnitCategoryID, UnitID) VALUES (1, 1), (1, 2), (2, 3), (2, 4), (3, 5), (3, 6);
-INSERT INTO Libraries (ID, LibraryName, DatabaseName, LibraryPath, IsUserData, IsDefaultData, IsSubSystem, ParentLibraryID) VALUES
-  (1, 'Miscellaneous Symbols', 'Miscellaneous Symbols.mdb', 'Miscellaneous Symbols', 0, -1, 0, 0),
-  (2, 'SubsystemData', 'SubsystemData.mdb', '', 0, 0, -1, 0);
 
 -- The rows a new connection line starts from. Applications: 1 Hydraulic, 2 Pneumatic, 3 Electrical.
 INSERT INTO ConnectionLineType (LineTypeID, LineType, LineTypeInternalName) VALUES (1, 'Pipe', 'Pipe'), (2, 'Tube', 'Tube'), (3, 'Hose', 'Hose');
-INSERT INTO PortType (PortTypeID, PortType) VALUES (1, 'Pressure'), (2, 'Tank'), (3, 'Work');
 INSERT INTO PipeNTubeMaterial (MaterialID, Material) VALUES (1, 'Steel');
 INSERT INTO ConnectionType (ConnectionTypeID, InternalName, ConnectionType, Layer, Color, LinePattern, LineWeight, ApplicationID, AllowEdit) VALUES
   (1, 'Pressure', 'Pressure', 'Pressure', '1', 'Continuous', '0.5', 1, 0),
