@@ -213,7 +213,7 @@ Public Class LibrariesData
         If StartDate.Year <= Today.Year And StartDate.Year > 2008 Then
 
             ' SQL Server takes the quoted string from GetDate, and Access takes a #...# literal.
-            If outility.UseSQLLibrary Then
+            If UseSQLLibrary Then
                 sqlText += " DateModified >= '" & GetDate(StartDate) & "' and DateModified <= '" & GetDate(EndDate) & "'"
             Else
                 sqlText += " DateModified >= #" + StartDate.ToString(Format) + "# and DateModified <= #" + EndDate.ToString(Format) + "#"
@@ -284,7 +284,7 @@ Public Class LibrariesData
 
         Dim Format As New DateTimeFormatInfo
         Dim strSQL As String
-        If outility.UseSQLLibrary Then
+        If UseSQLLibrary Then
             strSQL = "Select * from GN_PAGEDATA where DateModified > '" & GetDate(LastModifiedDate) & "' and DateCreated < '" & GetDate(LastModifiedDate) & "'"
         Else
             strSQL = "Select * from GN_PAGEDATA where DateModified > #" + LastModifiedDate.ToString(Format) + "# and DateCreated < #" + LastModifiedDate.ToString(Format) + "#"
@@ -299,7 +299,7 @@ Public Class LibrariesData
 
         Dim Format As New DateTimeFormatInfo
         Dim strSQL As String
-        If outility.UseSQLLibrary Then
+        If UseSQLLibrary Then
             strSQL = "Select * from GN_PAGEDATA where DateModified > '" & GetDate(LastModifiedDate) & "'"
         Else
             strSQL = "Select * from GN_PAGEDATA where DateModified > #" + LastModifiedDate.ToString(Format) + "#"
@@ -315,7 +315,7 @@ Public Class LibrariesData
 
         Dim Format As New DateTimeFormatInfo
         Dim strSQL As String
-        If outility.UseSQLLibrary Then
+        If UseSQLLibrary Then
             strSQL = "Select * from GN_PAGEDATA where DateCreated > '" & GetDate(CreatedDate) & "'"
         Else
             strSQL = "Select * from GN_PAGEDATA where DateCreated > #" + CreatedDate.ToString(Format) + "#"
