@@ -76,6 +76,11 @@ namespace System.Data.OleDb
                 AlterColumn(connection, Unquote(words[2].Text), Unquote(words[5].Text), Join(words, 6, words.Count));
                 return null;
             }
+            if (Word(0) == "ALTER" && Word(1) == "TABLE" && Word(3) == "ADD" && Word(4) == "CONSTRAINT" && Word(6) == "PRIMARY")
+            {
+                AddPrimaryKey(connection, Unquote(words[2].Text), Join(words, 4, words.Count));
+                return null;
+            }
             if (Word(0) == "ALTER" && Word(1) == "TABLE" && Word(3) == "ADD")
             {
                 // Access and T-SQL add several columns in one statement; SQLite takes one a time.
@@ -232,16 +237,34 @@ namespace System.Data.OleDb
         /// <summary>SQLite changes no column type, so the table is built anew with the column's new type and its rows copied.</summary>
         private static void AlterColumn(OleDbConnection connection, string table, string column, string type)
         {
+            Rebuild(connection, table, columns =>
+            {
+                List<Token> definition = columns.FirstOrDefault(c => string.Equals(Unquote(c[0].Text), column, StringComparison.OrdinalIgnoreCase));
+                if (definition == null) throw new OleDbException("Invalid field definition '" + column + "' in definition of index or relationship.");
+                int constraint = definition.FindIndex(1, t => Constraints.Contains(t.Text.ToUpperInvariant()) && !t.Is("COLLATE"));
+                string rest = constraint < 0 ? "" : Join(definition, constraint, definition.Count);
+                return string.Join(", ", columns.Select(c => c == definition ? c[0].Text + " " + type + " " + rest : Join(c, 0, c.Count)));
+            });
+        }
+
+        /// <summary>SQLite adds no constraint to a table, so the table is built anew with the primary key; a table has one at most.</summary>
+        private static void AddPrimaryKey(OleDbConnection connection, string table, string constraint)
+        {
+            Rebuild(connection, table, columns =>
+            {
+                if (columns.Any(c => c.Any(t => t.Is("PRIMARY")))) throw new OleDbException("Table '" + table + "' already has a primary key defined on it.");
+                return string.Join(", ", columns.Select(c => Join(c, 0, c.Count))) + ", " + constraint;
+            });
+        }
+
+        /// <summary>Builds the table anew from its column definitions as changed, copies its rows and remakes its indexes.</summary>
+        private static void Rebuild(OleDbConnection connection, string table, Func<List<List<Token>>, string> change)
+        {
             string create = Convert.ToString(Scalar(connection, "SELECT sql FROM sqlite_master WHERE type = 'table' AND name = '" + table.Replace("'", "''") + "' COLLATE NOCASE"));
             if (create.Length == 0) throw new OleDbException("Cannot find table or constraint.");
             List<Token> words = Lex(create, false);
             int open = words.FindIndex(t => t.Text == "(");
-            List<List<Token>> columns = SplitTopLevel(words.GetRange(open + 1, Matching(words, open) - open - 1));
-            List<Token> definition = columns.FirstOrDefault(c => string.Equals(Unquote(c[0].Text), column, StringComparison.OrdinalIgnoreCase));
-            if (definition == null) throw new OleDbException("Invalid field definition '" + column + "' in definition of index or relationship.");
-            int constraint = definition.FindIndex(1, t => Constraints.Contains(t.Text.ToUpperInvariant()) && !t.Is("COLLATE"));
-            string rest = constraint < 0 ? "" : Join(definition, constraint, definition.Count);
-            string changed = string.Join(", ", columns.Select(c => c == definition ? c[0].Text + " " + type + " " + rest : Join(c, 0, c.Count)));
+            string changed = change(SplitTopLevel(words.GetRange(open + 1, Matching(words, open) - open - 1)));
             string newTable = Unquote(table) + "_altered";
             string[] indexes = Rows(connection, "SELECT sql FROM sqlite_master WHERE type = 'index' AND sql IS NOT NULL AND tbl_name = '" + table.Replace("'", "''") + "' COLLATE NOCASE");
             Execute(connection, Rewrite(Lex("CREATE TABLE [" + newTable + "] (" + changed + ")", !connection.SqlServer), connection));
