@@ -14,10 +14,12 @@ dest="${1:?usage: make-library.sh DEST [PROGRAM_DIR]}"
 make() { # make FILE SCHEMA: Access keeps True as -1, SQL Server (a .mdf catalog) as 1
   [ -e "$1" ] && return 0
   mkdir -p "$(dirname "$1")"
+  rm -f "$1.part"
   case "$1" in
-    *.mdf) sed -E 's/(^|[ ,(])-1([,)])/\11\2/g' "$here/$2" | sqlite3 "$1" ;;
-    *) sqlite3 "$1" < "$here/$2" ;;
+    *.mdf) sed -E 's/(^|[ ,(])-1([,)])/\11\2/g' "$here/$2" | sqlite3 -bail "$1.part" ;;
+    *) sqlite3 -bail "$1.part" < "$here/$2" ;;
   esac
+  mv "$1.part" "$1" # only a whole database takes the name, so a failed run is made again next time
 }
 make "$dest/Data/ComponentData.mdb" ComponentData.sql
 make "$dest/Data/HyDrawData.mdb" HyDrawData.sql
