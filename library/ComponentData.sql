@@ -3,9 +3,9 @@
 -- Access types; the OleDb stand-in (stubs/OleDb) keeps the file as SQLite. Text compares without case, as in Access.
 CREATE TABLE Manufacturer (ManufacturerID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, Manufacturer TEXT(100) COLLATE NOCASE);
 CREATE TABLE ComponentTypeGroup (ID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, GroupInternalName TEXT(100) COLLATE NOCASE UNIQUE, GroupDisplayName TEXT(100) COLLATE NOCASE,
-  IsHydraulic YESNO, IsPneumatic YESNO, IsElectrical YESNO, IsAccessory YESNO, IsSubSystems YESNO, MediumCode VARCHAR COLLATE NOCASE);
+  IsHydraulic YESNO NOT NULL DEFAULT 0, IsPneumatic YESNO NOT NULL DEFAULT 0, IsElectrical YESNO NOT NULL DEFAULT 0, IsAccessory YESNO NOT NULL DEFAULT 0, IsSubSystems YESNO NOT NULL DEFAULT 0, MediumCode VARCHAR COLLATE NOCASE);
 CREATE TABLE ComponentTypes (ComponentTypeID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, ComponentType TEXT(100) COLLATE NOCASE, ComponentCode TEXT(50) COLLATE NOCASE,
-  HasSymbol YESNO, ApplicationID long, ComponentTypeGroupID NUMBER, IsSubSystems YESNO);
+  HasSymbol YESNO NOT NULL DEFAULT 0, ApplicationID long, ComponentTypeGroupID NUMBER, IsSubSystems YESNO NOT NULL DEFAULT 0);
 CREATE TABLE Components (ModelCodeID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, ModelCode TEXT(255) COLLATE NOCASE, ManufacturerID long, Description TEXT(255) COLLATE NOCASE,
   ComponentTypeID long, BaseModel TEXT(255) COLLATE NOCASE, ApplicationID long);
 CREATE TABLE ComponentPartNumber (ModelCodeID long, PartNumber TEXT(255) COLLATE NOCASE);
@@ -17,18 +17,18 @@ CREATE TABLE CavityName (CavityNameID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY,
 -- Model properties (Properties), design properties and display properties; each model property with a master list
 -- has its own tables, named in TableName and LinkedTableName, which ComponentData creates with the property.
 CREATE TABLE Properties (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE,
-  PropertyDataType long, UnitCategory long, AllowEdit YESNO, DisplayProperty YESNO, UserData YESNO, MandatoryItem YESNO, UseMasterList YESNO,
+  PropertyDataType long, UnitCategory long, AllowEdit YESNO NOT NULL DEFAULT 0, DisplayProperty YESNO NOT NULL DEFAULT 0, UserData YESNO NOT NULL DEFAULT 0, MandatoryItem YESNO NOT NULL DEFAULT 0, UseMasterList YESNO NOT NULL DEFAULT 0,
   InternalFieldName TEXT(50) COLLATE NOCASE, ExternalFieldName TEXT(50) COLLATE NOCASE, TableName TEXT(50) COLLATE NOCASE, LinkedTableName TEXT(50) COLLATE NOCASE);
 CREATE TABLE DesignProperties (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE,
-  PropertyDataType long, UnitCategory long, AllowEdit YESNO, DisplayProperty YESNO, ModelPropertyID long, SearchLimit DOUBLE, SearchOperator TEXT(20) COLLATE NOCASE);
+  PropertyDataType long, UnitCategory long, AllowEdit YESNO NOT NULL DEFAULT 0, DisplayProperty YESNO NOT NULL DEFAULT 0, ModelPropertyID long, SearchLimit DOUBLE, SearchOperator TEXT(20) COLLATE NOCASE);
 CREATE TABLE DisplayProperties (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE);
-CREATE TABLE DisplayPropertyInfo (DisplayPropID long, PropertyID long, isDesignProperty LOGICAL, Prefix TEXT(20) COLLATE NOCASE, Suffix TEXT(20) COLLATE NOCASE, ShowUnit LOGICAL, PropIndex Integer);
-CREATE TABLE ComponentProperties (ComponentTypeID long, PropertyID long, SortKey long, IsVisible YESNO);
-CREATE TABLE ComponentDesignProperties (ComponentTypeID long, PropertyID long, SortKey long, IsVisible YESNO);
-CREATE TABLE ComponentDisplayProperties (ComponentTypeID long, PropertyID long, isVisible LOGICAL);
+CREATE TABLE DisplayPropertyInfo (DisplayPropID long, PropertyID long, isDesignProperty LOGICAL NOT NULL DEFAULT 0, Prefix TEXT(20) COLLATE NOCASE, Suffix TEXT(20) COLLATE NOCASE, ShowUnit LOGICAL NOT NULL DEFAULT 0, PropIndex Integer);
+CREATE TABLE ComponentProperties (ComponentTypeID long, PropertyID long, SortKey long, IsVisible YESNO NOT NULL DEFAULT 0);
+CREATE TABLE ComponentDesignProperties (ComponentTypeID long, PropertyID long, SortKey long, IsVisible YESNO NOT NULL DEFAULT 0);
+CREATE TABLE ComponentDisplayProperties (ComponentTypeID long, PropertyID long, isVisible LOGICAL NOT NULL DEFAULT 0);
 CREATE TABLE LastUsedPropertyID (LastModelPropId long, LastDesignPropId long);
 -- Documents linked to models.
-CREATE TABLE DocumentMainFolders (FolderID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, FolderPath TEXT(255) COLLATE NOCASE, isWebFolder YESNO);
+CREATE TABLE DocumentMainFolders (FolderID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, FolderPath TEXT(255) COLLATE NOCASE, isWebFolder YESNO NOT NULL DEFAULT 0);
 CREATE TABLE DocumentSubFolders (SubFolderID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, FolderID long, FolderName TEXT(255) COLLATE NOCASE);
 CREATE TABLE DocumentDescription (DescriptionID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, Description TEXT(255) COLLATE NOCASE);
 CREATE TABLE Document (DocumentID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, FileName TEXT(255) COLLATE NOCASE, DescriptionID long, SubFolderID long);

@@ -3,21 +3,21 @@
 -- Each connection property with its own values has a table TableName<property> (LineID, value), which
 -- ConnectionLineData creates with the property.
 CREATE TABLE ConnectionType (ConnectionTypeID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, ConnectionType TEXT(50) COLLATE NOCASE,
-  Layer TEXT(50) COLLATE NOCASE, Color TEXT(50) COLLATE NOCASE, LinePattern TEXT(50) COLLATE NOCASE, LineWeight TEXT(20) COLLATE NOCASE, ApplicationID long, AllowEdit YESNO);
+  Layer TEXT(50) COLLATE NOCASE, Color TEXT(50) COLLATE NOCASE, LinePattern TEXT(50) COLLATE NOCASE, LineWeight TEXT(20) COLLATE NOCASE, ApplicationID long, AllowEdit YESNO NOT NULL DEFAULT 0);
 CREATE TABLE ConnectionProperty (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE,
-  PropertyDataType long, UnitCategory long, DisplayProperty YESNO, AllowEdit YESNO, MandatoryItem YESNO);
+  PropertyDataType long, UnitCategory long, DisplayProperty YESNO NOT NULL DEFAULT 0, AllowEdit YESNO NOT NULL DEFAULT 0, MandatoryItem YESNO NOT NULL DEFAULT 0);
 CREATE TABLE ConnectionDesignProperty (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE,
-  PropertyDataType long, UnitCategory long, DisplayProperty YESNO, AllowEdit YESNO, MandatoryItem YESNO);
+  PropertyDataType long, UnitCategory long, DisplayProperty YESNO NOT NULL DEFAULT 0, AllowEdit YESNO NOT NULL DEFAULT 0, MandatoryItem YESNO NOT NULL DEFAULT 0);
 CREATE TABLE ConnectionDisplayProperties (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE);
-CREATE TABLE ConnectionDisplayPropertyInfo (DisplayPropID long, PropertyID long, isDesignProperty LOGICAL, Prefix TEXT(20) COLLATE NOCASE, Suffix TEXT(20) COLLATE NOCASE, ShowUnit LOGICAL, PropIndex Integer);
+CREATE TABLE ConnectionDisplayPropertyInfo (DisplayPropID long, PropertyID long, isDesignProperty LOGICAL NOT NULL DEFAULT 0, Prefix TEXT(20) COLLATE NOCASE, Suffix TEXT(20) COLLATE NOCASE, ShowUnit LOGICAL NOT NULL DEFAULT 0, PropIndex Integer);
 CREATE TABLE LinkConnectionProperty (ConnectionTypeID long, PropertyID long, SortKey long);
 CREATE TABLE LinkConnectionDesignProperty (ConnectionTypeID long, PropertyID long, SortKey long);
-CREATE TABLE LinkConnectionDisplayProperty (ConnectionTypeID long, PropertyID long, isVisible LOGICAL);
+CREATE TABLE LinkConnectionDisplayProperty (ConnectionTypeID long, PropertyID long, isVisible LOGICAL NOT NULL DEFAULT 0);
 CREATE TABLE ConnectionLineType (LineTypeID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, LineType TEXT(20) COLLATE NOCASE, LineTypeInternalName TEXT(20) COLLATE NOCASE);
 CREATE TABLE LinkedConnectionLineWithLineType (ConnectionTypeID long, LineTypeID long);
 CREATE TABLE LinkedPhysicalConnectionModelProperties (LineTypeID long, PropertyID long, SortKey long);
 CREATE TABLE LinkedPhysicalConnectionDesignProperties (LineTypeID long, PropertyID long, SortKey long);
-CREATE TABLE LinkedPhysicalConnectionDisplayProperties (LineTypeID long, PropertyID long, isVisible LOGICAL);
+CREATE TABLE LinkedPhysicalConnectionDisplayProperties (LineTypeID long, PropertyID long, isVisible LOGICAL NOT NULL DEFAULT 0);
 CREATE TABLE PipeNTubeMaterial (MaterialID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, Material TEXT(50) COLLATE NOCASE);
 CREATE TABLE PipesNTubes (LineID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, LineTypeID long, MaterialID long, RatedPressure Double, NominalSize TEXT(20) COLLATE NOCASE,
   ID Double, OD Double, WallThickness Double);
@@ -38,20 +38,20 @@ CREATE TABLE PropertyDataType (PropDataTypeID INTEGER CONSTRAINT PrimaryKey PRIM
 CREATE TABLE CurrentUnit (UnitType long);
 CREATE TABLE Units (UnitID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, Unit TEXT(50) COLLATE NOCASE, Precision long, ConversionFactor Double);
 CREATE TABLE UnitCategory (UnitCategoryID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, UnitCategory TEXT(50) COLLATE NOCASE UNIQUE, InternalName TEXT(50) COLLATE NOCASE,
-  ImperialUnitID long, MetricUnitID long, IsUserCategory YESNO);
+  ImperialUnitID long, MetricUnitID long, IsUserCategory YESNO NOT NULL DEFAULT 0);
 CREATE TABLE LinkedUnits (UnitCategoryID long, UnitID long);
 CREATE TABLE Libraries (ID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, LibraryName TEXT(255) COLLATE NOCASE, DatabaseName TEXT(255) COLLATE NOCASE, LibraryPath TEXT(255) COLLATE NOCASE,
-  IsUserData YESNO, IsDefaultData YESNO, IsSubSystem YESNO, ParentLibraryID long);
+  IsUserData YESNO NOT NULL DEFAULT 0, IsDefaultData YESNO NOT NULL DEFAULT 0, IsSubSystem YESNO NOT NULL DEFAULT 0, ParentLibraryID long);
 CREATE TABLE PortType (PortTypeID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, PortType TEXT(50) COLLATE NOCASE);
 CREATE TABLE ExternalPort (PortID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, PortSize TEXT(50) COLLATE NOCASE UNIQUE, Description TEXT(255) COLLATE NOCASE, PortType TEXT(50) COLLATE NOCASE,
-  RatedPressure TEXT(50), PressureLineMaxFlow TEXT(50), ReturnLineMaxFlow TEXT(50), Mounting TEXT(50) COLLATE NOCASE, NominalID TEXT(50), WithOring YESNO, WithThroughBoltHoles YESNO,
+  RatedPressure TEXT(50), PressureLineMaxFlow TEXT(50), ReturnLineMaxFlow TEXT(50), Mounting TEXT(50) COLLATE NOCASE, NominalID TEXT(50), WithOring YESNO NOT NULL DEFAULT 0, WithThroughBoltHoles YESNO NOT NULL DEFAULT 0,
   UnitType long, CavityName TEXT(100) COLLATE NOCASE);
 CREATE TABLE PortProperty (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE,
-  PropertyDataType long, UnitCategory long, DisplayProperty YESNO, SortKey long);
+  PropertyDataType long, UnitCategory long, DisplayProperty YESNO NOT NULL DEFAULT 0, SortKey long);
 CREATE TABLE PortDesignProperty (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE,
-  PropertyDataType long, UnitCategory long, DisplayProperty YESNO);
+  PropertyDataType long, UnitCategory long, DisplayProperty YESNO NOT NULL DEFAULT 0);
 CREATE TABLE PortDisplayProperties (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE);
-CREATE TABLE PortDisplayPropertyInfo (DisplayPropID long, PropertyID long, isDesignProperty LOGICAL, Prefix TEXT(20) COLLATE NOCASE, Suffix TEXT(20) COLLATE NOCASE, ShowUnit LOGICAL, PropIndex Integer);
+CREATE TABLE PortDisplayPropertyInfo (DisplayPropID long, PropertyID long, isDesignProperty LOGICAL NOT NULL DEFAULT 0, Prefix TEXT(20) COLLATE NOCASE, Suffix TEXT(20) COLLATE NOCASE, ShowUnit LOGICAL NOT NULL DEFAULT 0, PropIndex Integer);
 
 INSERT INTO Applications (ApplicationID, Application) VALUES (1, 'Hydraulic'), (2, 'Pneumatic'), (3, 'Electrical');
 -- The data type codes of PropertySpec.EnumDataType (1 text, 2 number, 3 currency, 4 yes/no).

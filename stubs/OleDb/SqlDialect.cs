@@ -120,6 +120,8 @@ namespace System.Data.OleDb
                         i++;
                         if (i + 1 < words.Count && words[i + 1].Text == "(") i = Matching(words, i + 1);
                     }
+                    // Access keeps a Yes/No field as No until it is set; it is never Null.
+                    if (type == "YESNO" || type == "LOGICAL" || type == "BIT") text += " NOT NULL DEFAULT 0";
                     if (TextTypes.Contains(type))
                     {
                         if (next != null && next.Text == "(")
