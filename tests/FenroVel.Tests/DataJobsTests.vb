@@ -1,0 +1,121 @@
+' The jobs of 001_FenroVel's data classes, on a library laid out by library/make-library.sh, called as the screens
+' call them.
+Imports System.Data.OleDb
+Imports HyDrawSystem
+
+Public Class DataJobsTests
+    Implements IDisposable
+
+    Private ReadOnly LibraryFolder As String = Path.Combine(Path.GetTempPath(), "FenroVelTests" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly DataFolder As String = Path.Combine(LibraryFolder, "Data")
+
+    Public Sub New()
+        Dim folder As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Do Until File.Exists(Path.Combine(folder.FullName, "library", "make-library.sh"))
+            folder = folder.Parent
+        Loop
+        Dim make As Process = Process.Start(New ProcessStartInfo("bash", """" & Path.Combine(folder.FullName, "library", "make-library.sh") & """ """ & LibraryFolder & """") With {.UseShellExecute = False})
+        make.WaitForExit()
+        Assert.Equal(0, make.ExitCode)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        OleDbConnection.ReleaseObjectPool()
+        Directory.Delete(LibraryFolder, True)
+    End Sub
+
+    <Fact>
+    Public Sub ComponentTypeDefinedWithAnApostropheIsFoundUnderItsName()
+        Using data As New ComponentData(DataFolder)
+            Assert.True(data.InsertComponentType("Operator's Valve", 0, "OV", True, 1, False))
+            Dim typeID As Integer = data.GetCompTypeIDFromCompType("Operator's Valve", 1)
+            Assert.True(typeID > 0)
+            Assert.Equal("Operator's Valve", data.GetCompTypeFromCompTypeID(typeID))
+            Assert.Equal(0, data.GetCompTypeIDFromCompType("Operator's Valve", 2))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ModelSavedIsReadBackAndItsManufacturerChanged()
+        Using data As New ComponentData(DataFolder)
+            data.InsertManufacturer("Acme")
+            data.InsertManufacturer("O'Brien")
+            Dim model As New Properties
+            model.AddProperty(New PropertySpec("ModelCode", "Model Code", "DV-10"))
+            model.AddProperty(New PropertySpec("Manufacturer", "Manufacturer", "Acme"))
+            model.AddProperty(New PropertySpec("Description", "Description", "4/3 valve"))
+            model.AddProperty(New PropertySpec("BaseModel", "Base Model", "DV"))
+            Assert.True(data.InsertCompData(model, 1, 1, Utilities.EnumUnitType.Metric))
+
+            Dim saved As DataTable = data.GetComponentMindata(1, 1, "Acme", "DV-10")
+            Assert.Equal("4/3 valve", saved.Rows.Cast(Of DataRow).Single()("Description"))
+
+            Dim modelCodeID As Integer = data.getModelCodeIDbyModelCode("DV-10")
+            data.UpdateMandatoryProperty("Manufacturer", CStr(modelCodeID), "O'Brien")
+            Assert.Equal(1, data.GetComponentMindata(1, 1, "O'Brien", "DV-10").Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PropertyListEntryAddedAndRenamed()
+        Using data As New ComponentData(DataFolder)
+            Dim internalName As String = data.InsertModelProperty("Text", 0, True, "Seal")
+            Assert.True(data.InsertMasterPropertyValue(internalName, "NBR"))
+            Assert.True(data.UpdateMasterPropertyValue(internalName, "NBR", "FKM"))
+            Dim values As String() = data.GetModelPropertyValues(internalName).Rows.Cast(Of DataRow).Select(Function(row) row(0).ToString).ToArray
+            Assert.Equal({"FKM"}, values)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConnectionLineTypeSaved()
+        Using data As New ConnectionLineData(DataFolder)
+            Dim typeID As Integer = data.InsertConnectionType()
+            Dim internalName As String = data.GetConnectionTypeData(typeID).Rows(0)("InternalName")
+            Assert.True(data.UpdateConnectionLine(internalName, "Return Line", "5", "Dashed", 0.35, "RETURN", 1))
+            Dim saved As DataRow = data.GetConnectionTypeData(internalName).Rows(0)
+            Assert.Equal("Return Line", saved("ConnectionType"))
+            Assert.Equal("5", saved("Color"))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A library from before the component type groups fails the migration check; the migration screen,
+    ''' clicked through as a user would, backs it up, gives each old type its proposed group and returns OK.
+    ''' </summary>
+    <Fact>
+    Public Sub OldLibraryMigratedThroughTheMigrationScreen()
+        Using data As New ComponentData(DataFolder)
+            For Each sql As String In {"DROP TABLE ComponentTypes", "DROP TABLE ComponentTypeGroup",
+                                       "CREATE TABLE ComponentTypes (ComponentTypeID COUNTER CONSTRAINT PrimaryKey PRIMARY KEY, ComponentType TEXT(100), ComponentCode TEXT(50), HasSymbol YESNO, ApplicationID long, IsSubSystems YESNO)",
+                                       "INSERT INTO ComponentTypes (ComponentType, HasSymbol, ApplicationID, IsSubSystems) VALUES ('Valves', True, 1, False)",
+                                       "INSERT INTO ComponentTypes (ComponentType, HasSymbol, ApplicationID, IsSubSystems) VALUES ('Pumps Gear', True, 1, False)"}
+                Call New OleDbCommand(sql, data.oConn).ExecuteNonQuery()
+            Next
+            Assert.False(data.isDataAlreadyMigratedIn700())
+        End Using
+
+        Dim backupFolder As String = Directory.CreateDirectory(Path.Combine(LibraryFolder, "Backup")).FullName
+        MigrateDatabase.SetResourceManager(New VestLocalization.ResManager)
+        Using screen As New MigrateDatabase(DataFolder)
+            screen.Show()
+            Dim Click = Sub(name As String)
+                            Dim button As Button = screen.Controls.Find(name, True).Cast(Of Button).Single()
+                            Assert.True(button.Visible AndAlso button.Enabled, name)
+                            button.PerformClick()
+                        End Sub
+            screen.Controls.Find("txtbackupPath", True)(0).Text = backupFolder
+            Click("BtnPanelBrowseNext")
+            Click("BtnPanalCompTypeNext")
+            Click("BtnPanelUCategoryNext")
+            Click("cmdUpgrade")
+            Assert.Equal(DialogResult.OK, screen.DialogResult)
+        End Using
+
+        Assert.True(File.Exists(Path.Combine(backupFolder, "ComponentData.mdb")))
+        Using data As New ComponentData(DataFolder)
+            Assert.True(data.isDataAlreadyMigratedIn700())
+            Assert.Equal("Pumps", data.GetComponentTypeGroupName("Pumps Gear"))
+        End Using
+    End Sub
+End Class
