@@ -569,6 +569,16 @@ Partial Public Class ComponentData
         Return Me.FillUsingAdapterAndReturnDataTable(strSQL, "ComponentType")
     End Function
 
+    ''' <summary>Every model code of the application (column ModelCode).</summary>
+    Public Function GetAllModelCodes(ByVal ApplicationId As Integer) As DataTable
+        Return FillWithParameters("Select ModelCode From Components Where ApplicationID = ?", "ModelCodes", ApplicationId)
+    End Function
+
+    ''' <summary>Every component type name of the application (column ComponentType).</summary>
+    Public Function GetAllComponentTypes(ByVal ApplicationId As String) As DataTable
+        Return FillWithParameters("Select ComponentType From ComponentTypes Where ApplicationID = ?", "ComponentTypes", CInt(ApplicationId))
+    End Function
+
     Public Function GetComponentTypeGroup(ByVal ApplicationId As Integer, ByVal IsAccessory As Boolean, ByVal IsSubSystem As Boolean) As DataTable
         Dim strSQL As String
         ' ApplicationId 1 selects hydraulic groups and 2 selects pneumatic groups. Any other

@@ -2149,6 +2149,15 @@ Public Class LibrariesData
         Return FillUsingAdapterAndReturnDataTable(strcommand, "ParentIdTable")
     End Function
 
+    ''' <summary>The local menu nodes with the folder IDs they are matched by (NodeID, FolderID).</summary>
+    Public Function getNodeNFolderIdsFromMenuDataLocal() As DataTable
+        Return FillUsingAdapterAndReturnDataTable("Select NodeID, FolderID from MenuData", "NodeNFolderIds")
+    End Function
+
+    Public Function GetDrawingNames() As DataTable
+        Return FillUsingAdapterAndReturnDataTable("Select DrawingName from GN_PAGEDATA", "DrawingNames")
+    End Function
+
     Public Function GetNodeDataTable(ByVal NodeId As Integer) As DataTable
         Dim strcommand As String = "Select * from GN_PAGEDATA where NodeId=" & NodeId & ""
         Return FillUsingAdapterAndReturnDataTable(strcommand, "NodeDataTable")
