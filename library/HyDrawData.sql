@@ -27,25 +27,26 @@ CREATE TABLE PropertyDataType (PropDataTypeID INTEGER CONSTRAINT PrimaryKey PRIM
 CREATE TABLE CurrentUnit (UnitType long);
 CREATE TABLE Units (UnitID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, Unit TEXT(50) COLLATE NOCASE, Precision long, ConversionFactor DOUBLE);
 CREATE TABLE UnitCategory (UnitCategoryID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, UnitCategory TEXT(50) COLLATE NOCASE, InternalName TEXT(50) COLLATE NOCASE,
-  ImperialUnitID long, MetricUnitID long, IsUserCategory YESNO);
+  ImperialUnitID long, MetricUnitID long, IsUserCategory YESNO NOT NULL DEFAULT 0);
 CREATE TABLE LinkedUnits (UnitCategoryID long, UnitID long);
 CREATE TABLE Libraries (ID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, LibraryName TEXT(255) COLLATE NOCASE, DatabaseName TEXT(255) COLLATE NOCASE, LibraryPath TEXT(255) COLLATE NOCASE,
-  IsUserData YESNO, IsDefaultData YESNO, IsSubSystem YESNO, ParentLibraryID long);
+  IsUserData YESNO NOT NULL DEFAULT 0, IsDefaultData YESNO NOT NULL DEFAULT 0, IsSubSystem YESNO NOT NULL DEFAULT 0, ParentLibraryID long);
 CREATE TABLE PortType (PortTypeID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, PortType TEXT(50) COLLATE NOCASE);
 CREATE TABLE ExternalPort (PortID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, PortSize TEXT(50) COLLATE NOCASE, Description TEXT(255) COLLATE NOCASE, PortType TEXT(50) COLLATE NOCASE,
-  RatedPressure DOUBLE, PressureLineMaxFlow DOUBLE, ReturnLineMaxFlow DOUBLE, Mounting TEXT(50) COLLATE NOCASE, NominalID DOUBLE, WithOring YESNO, WithThroughBoltHoles YESNO,
+  RatedPressure DOUBLE, PressureLineMaxFlow DOUBLE, ReturnLineMaxFlow DOUBLE, Mounting TEXT(50) COLLATE NOCASE, NominalID DOUBLE, WithOring YESNO NOT NULL DEFAULT 0, WithThroughBoltHoles YESNO NOT NULL DEFAULT 0,
   UnitType long, CavityName TEXT(100) COLLATE NOCASE);
 CREATE TABLE PortProperty (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE,
-  PropertyDataType long, UnitCategory long, DisplayProperty YESNO, SortKey long);
+  PropertyDataType long, UnitCategory long, DisplayProperty YESNO NOT NULL DEFAULT 0, SortKey long);
 CREATE TABLE PortDesignProperty (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE,
-  PropertyDataType long, UnitCategory long, DisplayProperty YESNO, SortKey long);
+  PropertyDataType long, UnitCategory long, DisplayProperty YESNO NOT NULL DEFAULT 0, SortKey long);
 CREATE TABLE PortDisplayProperties (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE);
-CREATE TABLE PortDisplayPropertyInfo (DisplayPropID long, PropertyID long, isDesignProperty LOGICAL, Prefix TEXT(20) COLLATE NOCASE, Suffix TEXT(20) COLLATE NOCASE, ShowUnit LOGICAL, PropIndex Integer);
+CREATE TABLE PortDisplayPropertyInfo (DisplayPropID long, PropertyID long, isDesignProperty LOGICAL NOT NULL DEFAULT 0, Prefix TEXT(20) COLLATE NOCASE, Suffix TEXT(20) COLLATE NOCASE, ShowUnit LOGICAL NOT NULL DEFAULT 0, PropIndex Integer);
 
 -- The rows looked up by name: applications, property data types, the unit system (0 metric), a few units, and the
 -- libraries that make-library.sh lays out. ConversionFactor turns a value into the category's base unit.
 INSERT INTO Applications (ApplicationID, Application) VALUES (1, 'Hydraulic'), (2, 'Pneumatic'), (3, 'Electrical');
-INSERT INTO PropertyDataType (PropDataTypeID, PropDataType) VALUES (1, 'Text'), (2, 'Number'), (3, 'Yes/No');
+-- The data type codes of PropertySpec.EnumDataType (1 text, 2 number, 3 currency, 4 yes/no).
+INSERT INTO PropertyDataType (PropDataTypeID, PropDataType) VALUES (1, 'Text'), (2, 'Number'), (3, 'Currency'), (4, 'Yes/No');
 INSERT INTO CurrentUnit (UnitType) VALUES (0);
 INSERT INTO Units (UnitID, Unit, Precision, ConversionFactor) VALUES (1, 'mm', 2, 1), (2, 'in', 3, 25.4), (3, 'bar', 1, 1), (4, 'psi', 0, 0.0689476), (5, 'l/min', 1, 1), (6, 'gpm', 2, 3.78541);
 INSERT INTO UnitCategory (UnitCategoryID, UnitCategory, InternalName, ImperialUnitID, MetricUnitID, IsUserCategory) VALUES
@@ -64,43 +65,6 @@ INSERT INTO ConnectionType (ConnectionTypeID, InternalName, ConnectionType, Laye
   (2, 'Pneumatic', 'Pneumatic', 'Pneumatic', '5', 'Continuous', '0.5', 2, 0),
   (3, 'Wire', 'Wire', 'Wire', '7', 'Continuous', '0.25', 3, 0);
 INSERT INTO LinkedConnectionLineWithLineType (ConnectionTypeID, LineTypeID) VALUES (1, 1), (1, 2), (1, 3), (2, 2);
-
--- The general data that HyDrawGenData reads and writes: applications, units, property data types, the unit system of
--- the data (CurrentUnit.UnitType: 0 Metric, 1 Imperial) and the symbol libraries; and the external ports (ExternalPortData).
-CREATE TABLE Applications (ApplicationID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, Application TEXT(50) COLLATE NOCASE UNIQUE);
-CREATE TABLE PropertyDataType (PropDataTypeID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, PropDataType TEXT(50) COLLATE NOCASE);
-CREATE TABLE CurrentUnit (UnitType long);
-CREATE TABLE Units (UnitID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, Unit TEXT(50) COLLATE NOCASE, Precision long, ConversionFactor Double);
-CREATE TABLE UnitCategory (UnitCategoryID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, UnitCategory TEXT(50) COLLATE NOCASE UNIQUE, InternalName TEXT(50) COLLATE NOCASE,
-  ImperialUnitID long, MetricUnitID long, IsUserCategory YESNO NOT NULL DEFAULT 0);
-CREATE TABLE LinkedUnits (UnitCategoryID long, UnitID long);
-CREATE TABLE Libraries (ID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, LibraryName TEXT(255) COLLATE NOCASE, DatabaseName TEXT(255) COLLATE NOCASE, LibraryPath TEXT(255) COLLATE NOCASE,
-  IsUserData YESNO NOT NULL DEFAULT 0, IsDefaultData YESNO NOT NULL DEFAULT 0, IsSubSystem YESNO NOT NULL DEFAULT 0, ParentLibraryID long);
-CREATE TABLE PortType (PortTypeID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, PortType TEXT(50) COLLATE NOCASE);
-CREATE TABLE ExternalPort (PortID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, PortSize TEXT(50) COLLATE NOCASE UNIQUE, Description TEXT(255) COLLATE NOCASE, PortType TEXT(50) COLLATE NOCASE,
-  RatedPressure TEXT(50), PressureLineMaxFlow TEXT(50), ReturnLineMaxFlow TEXT(50), Mounting TEXT(50) COLLATE NOCASE, NominalID TEXT(50), WithOring YESNO NOT NULL DEFAULT 0, WithThroughBoltHoles YESNO NOT NULL DEFAULT 0,
-  UnitType long, CavityName TEXT(100) COLLATE NOCASE);
-CREATE TABLE PortProperty (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE,
-  PropertyDataType long, UnitCategory long, DisplayProperty YESNO NOT NULL DEFAULT 0, SortKey long);
-CREATE TABLE PortDesignProperty (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE,
-  PropertyDataType long, UnitCategory long, DisplayProperty YESNO NOT NULL DEFAULT 0);
-CREATE TABLE PortDisplayProperties (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE);
-CREATE TABLE PortDisplayPropertyInfo (DisplayPropID long, PropertyID long, isDesignProperty LOGICAL NOT NULL DEFAULT 0, Prefix TEXT(20) COLLATE NOCASE, Suffix TEXT(20) COLLATE NOCASE, ShowUnit LOGICAL NOT NULL DEFAULT 0, PropIndex Integer);
-
-INSERT INTO Applications (ApplicationID, Application) VALUES (1, 'Hydraulic'), (2, 'Pneumatic'), (3, 'Electrical');
--- The data type codes of PropertySpec.EnumDataType (1 text, 2 number, 3 currency, 4 yes/no).
-INSERT INTO PropertyDataType (PropDataTypeID, PropDataType) VALUES (1, 'Text'), (2, 'Number'), (3, 'Currency'), (4, 'Yes/No');
-INSERT INTO CurrentUnit (UnitType) VALUES (0);
--- ConversionFactor: the value of one unit in the first unit of its category.
-INSERT INTO Units (UnitID, Unit, Precision, ConversionFactor) VALUES (1, '', 0, 1), (2, 'mm', 2, 1), (3, 'in', 3, 25.4), (4, 'bar', 1, 1), (5, 'psi', 0, 0.0689476),
-  (6, 'l/min', 1, 1), (7, 'gpm', 2, 3.78541);
-INSERT INTO UnitCategory (UnitCategoryID, UnitCategory, InternalName, ImperialUnitID, MetricUnitID, IsUserCategory) VALUES
-  (1, 'Length', 'Length', 3, 2, 0), (2, 'Pressure', 'Pressure', 5, 4, 0), (3, 'Flow', 'Flow', 7, 6, 0);
-INSERT INTO LinkedUnits (UnitCategoryID, UnitID) VALUES (1, 2), (1, 3), (2, 4), (2, 5), (3, 6), (3, 7);
-INSERT INTO Libraries (ID, LibraryName, DatabaseName, LibraryPath, IsUserData, IsDefaultData, IsSubSystem, ParentLibraryID) VALUES
-  (1, 'Miscellaneous Symbols', 'Miscellaneous Symbols.mdb', 'Miscellaneous Symbols', 0, -1, 0, 0),
-  (2, 'SubsystemData', 'SubsystemData.mdb', 'SubSystems', 0, 0, -1, 0);
-INSERT INTO PortType (PortTypeID, PortType) VALUES (1, 'SAE'), (2, 'BSPP'), (3, 'Flange');
 INSERT INTO PortProperty (PropertyID, InternalName, DisplayName, PropertyDataType, UnitCategory, DisplayProperty, SortKey) VALUES
   (1, 'PortSize', 'Port Size', 1, 0, -1, 1), (2, 'Description', 'Description', 1, 0, -1, 2), (3, 'PortType', 'Port Type', 1, 0, -1, 3),
   (4, 'RatedPressure', 'Rated Pressure', 2, 2, -1, 4), (5, 'PressureLineMaxFlow', 'Pressure Line Max Flow', 2, 3, -1, 5),
