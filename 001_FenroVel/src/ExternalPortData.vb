@@ -159,6 +159,16 @@ Public Class ExternalPortData
         mvarHyDrawGenData.Execute("Delete From PortDisplayPropertyInfo where DisplayPropID = ?", propID)
         Return mvarHyDrawGenData.Execute("Delete From PortDisplayProperties where PropertyID = ?", propID)
     End Function
+    Public Function GetPropertyID(ByVal displayName As String) As Integer
+        Dim value As Object = mvarHyDrawGenData.GetValue("Select PropertyID From PortProperty where DisplayName = ?", displayName)
+        If value Is Nothing Then Return 0
+        Return CInt(value)
+    End Function
+    Public Function GetDesignPropertyID(ByVal displayName As String) As Integer
+        Dim value As Object = mvarHyDrawGenData.GetValue("Select PropertyID From PortDesignProperty where DisplayName = ?", displayName)
+        If value Is Nothing Then Return 0
+        Return CInt(value)
+    End Function
     Public Function GetPropertyDisplayName(ByVal PropertyID As Integer) As String
         Return GetText("Select DisplayName From PortProperty where PropertyID = ?", PropertyID)
     End Function

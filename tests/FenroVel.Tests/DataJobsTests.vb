@@ -79,6 +79,21 @@ Public Class DataJobsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub UnitCategoryDefinedWithItsDefaultUnits()
+        Using units As New HyDrawGenData(DataFolder)
+            Dim mm As Integer = units.GetUnitID("mm"), inch As Integer = units.GetUnitID("in")
+            Assert.True(units.InsertUnitCategory("Stroke", "Stroke", inch, mm, True))
+            Dim categoryID As Integer = units.GetUnitCategoryID("Stroke")
+            units.LinkedUnints(mm, categoryID)
+            units.LinkedUnints(inch, categoryID)
+            Assert.Equal("in", units.GetDefaultUnit("Stroke", Utilities.EnumUnitType.Imperial))
+            Assert.Equal("mm", units.GetDefaultUnit(categoryID, Utilities.EnumUnitType.MetricSI))
+            Assert.Equal(25.4, units.GetUnitConversionFactor(inch, mm), 6)
+            Assert.Equal(2, units.GetUnitsByCategoryID(categoryID).Rows.Count)
+        End Using
+    End Sub
+
     ''' <summary>
     ''' A library from before the component type groups fails the migration check; the migration screen,
     ''' clicked through as a user would, backs it up, gives each old type its proposed group and returns OK.
