@@ -228,6 +228,18 @@ Public Class HyDrawGenData
 #End Region
 
 #Region "Connection line types"
+    ''' <summary>
+    ''' After the library folder changes: the connection types of the library at DataFolder that have
+    ''' no layer get the ISO layer that a new connection type gets (ConnectionLineData.InsertConnectionType).
+    ''' </summary>
+    Public Sub UpdateConnectionLineAsperISO(ByVal DataFolder As String)
+        Using oConnectionData As New ConnectionLineData(DataFolder)
+            Dim cmd As New OleDbCommand("Update ConnectionType Set Layer = ? where Layer Is Null or Layer = ?", oConnectionData.oConn)
+            cmd.Parameters.AddWithValue("?", "ISO_LIN_PRE")
+            cmd.Parameters.AddWithValue("?", String.Empty)
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
     Public Function GetConnectionLineType() As DataTable
         Return GetTable("Select * From ConnectionLineType order by LineType")
     End Function
