@@ -586,7 +586,7 @@ Namespace FenroVel
                     Dim strSQL As String
                     Dim dbeng As New Microsoft.Office.Interop.Access.Dao.DBEngine
                     Dim db As Microsoft.Office.Interop.Access.Dao.Database
-                    db = dbeng.Workspaces(0).OpenDatabase(dataPath)
+                    If Not UseSQLLibrary Then db = dbeng.Workspaces(0).OpenDatabase(dataPath)
                     strSQL = "ALTER TABLE ComponentTypeGroup ADD MediumCode VARCHAR"
                     TransactedCommandExicuteNonQuery(strSQL)
                     db = Nothing
