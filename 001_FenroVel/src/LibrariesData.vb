@@ -2149,15 +2149,6 @@ Public Class LibrariesData
         Return FillUsingAdapterAndReturnDataTable(strcommand, "ParentIdTable")
     End Function
 
-    ''' <summary>The local menu nodes with the folder IDs they are matched by (NodeID, FolderID).</summary>
-    Public Function getNodeNFolderIdsFromMenuDataLocal() As DataTable
-        Return FillUsingAdapterAndReturnDataTable("Select NodeID, FolderID from MenuData", "NodeNFolderIds")
-    End Function
-
-    Public Function GetDrawingNames() As DataTable
-        Return FillUsingAdapterAndReturnDataTable("Select DrawingName from GN_PAGEDATA", "DrawingNames")
-    End Function
-
     Public Function GetNodeDataTable(ByVal NodeId As Integer) As DataTable
         Dim strcommand As String = "Select * from GN_PAGEDATA where NodeId=" & NodeId & ""
         Return FillUsingAdapterAndReturnDataTable(strcommand, "NodeDataTable")
@@ -2376,6 +2367,22 @@ Public Class LibrariesData
 
         Dim dt As DataTable = FillUsingAdapterAndReturnDataTable(strCommandText, "MenuData")
         Return dt
+    End Function
+
+    ''' <summary>
+    ''' The local menu folders by the FolderID they share with the server: NodeID first, then
+    ''' FolderID (Web Update maps a server folder to its local node through it).
+    ''' </summary>
+    Public Function getNodeNFolderIdsFromMenuDataLocal() As DataTable
+        Return FillUsingAdapterAndReturnDataTable("Select NodeID, FolderID from MenuData", "MenuData")
+    End Function
+
+    ''' <summary>
+    ''' The names of the symbols in the library: Web Update adds a symbol whose name is missing and
+    ''' updates one whose name is there.
+    ''' </summary>
+    Public Function GetDrawingNames() As DataTable
+        Return FillUsingAdapterAndReturnDataTable("Select DrawingName from GN_PAGEDATA", "PageData")
     End Function
 
 End Class
