@@ -72,7 +72,7 @@ namespace BellaVia
 
             // The data object is built from the default values held in args, args1 and args2, then
             // disposed as soon as the table has been read.
-            FenroVel.JalnoVikGenData oGenData = new FenroVel.JalnoVikGenData(Conversions.ToString(args[0]), args1[0], Conversions.ToShort(args2[0]));
+            FenroVel.HyDrawGenData oGenData = new FenroVel.HyDrawGenData(Conversions.ToString(args[0]), args1[0], Conversions.ToShort(args2[0]));
             if (oGenData.oConn.State == ConnectionState.Closed) { return; }
 
             oTable = oGenData.GetLibraryDetailsWithSubSystem();

@@ -243,7 +243,7 @@ namespace BellaVia
             // that existing record.
             LibraryID = MExplorer.GetLibraryIDByLibraryName(strSelectedLibrary);
             // CHECK IS LIBRARY_NAME ALREADY EXISTS
-            var GeneralData_Addin = new FenroVel.JalnoVikGenData();
+            var GeneralData_Addin = new FenroVel.HyDrawGenData();
             // A connection state of 0 (Closed) stops the rename with no message and IsOKClicked
             // still false.
             if (GeneralData_Addin.oConn.State == 0)

@@ -684,7 +684,7 @@ namespace BellaVia
                         if (cutSymbol == 0)
                         {
                             DataRow[] drwSymblDet = dtSymblDetail.Select("DrawingName = '" + oldDwgName.Replace("'", "''") + "'");
-                            oDataLayer.CheckMissingColumnAndInsertNew();
+                            oDataLayer.CheckMissingColumnAndInsert();
                             string modifiedBy = string.Empty;
                             if (dtSymblDetail.Columns.Contains("ModifiedBy"))
                             {

@@ -566,7 +566,7 @@ namespace BellaVia
         private void GetSymbolDetailsByDrawingName(string strDatabasePath, string strDrawingName, ref string strPath, ref string strSymbolType, ref string strComponentType)
         {
             // 1.Get Symbol path
-            FenroVel.JalnoVikGenData oHyDwGenData = new FenroVel.JalnoVikGenData("", null, 0);
+            FenroVel.HyDrawGenData oHyDwGenData = new FenroVel.HyDrawGenData("", null, 0);
             if (oHyDwGenData.oConn.State == ConnectionState.Closed)
             {
                 return;
@@ -748,7 +748,7 @@ namespace BellaVia
             GetSymbolDetailsByDrawingName(strLibDatabasePath, Conversions.ToString(dgvLinkedModels.Tag), ref strSymbolPath, ref strSymbolType, ref strComponentType);
 
             // dataaccess
-            FenroVel.JalnoVikGenData oHyDwGenData = new FenroVel.JalnoVikGenData("", null, 0);
+            FenroVel.HyDrawGenData oHyDwGenData = new FenroVel.HyDrawGenData("", null, 0);
             int iAppID = oHyDwGenData.GetApplicationID(strSymbolType);
             oHyDwGenData.Dispose();
             oHyDwGenData = null;
@@ -799,7 +799,7 @@ namespace BellaVia
 
         private void SaveselectedLibrary(string SelectedLibrary)
         {
-            FenroVel.JalnoVikGenData oHyDwGenData = new FenroVel.JalnoVikGenData("", null, 0);
+            FenroVel.HyDrawGenData oHyDwGenData = new FenroVel.HyDrawGenData("", null, 0);
             if (oHyDwGenData == null)
             {
                 return;
@@ -818,7 +818,7 @@ namespace BellaVia
         /// </summary>
         private string ReadDefaultLibrary()
         {
-            FenroVel.JalnoVikGenData oHyDwGenData = new FenroVel.JalnoVikGenData("", null, 0);
+            FenroVel.HyDrawGenData oHyDwGenData = new FenroVel.HyDrawGenData("", null, 0);
             var oHyDwGenData1 = oHyDwGenData;
             return oHyDwGenData1.GetDefaultLibrary();
         }
