@@ -206,9 +206,9 @@ Partial Public Class ManageModelData
             recordLen = CInt(CBRecords.Text)
             LinkNxt.Enabled = True
             LinkPrev.Enabled = True
-            ' Page count example: 250 rows at 100 per page gives 250 \ 100 + 1 = 3. A page size of
-            ' zero raises a division by zero here, and non-numeric text fails in CInt above.
-            LblTotal.Text = (tempTable.Rows.Count \ recordLen) + 1
+            ' Page count example: 250 rows at 100 per page gives 3 pages, 200 rows give 2. A page
+            ' size of zero raises a division by zero here, and non-numeric text fails in CInt above.
+            LblTotal.Text = Math.Max(1, (tempTable.Rows.Count + recordLen - 1) \ recordLen)
         End If
         ProgressBar1.Maximum = recordLen
         ProgressBar1.Minimum = 0
@@ -269,6 +269,8 @@ Partial Public Class ManageModelData
                 ' Only the rows of the current page are sorted, by the first visible column.
                 DGVModelProperties.Sort(DGVModelProperties.Columns(1), ListSortDirection.Ascending)
                 LinkPrev.Enabled = False
+                ' When the first page already holds the last row there is no next page.
+                If endIndex >= tempTable.Rows.Count - 1 Then LinkNxt.Enabled = False
                 ' Rows(0) exists because at least one row was added above.
                 DGVModelProperties.Rows(0).Selected = False
                 DGVModelProperties.ClearSelection()

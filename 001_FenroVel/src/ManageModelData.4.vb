@@ -629,10 +629,11 @@ Partial Public Class ManageModelData
         DGVModelProperties.ClearSelection()
 
         LinkPrev.Enabled = True
-        ' This is the last page once endIndex passes the last row: with 25 rows, page 3 ends at
-        ' 29, which is beyond 24.
+        ' This is the last page once endIndex reaches the last row: with 25 rows, page 3 ends at
+        ' 29, which is beyond 24, and with 20 rows page 2 ends at 19. A page with blank rows is
+        ' sorted descending.
+        If endIndex >= tempTable.Rows.Count - 1 Then LinkNxt.Enabled = False
         If endIndex > tempTable.Rows.Count - 1 Then
-            LinkNxt.Enabled = False
             DGVModelProperties.Sort(DGVModelProperties.Columns(1), System.ComponentModel.ListSortDirection.Descending)
         End If
 
