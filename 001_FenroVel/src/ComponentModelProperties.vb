@@ -1,0 +1,89 @@
+Namespace FenroVel
+''' <summary>
+''' The model properties of the library (Properties): add, rename, delete, and link each one to
+''' component types of an application. The main window opens it for Components (bIncludePorts:
+''' types with a symbol), Accessories (types without) and Sub-systems (bIncludeConnections:
+''' sub-system types); SelectModelProperty opens it with includeSubSystems, which lists the types
+''' of both kinds.
+''' </summary>
+Public Class ComponentModelProperties
+    Inherits ItemListEditor
+
+    Private mvarDataComponent As ComponentData
+    Private mvarIncludeSubSystems As Boolean
+    Private mvarIncludeConnections As Boolean
+    Private mvarIncludePorts As Boolean
+
+    Public Shared Sub SetResourceManager(ByVal oResourceManager As VestLocalization.ResManager)
+        resManager = oResourceManager
+    End Sub
+
+    Public Sub New(ByVal includeSubSystems As Boolean, ByVal bIncludeConnections As Boolean, ByVal bIncludePorts As Boolean)
+        mvarIncludeSubSystems = includeSubSystems
+        mvarIncludeConnections = bIncludeConnections
+        mvarIncludePorts = bIncludePorts
+        Me.Name = "ComponentModelProperties"
+        Me.Text = "Model Properties"
+        lblItems.Text = "Model properties"
+        butClose.Visible = includeSubSystems
+        resManager.UpdateFromResourceFile(Me.Controls, Me.Text)
+        mvarNewItemName = resManager.GetString("New") & " " & resManager.GetString("Property")
+    End Sub
+
+    Private Sub ComponentModelProperties_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        mvarDataComponent = New ComponentData("", Nothing)
+        ShowLinks("Component types")
+        ShowApplications()
+    End Sub
+
+    Private Sub ComponentModelProperties_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        If mvarDataComponent IsNot Nothing Then mvarDataComponent.Dispose()
+        mvarDataComponent = Nothing
+    End Sub
+
+    Protected Overrides Function GetItems() As List(Of String)
+        Return ColumnValues(mvarDataComponent.GetProperties(), "DisplayName")
+    End Function
+    Protected Overrides Function ItemExists(ByVal Name As String) As Boolean
+        Return mvarDataComponent.GetPropertyID(Name) > 0
+    End Function
+    ''' <summary>A new property is a text without a master list; its internal name is its name without spaces.</summary>
+    Protected Overrides Function AddItem(ByVal Name As String) As Boolean
+        If mvarDataComponent.IsModelPropertyExists(Name.Replace(" ", String.Empty)) Then
+            MsgBox(Name & " " & resManager.GetString("AlreadyExistEnterADifferentName"), MsgBoxStyle.OkOnly, Me.Text)
+            Return False
+        End If
+        Return mvarDataComponent.InsertModelProperty("Text", 0, False, Name) <> String.Empty
+    End Function
+    Protected Overrides Function UpdateItem(ByVal OldName As String, ByVal Name As String) As Boolean
+        Return mvarDataComponent.UpdateModelPropertyDisplayName(mvarDataComponent.GetPropertyInternalName(OldName), Name)
+    End Function
+    Protected Overrides Function DeleteItem(ByVal Name As String) As Boolean
+        Dim strMsg As String = String.Empty
+        If mvarDataComponent.DeleteModelProperty(Name, strMsg) Then Return True
+        If strMsg <> String.Empty Then MsgBox(strMsg, MsgBoxStyle.OkOnly, Me.Text)
+        Return False
+    End Function
+
+    Protected Overrides Sub FillLinks(ByVal Name As String)
+        Dim oAppID As Integer = ApplicationID()
+        Dim oPropID As Integer = mvarDataComponent.GetPropertyID(Name)
+        Dim oLinked As List(Of String) = ColumnValues(mvarDataComponent.GetComponentTypesLinkedToModelProperty(oAppID, oPropID), "ComponentTypeID")
+        For Each IsSubSystem As Boolean In New Boolean() {False, True}
+            If Not mvarIncludeSubSystems AndAlso IsSubSystem <> mvarIncludeConnections Then Continue For
+            For Each oRow As DataRow In mvarDataComponent.SearchComponentTypes(oAppID, String.Empty, IsSubSystem).Rows
+                ' As in DefineComponentTypes: component types have a symbol, accessory types none.
+                If IsSubSystem OrElse mvarIncludeSubSystems OrElse CBool(oRow("HasSymbol")) = mvarIncludePorts Then
+                    AddLink(CInt(oRow("ComponentTypeID")), CStr(oRow("ComponentType")), oLinked.Contains(CStr(oRow("ComponentTypeID"))))
+                End If
+            Next
+        Next
+    End Sub
+    ''' <summary>A linked property goes to the end of the type's property list.</summary>
+    Protected Overrides Function SetLink(ByVal Name As String, ByVal LinkID As Integer, ByVal Linked As Boolean) As Boolean
+        Dim oPropID As Integer = mvarDataComponent.GetPropertyID(Name)
+        If Linked Then Return mvarDataComponent.LinkPropertytoComponentType(LinkID, oPropID, mvarDataComponent.GetMaxSortKey(LinkID) + 1)
+        Return mvarDataComponent.DeleteModelPropertyCompTypelink(LinkID, oPropID)
+    End Function
+End Class
+End Namespace
