@@ -1,9 +1,10 @@
 Namespace FenroVel
 ''' <summary>
-''' The connection types (ConnectionType in HyDrawData), the Component Types of the Connections
-''' category, as DefineComponentTypes is for components: add, rename, set the application, link
-''' to the line types (pipe, tube, hose), delete. The types the library ships (AllowEdit off) are
-''' not deleted.
+''' The physical connection types (ConnectionLineType: pipe, tube, hose), the Component Types of
+''' the Connections category, as DefineComponentTypes is for components: the set is fixed, and each
+''' type is linked to the model and design properties of connections its lines carry
+''' (LinkedPhysicalConnectionModelProperties / ...DesignProperties). The link list holds the model
+''' properties, then the design properties under negative IDs.
 ''' </summary>
 Public Class DefineConnectionTypes
     Inherits ItemListEditor
@@ -18,14 +19,16 @@ Public Class DefineConnectionTypes
         Me.Name = "DefineConnectionTypes"
         Me.Text = "Connection Types"
         lblItems.Text = "Connection types"
+        tbsAddNew.Visible = False
+        tbsSave.Visible = False
+        tbsDelete.Visible = False
+        txtName.ReadOnly = True
         resManager.UpdateFromResourceFile(Me.Controls, Me.Text)
-        mvarNewItemName = resManager.GetString("New") & " " & resManager.GetString("Line")
     End Sub
 
     Private Sub DefineConnectionTypes_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         mvarConnectionData = New ConnectionLineData("", Nothing)
-        ShowLinks("Line types")
-        ShowApplications()
+        ShowLinks("Model and design properties")
     End Sub
 
     Private Sub DefineConnectionTypes_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
@@ -33,69 +36,40 @@ Public Class DefineConnectionTypes
         mvarConnectionData = Nothing
     End Sub
 
-    Private Function TypeRow(ByVal Name As String) As DataRow
-        For Each oRow As DataRow In mvarConnectionData.GetConnectionTypes().Rows
-            If CStr(oRow("ConnectionType")) = Name Then Return oRow
+    Private Function LineTypeRow(ByVal Name As String) As DataRow
+        For Each oRow As DataRow In mvarConnectionData.GetLineTypes().Rows
+            If CStr(oRow("LineType")) = Name Then Return oRow
         Next
         Return Nothing
     End Function
 
     Protected Overrides Function GetItems() As List(Of String)
-        Return ColumnValues(mvarConnectionData.GetConnectionTypes(), "ConnectionType")
-    End Function
-    Protected Overrides Function ItemExists(ByVal Name As String) As Boolean
-        Return mvarConnectionData.isConnectionTypeExists(Name)
-    End Function
-    ''' <summary>InsertConnectionType adds a numbered line with the default layer, colour and weight; it is then given the name.</summary>
-    Protected Overrides Function AddItem(ByVal Name As String) As Boolean
-        Dim oTypeID As Integer = mvarConnectionData.InsertConnectionType()
-        If oTypeID <= 0 Then Return False
-        Return UpdateItem(CStr(mvarConnectionData.GetConnectionTypeData(oTypeID).Rows(0)("ConnectionType")), Name)
-    End Function
-    ''' <summary>Writes the name and the application and keeps the line's layer, colour, pattern and weight.</summary>
-    Protected Overrides Function UpdateItem(ByVal OldName As String, ByVal Name As String) As Boolean
-        Dim oRow As DataRow = TypeRow(OldName)
-        Return mvarConnectionData.UpdateConnectionLine(CStr(oRow("InternalName")), Name, CStr(oRow("Color")), CStr(oRow("LinePattern")), CDbl(oRow("LineWeight")), CStr(oRow("Layer")), ApplicationID())
-    End Function
-    Protected Overrides Function DeleteItem(ByVal Name As String) As Boolean
-        Dim oRow As DataRow = TypeRow(Name)
-        If Not CBool(oRow("AllowEdit")) Then
-            MsgBox(Name & " is a connection type of the library and cannot be deleted.", MsgBoxStyle.OkOnly, Me.Text)
-            Return False
-        End If
-        Dim oTypeID As Integer = CInt(oRow("ConnectionTypeID"))
-        mvarConnectionData.DeleteConnectionPropertylink(oTypeID)
-        mvarConnectionData.DeleteConnectionDesignPropertylink(oTypeID)
-        mvarConnectionData.DeleteDisplayPropertyConnectionTypelink(oTypeID)
-        mvarConnectionData.DeleteFromLinkedConnectionLineWithLineType(oTypeID)
-        Return mvarConnectionData.DeleteConnectionType(oTypeID)
-    End Function
-
-    Protected Overrides Sub ShowDetails(ByVal Name As String)
-        If Name <> String.Empty Then SelectApplication(CInt(TypeRow(Name)("ApplicationID")))
-        cmbApplication.Tag = cmbApplication.Text
-    End Sub
-    Protected Overrides Function IsAnyChange() As Boolean
-        Return MyBase.IsAnyChange() OrElse CStr(cmbApplication.Tag) <> cmbApplication.Text
+        Return ColumnValues(mvarConnectionData.GetLineTypes(), "LineType")
     End Function
 
     Protected Overrides Sub FillLinks(ByVal Name As String)
-        Dim oTypeID As Integer = CInt(TypeRow(Name)("ConnectionTypeID"))
-        For Each oRow As DataRow In mvarConnectionData.GetLineTypes().Rows
-            AddLink(CInt(oRow("LineTypeID")), CStr(oRow("LineType")), mvarConnectionData.IsConnTypeLinkedToPhysicalConnectionType(CStr(oTypeID), CInt(oRow("LineTypeID"))))
+        Dim oLineTypeID As Integer = CInt(LineTypeRow(Name)("LineTypeID"))
+        For Each oRow As DataRow In mvarConnectionData.GetProperties().Rows
+            AddLink(CInt(oRow("PropertyID")), CStr(oRow("DisplayName")), mvarConnectionData.IsModelPropertyLinkedToLineType(oLineTypeID, CInt(oRow("PropertyID"))))
+        Next
+        For Each oRow As DataRow In mvarConnectionData.GetDesignProperties().Rows
+            AddLink(-CInt(oRow("PropertyID")), CStr(oRow("DisplayName")), mvarConnectionData.IsDesignPropertyLinkedToLineType(oLineTypeID, CInt(oRow("PropertyID"))))
         Next
     End Sub
-    ''' <summary>The links of a type are written together: all removed, the checked ones added again.</summary>
+    ''' <summary>
+    ''' A linked property goes to the end of the type's list. Material, nominal size and rated
+    ''' pressure stay linked (a hose may drop its material), as DeleteConnectionModelPropertylink keeps them.
+    ''' </summary>
     Protected Overrides Function SetLink(ByVal Name As String, ByVal LinkID As Integer, ByVal Linked As Boolean) As Boolean
-        Dim oTypeID As Integer = CInt(TypeRow(Name)("ConnectionTypeID"))
-        Dim oLineTypes As List(Of String) = ColumnValues(mvarConnectionData.GetLineTypesIDFromLinkedConnectionLineWithLineType(oTypeID), "LineTypeId")
-        oLineTypes.Remove(CStr(LinkID))
-        If Linked Then oLineTypes.Add(CStr(LinkID))
-        mvarConnectionData.DeleteFromLinkedConnectionLineWithLineType(oTypeID)
-        For Each oLineType As String In oLineTypes
-            mvarConnectionData.InsertIntoLinkedConnectionLineWithLineType(oTypeID, CInt(oLineType))
-        Next
-        Return True
+        Dim oRow As DataRow = LineTypeRow(Name)
+        Dim oLineTypeID As Integer = CInt(oRow("LineTypeID"))
+        If LinkID < 0 Then
+            If Linked Then Return mvarConnectionData.LinkDesignPropertyToLineType(oLineTypeID, -LinkID, mvarConnectionData.GetConnectionTypeDesignPropertiesTable(oLineTypeID).Rows.Count + 1)
+            Return mvarConnectionData.DeleteConnectionTypeDesignPropertylink(oLineTypeID, -LinkID)
+        End If
+        If Linked Then Return mvarConnectionData.LinkModelPropertyToLineType(oLineTypeID, LinkID, mvarConnectionData.GetConnectionTypeModelPropertiesTable(oLineTypeID).Rows.Count + 1)
+        If CStr(oRow("LineTypeInternalName")) = "Hose" Then mvarConnectionData.DeleteConnectionModelPropertylinkHose(oLineTypeID, LinkID) Else mvarConnectionData.DeleteConnectionModelPropertylink(oLineTypeID, LinkID)
+        Return Not mvarConnectionData.IsModelPropertyLinkedToLineType(oLineTypeID, LinkID)
     End Function
 End Class
 End Namespace
