@@ -754,8 +754,8 @@ namespace BellaVia
             oHyDwGenData = null;
 
             // Add model
-            FenroVel.fAddNewModelProperties.SetResourceManager(oResManager);
-            var AddNewModelData = new FenroVel.fAddNewModelProperties(iAppID, strComponentType, mvarIsSubSystem);
+            FenroVel.fAddNewAccessory.SetResourceManager(oResManager);
+            var AddNewModelData = new FenroVel.fAddNewAccessory(strSymbolType, strComponentType, mvarIsSubSystem);
             if (AddNewModelData.ShowDialog() == DialogResult.OK)
             {
                 int iModelID = AddNewModelData.NewModelID;
