@@ -9,7 +9,7 @@ Partial Public Class ExternalPortData
         Return If(IsDesign, "PortDesignProperty", "PortProperty")
     End Function
     Public Function GetPropertyDefinitions(ByVal IsDesign As Boolean) As DataTable
-        Return mvarHyDrawGenData.GetTable("Select * From " & PropertyTable(IsDesign) & " order by SortKey")
+        Return mvarHyDrawGenData.GetTable("Select * From " & PropertyTable(IsDesign) & " order by " & If(IsDesign, "PropertyID", "SortKey"))
     End Function
     Public Function IsPropertyDisplayNameExists(ByVal DisplayName As String, ByVal IsDesign As Boolean) As Boolean
         Return CInt(mvarHyDrawGenData.GetValue("Select Count(*) From " & PropertyTable(IsDesign) & " where DisplayName = ?", DisplayName)) > 0

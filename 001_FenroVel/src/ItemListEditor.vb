@@ -185,7 +185,9 @@ Public Class ItemListEditor
         mvarUpdating = False
     End Sub
 
-    Private Sub ItemListEditor_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    ''' <summary>The screens open their data class in their Load handler; the list is filled after it.</summary>
+    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+        MyBase.OnLoad(e)
         PopulateItems()
     End Sub
 
