@@ -7,12 +7,8 @@ using VestLocalization;
 
 namespace VelraLor;
 
-[DesignerGenerated]
 public partial class ImportfromExcel : Form
 {
-    private static ResManager resManager;
-    private IContainer components;
-
     [DebuggerNonUserCode]
     protected override void Dispose(bool disposing)
     {
@@ -22,13 +18,6 @@ public partial class ImportfromExcel : Form
         }
                 base.Dispose(disposing);
     }
-
-    internal CheckBox ChkRemoveImportedItems;
-    internal DataGridView dgvModelList;
-    internal CheckBox chkUpdateExistingCon;
-    internal CheckBox cbAddNewCon;
-
-    public ComboBox comboBoxConnectors;
 
     private void dgvModelList_ColumnHeaderMouseClick(object sender, DataGridViewCellMouseEventArgs e)
     {

@@ -283,6 +283,7 @@ namespace VelraLor
             }
             catch (Exception)
             {
+                return false;
             }
             return true;
         }
@@ -561,7 +562,7 @@ namespace VelraLor
                         var rowToAdd = oExcelTable.Rows.Add();
                         for (int colIdx = 0; colIdx < symbolData.Length; colIdx++)
                         {
-                            rowToAdd[colIdx] = symbolData[colIdx];
+                            rowToAdd[colIdx] = string.IsNullOrEmpty(symbolData[colIdx]) ? DBNull.Value : symbolData[colIdx];
                             if (!isFirstRow)
                             {
                                 // Only the first non-empty row fills strArrayColumnHeaders. Empty
@@ -759,7 +760,6 @@ namespace VelraLor
                     if (string.IsNullOrEmpty(sDisplayName) | string.IsNullOrEmpty(sDisplayName))
                     {
                         sDisplayName = dc.Name;
-                        Name = dc.Name;
                     }
                     else
                     {
@@ -849,7 +849,6 @@ namespace VelraLor
                     if (string.IsNullOrEmpty(sDisplayName) | string.IsNullOrEmpty(sDisplayName))
                     {
                         sDisplayName = dc.Name;
-                        Name = dc.Name;
                     }
                     else
                     {

@@ -8,7 +8,6 @@ using System.Windows.Forms;
 
 namespace VelraLor
 {
-	[DesignerGenerated()]
 	public partial class ImportfromExcel : System.Windows.Forms.Form
 	{
 		[DebuggerStepThrough()]

@@ -23,8 +23,8 @@ namespace VelraLor;
 public partial class ImportfromExcel : Form
 {
     /// <summary>
-    /// Returns false only when the finished grid has no rows, after telling the user why. Every
-    /// other path returns true, including one that passed through the catch block.
+    /// Returns false when the finished grid has no rows or an error occurred, after telling the
+    /// user why. Every other path returns true.
     /// </summary>
     private bool PopulateGridViewNew()
     {
@@ -37,7 +37,7 @@ public partial class ImportfromExcel : Form
             dgvModelList.DataSource = null;
             dgvModelList.Rows.Clear();
             dgvModelList.Columns.Clear();
-            int applicationID = Public_Module.SelApplicationID;
+            int applicationID = Conversions.ToInteger(StrApplicationID);
             // Every model code already in the library for the selected application is loaded. The
             // sheet's codes are compared against this list to tell new models from existing ones.
             DataTable dataTable = (DataTable)(object)mvarComponentData.GetAllModelCodes(applicationID);
@@ -69,12 +69,16 @@ public partial class ImportfromExcel : Form
             }
             // FindColumnIndexFromExcel returns 0 when it finds no match, so the first sheet column
             // is used as the model code column in that case.
-            var IndexOfModelCode = FindColumnIndexFromExcel(FindColumnNameInExcelUsingTag());
+            var IndexOfModelCode = ChkMyDataHasHeader.Checked ? FindColumnIndexFromExcel(FindColumnNameInExcelUsingTag()) : oExcelTable.Columns.IndexOf(FindColumnNameInExcelUsingTag());
             String ColumnNames = oExcelTable.Columns[IndexOfModelCode].ColumnName;
             var excelModelCodeList = oExcelTable.AsEnumerable().Select(row => row.Field<string>(ColumnNames)).ToList();
             // The value from the first row is dropped because the helpers treat that row as the
             // header text. An empty table throws here, and the outer catch reports the error.
             excelModelCodeList.RemoveAt(0);
+            if (!FindExistingModelsUsingModelCode)
+            {
+                modelCodeList = excelModelCodeList.Where(code => code != null && mvarComponentData.IsPartNumberExists(code)).ToList();
+            }
             List<string> finalModelCodeList = null;
             // Except and Intersect are set operations, so duplicates collapse. Example: sheet
             // codes A, B, A, C against library code B give new {A, C} and existing {B}. Matching
@@ -273,8 +277,9 @@ public partial class ImportfromExcel : Form
         }
         catch (Exception ex)
         {
-            // The error is shown, and control then falls through to return true.
+            // The error is shown and the wizard stays on the mapping step.
             MessageBox.Show(resManager.GetString("FollowingErrorOccurredWhilePopulatingTheModelData") + Environment.NewLine + ex.Message, MsgCaption, MessageBoxButtons.OK, MessageBoxIcon.Hand);
+            return false;
         }
         return true;
     }

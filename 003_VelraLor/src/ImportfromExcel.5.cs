@@ -509,7 +509,7 @@ namespace VelraLor
                                             // K plus the code. The update branch checks that key
                                             // against both collections, so a code imported twice
                                             // in one run is logged only once.
-                                            if (!NewModelsAdded.Contains(objQuery))
+                                            if (!NewModelsAdded.Contains("K" + objQuery))
                                             {
                                                 NewModelsAdded.Add(objQuery, "K" + objQuery, null, null);
                                             }
@@ -572,7 +572,7 @@ namespace VelraLor
                                             isSaved = SaveNewModelData(rowIdx, ctype, ref isNewModel);
                                             if (isSaved)
                                             {
-                                                if (!NewModelsAdded.Contains(objQuery))
+                                                if (!NewModelsAdded.Contains("K" + objQuery))
                                                 {
                                                     NewModelsAdded.Add(objQuery, "K" + objQuery, null, null);
                                                 }

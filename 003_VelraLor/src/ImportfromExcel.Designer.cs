@@ -406,7 +406,7 @@ namespace VelraLor
 
                 string errorMessage = "";
 
-                var tempVar = mvarComponentData.UpdateComponentData(Props, ID, ref errorMessage, CurrentUnitInDatabase);
+                var tempVar = mvarComponentData.UpdateComponentData(Props, ID, ref errorMessage, CurrentUnit);
                 if ((bool)tempVar)
                 {
                     return true;
@@ -543,7 +543,7 @@ namespace VelraLor
                     ComponentTypeWithPropertiesNotLinked.Add(resManager.GetString("MessageShown"), ComponentType);
                 }
 
-                var tempVar = mvarComponentData.InsertCompData(Props, CompTypeID, Conversions.ToInteger(StrApplicationID), CurrentUnitInDatabase);
+                var tempVar = mvarComponentData.InsertCompData(Props, CompTypeID, Conversions.ToInteger(StrApplicationID), CurrentUnit);
                 if ((bool)tempVar)
                 {
                     return true;

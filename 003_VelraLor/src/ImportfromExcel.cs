@@ -148,6 +148,7 @@ namespace VelraLor
         internal System.Windows.Forms.RichTextBox RichTextBoxCompMsgBox;
         internal System.Windows.Forms.ProgressBar ProgressBar1;
         private System.Windows.Forms.Button _BtnErrorLog;
+        internal System.Windows.Forms.Button BtnErrorLog;
         internal System.Windows.Forms.ProgressBar ProgressBar2;
         internal System.Windows.Forms.CheckBox chkUpdateExistingModels;
         internal System.Windows.Forms.CheckBox chkAddNewModels;
