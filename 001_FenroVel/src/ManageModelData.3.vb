@@ -444,6 +444,7 @@ Partial Public Class ManageModelData
                 Next
             Else
                 MsgBox(resManager.GetString("ThereAreNoModelsAvailableItIsNotPossibleToExportData"))
+                ExcelApplication.Quit()
                 Exit Sub
             End If
 

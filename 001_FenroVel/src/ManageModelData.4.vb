@@ -104,6 +104,7 @@ Partial Public Class ManageModelData
                             If DocData.Rows.Count > 0 Then
                                 For cellPos As Integer = 0 To DocData.Rows.Count - 1
                                     oDocCount += 1
+                                    If Not oCompExportData.Columns.Contains(resManager.GetString("Document") & cellPos + 1) Then oCompExportData.Columns.Add(resManager.GetString("Document") & cellPos + 1, GetType(String)).SetOrdinal(oCompExportData.Columns.IndexOf(resManager.GetString("Document") & cellPos) + 1)
                                     ' Parts 4, 3 and 1 of the link row are joined with "/" when
                                     ' item 5 is True and with "\" otherwise.
                                     If DocData.Rows(cellPos).Item(5) = True Then ' LinkedWithoutDeafutlLocation
@@ -128,6 +129,7 @@ Partial Public Class ManageModelData
                             If oCadFileData.Rows.Count > 0 Then
                                 For cellPos As Integer = 0 To oCadFileData.Rows.Count - 1
                                     oDocCount += 1
+                                    If Not oCompExportData.Columns.Contains(resManager.GetString("CadFile") & cellPos + 1) Then oCompExportData.Columns.Add(resManager.GetString("CadFile") & cellPos + 1, GetType(String)).SetOrdinal(oCompExportData.Columns.IndexOf(resManager.GetString("CadFile") & cellPos) + 1)
                                     If oCadFileData.Rows(cellPos).Item(5) = True Then ' LinkedWithoutDeafutlLocation
                                         cRow.Item(resManager.GetString("CadFile") & cellPos + 1) = oCadFileData.Rows(cellPos).Item(4) & "/" & oCadFileData.Rows(cellPos).Item(3) & "/" & oCadFileData.Rows(cellPos).Item(1)
                                     Else
@@ -147,6 +149,7 @@ Partial Public Class ManageModelData
                             If oLinkedSymData.Rows.Count > 0 Then
                                 For cellPos As Integer = 0 To oLinkedSymData.Rows.Count - 1
                                     oDocCount += 1
+                                    If Not oCompExportData.Columns.Contains(resManager.GetString("Symbol") & cellPos + 1) Then oCompExportData.Columns.Add(resManager.GetString("Symbol") & cellPos + 1, GetType(String)).SetOrdinal(oCompExportData.Columns.IndexOf(resManager.GetString("Symbol") & cellPos) + 1)
                                     cRow.Item(resManager.GetString("Symbol") & cellPos + 1) = oLinkedSymData.Rows(cellPos).Item(0)
                                 Next
                                 If oDocCount > oMaximumSLink Then
@@ -163,6 +166,7 @@ Partial Public Class ManageModelData
                             If oLinkedAccessoryData.Rows.Count > 0 Then
                                 For cellPos As Integer = 0 To oLinkedAccessoryData.Rows.Count - 1
                                     oDocCount += 1
+                                    If Not oCompExportData.Columns.Contains(resManager.GetString("Accessory") & cellPos + 1) Then oCompExportData.Columns.Add(resManager.GetString("Accessory") & cellPos + 1, GetType(String)).SetOrdinal(oCompExportData.Columns.IndexOf(resManager.GetString("Accessory") & cellPos) + 1)
                                     cRow.Item(resManager.GetString("Accessory") & cellPos + 1) = oLinkedAccessoryData.Rows(cellPos).Item("ModelCode")
                                 Next
                                 If oDocCount > oSymCount Then
@@ -179,8 +183,9 @@ Partial Public Class ManageModelData
 
         ' oSymCount is raised only by the accessory loop, so it is the highest accessory count of
         ' any model. Counting down from 3 to that count plus 1 drops the unused trailing Accessory
-        ' columns: a maximum of 1 removes Accessory3 and Accessory2, and a maximum of 3 removes
-        ' none. Every counter starts at 1, so column 1 of each group always stays.
+        ' columns: a maximum of 1 removes Accessory3 and Accessory2, and a maximum of 3 or more
+        ' removes none (the fill loops add a column past the fixed ones when a model has more
+        ' links). Every counter starts at 1, so column 1 of each group always stays.
         For i As Integer = 3 To oSymCount + 1 Step -1
             oCompExportData.Columns.Remove(resManager.GetString("Accessory") & i)
         Next
