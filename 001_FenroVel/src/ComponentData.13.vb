@@ -569,6 +569,34 @@ Partial Public Class ComponentData
         Return Me.FillUsingAdapterAndReturnDataTable(strSQL, "ComponentType")
     End Function
 
+    ''' <summary>
+    ''' The model codes of an application's models (column ModelCode): Import from Excel tells new
+    ''' models from existing ones by them.
+    ''' </summary>
+    Public Function GetAllModelCodes(ByVal ApplicationId As Integer) As DataTable
+        Dim oCommand As New OleDbCommand("Select ModelCode From Components Where ApplicationID = ?", oConn)
+        oCommand.Parameters.AddWithValue("ApplicationID", ApplicationId)
+        Dim oTable As New DataTable("ModelCode")
+        Using oAdapter As New OleDbDataAdapter(oCommand)
+            oAdapter.Fill(oTable)
+        End Using
+        Return oTable
+    End Function
+
+    ''' <summary>
+    ''' The names of an application's component types (column ComponentType): Import from Excel
+    ''' checks each row's type against them.
+    ''' </summary>
+    Public Function GetAllComponentTypes(ByVal ApplicationId As String) As DataTable
+        Dim oCommand As New OleDbCommand("Select ComponentType From ComponentTypes Where ApplicationID = ?", oConn)
+        oCommand.Parameters.AddWithValue("ApplicationID", CInt(ApplicationId))
+        Dim oTable As New DataTable("ComponentType")
+        Using oAdapter As New OleDbDataAdapter(oCommand)
+            oAdapter.Fill(oTable)
+        End Using
+        Return oTable
+    End Function
+
     Public Function GetComponentTypeGroup(ByVal ApplicationId As Integer, ByVal IsAccessory As Boolean, ByVal IsSubSystem As Boolean) As DataTable
         Dim strSQL As String
         ' ApplicationId 1 selects hydraulic groups and 2 selects pneumatic groups. Any other
