@@ -120,6 +120,8 @@ namespace VelraLor
             // recolours.
             BtnErrorLog = _BtnErrorLog;
             BtnErrorLog.Name = "BtnErrorLog";
+            // Mono collapses Panel2 without showing Panel1 again, which the designer left collapsed.
+            splitContainerImportExcel.Panel1Collapsed = false;
             splitContainerImportExcel.Panel2Collapsed = true;
             splitContainerMapProperties.Panel1Collapsed = false;
             BtnAssignCompType.Visible = true;
