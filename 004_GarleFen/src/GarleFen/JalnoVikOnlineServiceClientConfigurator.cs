@@ -30,7 +30,7 @@ public class JalnoVikOnlineServiceClientConfigurator
 
     }
 
-    public static JalnoVikOnlineService.JalnoVikDataServiceClient GetConfiguredClient()
+    public static HyDrawOnlineService.HyDrawDataServiceClient GetConfiguredClient()
     {
         if (!configurationFileRead)
         {
@@ -42,7 +42,7 @@ public class JalnoVikOnlineServiceClientConfigurator
         }
         WSHttpBinding binding = GetConfiguredBinding();
         EndpointAddress endpointAddress = new EndpointAddress(WcfConfiguration.WCFServiceSettings.client.endpoint.address);
-        JalnoVikOnlineService.JalnoVikDataServiceClient client = new JalnoVikOnlineService.JalnoVikDataServiceClient(binding, endpointAddress);
+        HyDrawOnlineService.HyDrawDataServiceClient client = new HyDrawOnlineService.HyDrawDataServiceClient(binding, endpointAddress);
 
         ClientCredentials cc = new ClientCredentials();
 

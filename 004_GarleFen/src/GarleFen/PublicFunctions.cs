@@ -43,7 +43,7 @@ namespace GarleFen
 		/// </summary>
 		public bool OpenClient(ref bool ExceptionOccurred, ref Exception ServiceEx)
 		{
-			client = HyDrawOnlineServiceClientConfigurator.GetConfiguredClient();
+			client = JalnoVikOnlineServiceClientConfigurator.GetConfiguredClient();
 			try
 			{
 				// Runs before Open so the default proxy and its credentials are already in place
@@ -85,9 +85,7 @@ namespace GarleFen
 			client = null;
 		}
 		/// <summary>
-		/// Reports failure through the ref pair. Blocking on Task.Result wraps service faults in an
-		/// AggregateException, so ServiceEx holds that wrapper and the real fault is its inner
-		/// exception.
+		/// Reports failure through the ref pair; ServiceEx holds the service exception itself.
 		/// </summary>
 		public DataTable GetComponentTypes(ref bool ExceptionOccurred, int ApplicationID, ref Exception ServiceEx)
 		{
@@ -95,7 +93,7 @@ namespace GarleFen
 			DataTable result = null;
 			try
 			{
-				GetComponentTypesWithSymbol_UNIResponse response = client.GetComponentTypesWithSymbol_UNIAsync(new GetComponentTypesWithSymbol_UNIRequest(PublicModule.HyDrawSerialNo, ApplicationID, false, PublicModule.oUtility.Language)).Result;
+				GetComponentTypesWithSymbol_UNIResponse response = client.GetComponentTypesWithSymbol_UNI(new GetComponentTypesWithSymbol_UNIRequest(PublicModule.HyDrawSerialNo, ApplicationID, false, PublicModule.oUtility.Language));
 				// The reply's Any1 node carries the rows as XML; its inner XML is what
 				// PublicModule.ConvertXmlToDataTable parses.
 				result = PublicModule.ConvertXmlToDataTable(response.GetComponentTypesWithSymbol_UNIResult.Any1.InnerXml);
@@ -207,7 +205,7 @@ namespace GarleFen
 			{
 				// A separate throwaway client is used for the probe so the shared client field is
 				// left untouched.
-				HyDrawDataServiceClient client1 = HyDrawOnlineServiceClientConfigurator.GetConfiguredClient();
+				HyDrawDataServiceClient client1 = JalnoVikOnlineServiceClientConfigurator.GetConfiguredClient();
 				if (client1 == null)
 				{
 					// Without a configured client the updater cannot work, so the application is
@@ -303,11 +301,11 @@ namespace GarleFen
 			BindingList<ImageData> dataList = new BindingList<ImageData>();
 			try
 			{
-				FetchMenuDataTableResponse response = client.FetchMenuDataTableAsync(new FetchMenuDataTableRequest(PublicModule.HyDrawSerialNo, LibraryName, PublicModule.DiskID)).Result;
+				FetchMenuDataTableResponse response = client.FetchMenuDataTable(new FetchMenuDataTableRequest(PublicModule.HyDrawSerialNo, LibraryName, PublicModule.DiskID));
 				tempMenuDataTable = PublicModule.ConvertXmlToDataTable(response.FetchMenuDataTableResult.Any1.InnerXml);
 				// The reply's array is wrapped directly in the BindingList, so this list contains
 				// exactly the images the service returned.
-				dataList = new BindingList<ImageData>(client.FetchImages_2025Async(new FetchImages_2025Request(LibraryName, PublicModule.ConvertDataTableToDTOMenuData(NewDataTable).ToArray(), PublicModule.ConvertDataTableToDTOMenuData(ModifyDatatatble).ToArray())).Result.FetchImages_2025Result);
+				dataList = new BindingList<ImageData>(client.FetchImages_2025(new FetchImages_2025Request(LibraryName, PublicModule.ConvertDataTableToDTOMenuData(NewDataTable).ToArray(), PublicModule.ConvertDataTableToDTOMenuData(ModifyDatatatble).ToArray())).FetchImages_2025Result);
 			}
 			catch (Exception ex)
 			{
@@ -443,7 +441,7 @@ namespace GarleFen
 			{
 				PublicModule.ExceptionOccurred = Conversions.ToBoolean(0);
 				DataTable dt = new DataTable();
-				var response = client.GetNumberOfUpdates_newByLibraryNameAsync(new GetNumberOfUpdates_newByLibraryNameRequest(librarayName)).Result.GetNumberOfUpdates_newByLibraryNameResult;
+				var response = client.GetNumberOfUpdates_newByLibraryName(new GetNumberOfUpdates_newByLibraryNameRequest(librarayName)).GetNumberOfUpdates_newByLibraryNameResult;
 
 				dt = PublicModule.ConvertXmlToDataTable(response.Any1.InnerXml);
 				int excount = 0;

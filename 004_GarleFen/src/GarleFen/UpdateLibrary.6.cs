@@ -591,9 +591,9 @@ namespace GarleFen
         /// </summary>
         private bool GetException(Exception Excp)
         {
-            // Passes the exception to HyDrawException.ProcessServiceException for handling; the
+            // Passes the exception to JalnoVikException.ProcessServiceException for handling; the
             // result is always false.
-            HyDrawException hydrawEx = new HyDrawException();
+            JalnoVikException hydrawEx = new JalnoVikException();
             hydrawEx.ProcessServiceException(Excp);
             hydrawEx = null;
 
