@@ -8,7 +8,6 @@ using System.Windows.Forms;
 
 namespace GarleFen
 {
-    [global::Microsoft.VisualBasic.CompilerServices.DesignerGenerated()]
     public partial class NewSymbolProperty : System.Windows.Forms.Form
     {
         public NewSymbolProperty(DateTime DateCreated, string SymbolName, string ComponentType, string PhysicalPath)

@@ -545,11 +545,11 @@ public partial class UpdateLibrary : Form
                 BindingList<HyDrawOnlineService.VisioFilesData> listOfVisioFilesData = new BindingList<HyDrawOnlineService.VisioFilesData>();
                 if (IsNewSymbol)
                 {
-                    listOfVisioFilesData = pblicObj.FetchNewVisioFilesService_new(ref PublicModule.ExceptionOccurred, ref PublicModule.ServiceEx, ComLibraryName, DrNamesArray, bIsLibDownload: false, IsVisioFile);
+                    listOfVisioFilesData = pblicObj.FetchNewVisioFilesService_new(ref PublicModule.ExceptionOccurred, ref PublicModule.ServiceEx, ComLibraryName, DrNamesArray, IsWholeLibUpdated: false, IsVisioFile);
                 }
                 else
                 {
-                    listOfVisioFilesData = pblicObj.FetchUpdatedVisioFilesServices_new(ref PublicModule.ExceptionOccurred, ref PublicModule.ServiceEx, ComLibraryName, DrNamesArray, bIsLibDownload: false, PublicModule.ModifiedSymbolDT, IsVisioFile);
+                    listOfVisioFilesData = pblicObj.FetchUpdatedVisioFilesServices_new(ref PublicModule.ExceptionOccurred, ref PublicModule.ServiceEx, ComLibraryName, DrNamesArray, IsWholeLibUpdated: false, PublicModule.ModifiedSymbolDT, IsVisioFile);
                 }
                 if (PublicModule.ExceptionOccurred)
                 {

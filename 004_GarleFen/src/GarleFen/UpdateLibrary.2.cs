@@ -29,75 +29,9 @@ using VestLocalization;
 
 namespace GarleFen
 {
-    [DesignerGenerated]
     public partial class UpdateLibrary : Form
     {
 
-        /// <summary>
-        /// Set to true whenever a TVAdd click passes the position check; the code here never sets
-        /// it back to false.
-        /// </summary>
-        private bool IsNewSymbol;
-        /// <summary>
-        /// While this worker is busy, check events on thumbnails deselect the item instead of
-        /// updating the selection bookkeeping.
-        /// </summary>
-        private BackgroundWorker backgrndWorker;
-
-
-
-        /// <summary>
-        /// Shared source of localized captions, tooltips, status text and prompts; being static, it
-        /// serves every instance of the form.
-        /// </summary>
-        private static ResManager resManager;
-
-
-        internal ComboBox ComLibrary;
-
-        internal ToolStripMenuItem SelectAllToolStripMenuItem;
-
-        internal ToolStripButton BtnUpSelectedSymbols;
-
-        internal ToolStripButton butSelectAll;
-
-        internal ToolStripButton CompareButton;
-
-        internal ToolStripStatusLabel statuslbl;
-
-
-        internal TreeView TVAdd;
-
-        internal ListView LstViewImages;
-
-        internal Button butCheckUpdates;
-
-
-
-
-
-
-
-        /// <summary>
-        /// Drawing names of the selected thumbnails, each stored with itself as key so Contains and
-        /// Remove work by name; emptied whenever the list is rebuilt.
-        /// </summary>
-        private Collection CollDrgNames;
-        /// <summary>
-        /// Reset to 0 on each folder click; the Compare button is enabled on selection only when
-        /// this equals 1.
-        /// </summary>
-        private int cnt;
-        /// <summary>
-        /// Incremented once for each right-click replacement.
-        /// </summary>
-        private int EnableRep;
-        /// <summary>
-        /// Accumulates the names of replaced drawings across right-click replacements; the whole
-        /// collection, earlier names included, is passed to PublicModule.GetReplaceDrName each
-        /// time.
-        /// </summary>
-        private List<string> CollForRemoveFromListViewImages;
 
         /// <summary>
         /// Clears the thumbnails when the sending tree is about to select a node whose Tag differs

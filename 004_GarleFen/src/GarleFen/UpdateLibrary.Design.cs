@@ -317,19 +317,5 @@ namespace GarleFen
                 }
             }
         }
-
-        #region "Dispose"
-        /// <summary>
-        /// Disposes the designer's components container only on explicit disposal, not during
-        /// finalization, then lets the base form release its own resources.
-        /// </summary>
-        [global::System.Diagnostics.DebuggerNonUserCode()]
-        protected override void Dispose(bool disposing)
-        {
-            if (disposing && components is object)
-                components.Dispose();
-            base.Dispose(disposing);
-        }
-        #endregion
     }
 }

@@ -143,10 +143,10 @@ namespace GarleFen
                 // Mask and value both carry only the double-buffer bit, so no other extended style
                 // of the tree is changed. Reading Handle creates the tree's native window if it
                 // does not exist yet.
-                SendMessageA(TVModify.Handle, TVM_SETEXTENDEDSTYLE, TVS_EX_DOUBLEBUFFER,
-                                 dwExStyle);
-                SendMessageA(TVAdd.Handle, TVM_SETEXTENDEDSTYLE, TVS_EX_DOUBLEBUFFER,
-                                      dwExStyle);
+                SendMessageA(TVModify.Handle, TVM_SETEXTENDEDSTYLE, (IntPtr)TVS_EX_DOUBLEBUFFER,
+                                 (IntPtr)dwExStyle);
+                SendMessageA(TVAdd.Handle, TVM_SETEXTENDEDSTYLE, (IntPtr)TVS_EX_DOUBLEBUFFER,
+                                      (IntPtr)dwExStyle);
             }
         }
         /// <summary>
