@@ -545,7 +545,7 @@ namespace GarleFen
 					// places the new folder right after its local position. For example, if that
 					// sibling's local sort order is 4, items below 4 are shifted and the new
 					// folder gets 5. Without such a sibling, the server SortOrder is used as-is.
-					IOrderedEnumerable<DataRow> source = from datarow in tempMenuDataTable.Select("SortOrder< " + sortOrder.ToString() + " AND ParentID = " + num.ToString())
+					IOrderedEnumerable<DataRow> source = from datarow in tempMenuDataTable.Select("SortOrder< " + sortOrder.ToString() + " AND ParentID = " + dataRow["ParentID"].ToString())
 						orderby datarow["SortOrder"] descending
 						select datarow;
 					if (source.Count() > 0)

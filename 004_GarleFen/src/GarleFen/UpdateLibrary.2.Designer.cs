@@ -759,10 +759,7 @@ public partial class UpdateLibrary : Form
             var childRows = sourceRow.GetChildRows(symbolDrawingsRel);
             if (childRows == null || childRows.Length == 0)
             {
-                // Server-only row: load the key columns
-                var keyValues = sourceRow.ItemArray.Take(relationColumnsCount).ToArray();
-                changedSymbolsOnly.LoadDataRow(keyValues, true);
-
+                // Server-only row: load the key columns and VESTModified
                 var valuesWithDates = new object[changedSymbolsOnly.Columns.Count];
 
                 // copy key columns (data-only)

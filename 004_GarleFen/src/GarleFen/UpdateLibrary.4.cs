@@ -37,6 +37,10 @@ namespace GarleFen
 				{
 					ImgDataObj = NewOrModifiedlist[Microsoft.VisualBasic.CompilerServices.Conversions.ToString(CollDrgNames[I])];
 				}
+				else
+				{
+					continue;
+				}
 				// A record whose Path or DrawingName resolves outside the library root is skipped
 				// and is not flagged as updated.
 				if (!IsInsideLibrary(ImgDataObj))
@@ -123,6 +127,10 @@ namespace GarleFen
 					if (NewOrModifiedDic.ContainsKey(Microsoft.VisualBasic.CompilerServices.Conversions.ToString(DrArray[I])))
 					{
 						ImgDataObj = NewOrModifiedDic[Microsoft.VisualBasic.CompilerServices.Conversions.ToString(DrArray[I])];
+					}
+					else
+					{
+						continue;
 					}
 					if (!IsInsideLibrary(ImgDataObj))
 					{

@@ -215,10 +215,10 @@ namespace GarleFen
                         isStackable = Conversions.ToBoolean(oParentMenuRow["IsStackable"]);
                         iSortOrder = Conversions.ToInteger(oParentMenuRow["SortOrder"]);
                         strFolderID = oParentMenuRow["FolderID"].ToString();
-                        // Finds the rows in tempMenuDataTable under iParentNodeID with a lower
+                        // Finds the rows in tempMenuDataTable under the folder's server parent with a lower
                         // SortOrder, highest first. The first of these is the sibling that
                         // directly precedes this folder.
-                        var _with1 = PublicModule.tempMenuDataTable.Select("SortOrder< " + iSortOrder.ToString() + " AND ParentID = " + iParentNodeID.ToString()).OrderByDescending(datarow => datarow["SortOrder"]);
+                        var _with1 = PublicModule.tempMenuDataTable.Select("SortOrder< " + iSortOrder.ToString() + " AND ParentID = " + oParentMenuRow["ParentID"].ToString()).OrderByDescending(datarow => datarow["SortOrder"]);
                         if (_with1.Count() > 0)
                         {
                             oParentMenuRow = _with1.First();
@@ -411,7 +411,7 @@ namespace GarleFen
                                 isStackable = Conversions.ToBoolean(oParentMenuRow["IsStackable"]);
                                 iSortOrder = Conversions.ToInteger(oParentMenuRow["SortOrder"]);
                                 strFolderID = oParentMenuRow["FolderID"].ToString();
-                                var _with1 = PublicModule.tempMenuDataTable.Select("SortOrder< " + iSortOrder.ToString() + " AND ParentID = " + iParentNodeID.ToString()).OrderByDescending(datarow => datarow["SortOrder"]);
+                                var _with1 = PublicModule.tempMenuDataTable.Select("SortOrder< " + iSortOrder.ToString() + " AND ParentID = " + oParentMenuRow["ParentID"].ToString()).OrderByDescending(datarow => datarow["SortOrder"]);
                                 if (_with1.Count() > 0)
                                 {
                                     oParentMenuRow = _with1.First();
@@ -472,7 +472,7 @@ namespace GarleFen
             bool isStackable;
 
             DateTime dtDateCreated, dtDateModified, dtVestModified;
-            string strModifiedBy = "ADMIN";
+            string strModifiedBy = "VEST";
 
             Application.DoEvents();
             // The local table from getNodeNFolderIdsFromMenuDataLocal maps FolderIDs to local node
@@ -539,7 +539,7 @@ namespace GarleFen
                                     if (_with2.Length != 0)
                                     {
                                         // Every page record written here has ModifiedBy set to
-                                        // "ADMIN".
+                                        // "VEST".
                                         PublicModule.oLibraryData.UpdatePageDataNew(DrArray[iDrgCollCounter].ToString(), iParentNodeID, strPath, isStackable, iTypeID, iApplicationID, dtDateCreated, dtDateModified, dtVestModified, strModifiedBy);
                                     }
                                     else

@@ -648,7 +648,7 @@ namespace GarleFen
                 try
                 {
                     node = node.Parent;
-                    if (nodeSel is null)
+                    if (nodeSel is not null)
                         TVModify.Nodes.Remove(nodeSel);
                     DeleteNode(node);
                 }
@@ -658,7 +658,7 @@ namespace GarleFen
                 {
                     try
                     {
-                        if (nodeSel is null)
+                        if (nodeSel is not null)
                         {
                             TVModify.Nodes.Remove(nodeSel);
                             return;
@@ -873,7 +873,7 @@ namespace GarleFen
                         var compType = string.Empty;
                         PublicModule.ComponentTypesFromComponentIDAndAppID(compTypeID, appID.ToString(), ref compType);
 
-                        if (PublicModule.ImageDataCollection[i].IsUserModify)
+                        if (PublicModule.SelectedFolderImageDataCol[i].IsUserModify)
                         {
                             string modifiedBy = libdata.GetModifiedByOfSelectedItem(drgName);
                             string name;
