@@ -690,7 +690,7 @@ namespace GarleFen
         /// </summary>
         ~UpdateLibrary()
         {
-            PublicModule.oLibraryData.Dispose();
+            PublicModule.oLibraryData?.Dispose();
             PublicModule.oLibraryData = null;
         }
 
