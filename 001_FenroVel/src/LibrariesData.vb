@@ -2369,5 +2369,21 @@ Public Class LibrariesData
         Return dt
     End Function
 
+    ''' <summary>
+    ''' The local menu folders by the FolderID they share with the server: NodeID first, then
+    ''' FolderID (Web Update maps a server folder to its local node through it).
+    ''' </summary>
+    Public Function getNodeNFolderIdsFromMenuDataLocal() As DataTable
+        Return FillUsingAdapterAndReturnDataTable("Select NodeID, FolderID from MenuData", "MenuData")
+    End Function
+
+    ''' <summary>
+    ''' The names of the symbols in the library: Web Update adds a symbol whose name is missing and
+    ''' updates one whose name is there.
+    ''' </summary>
+    Public Function GetDrawingNames() As DataTable
+        Return FillUsingAdapterAndReturnDataTable("Select DrawingName from GN_PAGEDATA", "PageData")
+    End Function
+
 End Class
 End Namespace
