@@ -1,8 +1,10 @@
 // Stand-in for the online symbol data service: answers each operation from a server-side library folder.
-// The folder holds the server's copy of each library in the program's own layout:
-//   <root>/<LibraryName>/MenuData/<database>   (SQLite; tables GN_PAGEDATA and MenuData)
-//   <root>/<LibraryName>/<Path>/<Path>gif/<DrawingName>.gif, .../<Path>dwg/<DrawingName>.dwg, .../<Path>vss/<DrawingName>.vss
-//   <root>/ComponentData.mdb                   (SQLite; table ComponentTypes)
+// The folder is a library folder in the program's own layout (as library/make-library.sh lays it out), holding
+// the server's copy of each library:
+//   <root>/Symbol Library/<LibraryName>/MenuData/<database>   (SQLite; tables GN_PAGEDATA and MenuData)
+//   <root>/Symbol Library/<LibraryName>/<Path>/<Path>gif/<DrawingName>.gif, .../<Path>dwg/<DrawingName>.dwg,
+//     .../<Path>vss/<DrawingName>.vss
+//   <root>/Data/ComponentData.mdb                              (SQLite; table ComponentTypes)
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -63,7 +65,7 @@ namespace OnlineService
         public GetComponentTypesWithSymbol_UNIResponse GetComponentTypesWithSymbol_UNI(GetComponentTypesWithSymbol_UNIRequest request)
         {
             int ApplicationID = request.ApplicationID;
-            return new GetComponentTypesWithSymbol_UNIResponse { GetComponentTypesWithSymbol_UNIResult = Query(Path.Combine(root, "ComponentData.mdb"), "ComponentTypes",
+            return new GetComponentTypesWithSymbol_UNIResponse { GetComponentTypesWithSymbol_UNIResult = Query(Path.Combine(root, "Data", "ComponentData.mdb"), "ComponentTypes",
                 "SELECT ComponentTypeID, ComponentType FROM ComponentTypes WHERE ApplicationID = @p0 ORDER BY ComponentTypeID", ApplicationID) };
         }
 
@@ -109,7 +111,7 @@ namespace OnlineService
 
         private byte[] ReadSymbolFile(string libraryName, string path, string kind, string name)
         {
-            string file = Path.Combine(root, libraryName, path, path + kind, name + "." + kind);
+            string file = Path.Combine(root, "Symbol Library", libraryName, path, path + kind, name + "." + kind);
             if (!File.Exists(file))
                 throw new FaultException("Symbol file not found on the server: " + file);
             return File.ReadAllBytes(file);
@@ -117,7 +119,7 @@ namespace OnlineService
 
         private string LibraryDatabase(string libraryName)
         {
-            string folder = Path.Combine(root, libraryName ?? "", "MenuData");
+            string folder = Path.Combine(root, "Symbol Library", libraryName ?? "", "MenuData");
             string database = Directory.Exists(folder) ? Directory.GetFiles(folder, "*.mdb").OrderBy(f => f).FirstOrDefault() : null;
             if (database == null)
                 throw new FaultException("No library '" + libraryName + "' on the server.");
