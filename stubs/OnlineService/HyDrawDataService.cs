@@ -2,7 +2,7 @@
 // The folder is a library folder in the program's own layout (as library/make-library.sh lays it out), holding
 // the server's copy of each library:
 //   <root>/Symbol Library/<LibraryName>/MenuData/<database>   (SQLite; tables GN_PAGEDATA and MenuData)
-//   <root>/Symbol Library/<LibraryName>/<Path>/<Path>gif/<DrawingName>.gif, .../<Path>dwg/<DrawingName>.dwg,
+//   <root>/Symbol Library/<LibraryName>/Symbols/<Path>/<Path>gif/<DrawingName>.gif, .../<Path>dwg/<DrawingName>.dwg,
 //     .../<Path>vss/<DrawingName>.vss
 //   <root>/Data/ComponentData.mdb                              (SQLite; table ComponentTypes)
 using System;
@@ -111,7 +111,7 @@ namespace OnlineService
 
         private byte[] ReadSymbolFile(string libraryName, string path, string kind, string name)
         {
-            string file = Path.Combine(root, "Symbol Library", libraryName, path, path + kind, name + "." + kind);
+            string file = Path.Combine(root, "Symbol Library", libraryName, "Symbols", path, path + kind, name + "." + kind);
             if (!File.Exists(file))
                 throw new FaultException("Symbol file not found on the server: " + file);
             return File.ReadAllBytes(file);

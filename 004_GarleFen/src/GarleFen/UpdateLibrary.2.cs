@@ -690,9 +690,9 @@ namespace GarleFen
             }
             else
             {
-                // A new collection wrapper over the same list view, so indexing it by e.Item.Index
-                // returns the changed item itself.
-                ListView.ListViewItemCollection listViewItemCollection = new ListView.ListViewItemCollection(LstViewImages);
+                // The list view's own items (a new wrapper over it holds none under Mono), so indexing
+                // it by e.Item.Index returns the changed item itself.
+                ListView.ListViewItemCollection listViewItemCollection = LstViewImages.Items;
                 string text = Conversions.ToString(listViewItemCollection[e.Item.Index].Tag);
                 // Items without a Name get no bookkeeping but still count toward the button state
                 // below.

@@ -993,8 +993,9 @@ namespace GarleFen
             }
             else
             {
-                // Wraps the list view's own items so the changed item's Tag can be read by index.
-                var items = new System.Windows.Forms.ListView.ListViewItemCollection(LstViewImages);
+                // The list view's own items (a new wrapper over it holds none under Mono), so the
+                // changed item's Tag can be read by index.
+                var items = LstViewImages.Items;
 
                 string tmpString = Conversions.ToString(items[e.ItemIndex].Tag);
 
