@@ -591,9 +591,9 @@ namespace GarleFen
         /// </summary>
         private bool GetException(Exception Excp)
         {
-            // Passes the exception to HyDrawException.ProcessServiceException for handling; the
+            // Passes the exception to JalnoVikException.ProcessServiceException for handling; the
             // result is always false.
-            HyDrawException hydrawEx = new HyDrawException();
+            JalnoVikException hydrawEx = new JalnoVikException();
             hydrawEx.ProcessServiceException(Excp);
             hydrawEx = null;
 
@@ -648,7 +648,7 @@ namespace GarleFen
                 try
                 {
                     node = node.Parent;
-                    if (nodeSel is null)
+                    if (nodeSel is not null)
                         TVModify.Nodes.Remove(nodeSel);
                     DeleteNode(node);
                 }
@@ -658,7 +658,7 @@ namespace GarleFen
                 {
                     try
                     {
-                        if (nodeSel is null)
+                        if (nodeSel is not null)
                         {
                             TVModify.Nodes.Remove(nodeSel);
                             return;
@@ -690,7 +690,7 @@ namespace GarleFen
         /// </summary>
         ~UpdateLibrary()
         {
-            PublicModule.oLibraryData.Dispose();
+            PublicModule.oLibraryData?.Dispose();
             PublicModule.oLibraryData = null;
         }
 
@@ -873,7 +873,7 @@ namespace GarleFen
                         var compType = string.Empty;
                         PublicModule.ComponentTypesFromComponentIDAndAppID(compTypeID, appID.ToString(), ref compType);
 
-                        if (PublicModule.ImageDataCollection[i].IsUserModify)
+                        if (PublicModule.SelectedFolderImageDataCol[i].IsUserModify)
                         {
                             string modifiedBy = libdata.GetModifiedByOfSelectedItem(drgName);
                             string name;
@@ -993,8 +993,9 @@ namespace GarleFen
             }
             else
             {
-                // Wraps the list view's own items so the changed item's Tag can be read by index.
-                var items = new System.Windows.Forms.ListView.ListViewItemCollection(LstViewImages);
+                // The list view's own items (a new wrapper over it holds none under Mono), so the
+                // changed item's Tag can be read by index.
+                var items = LstViewImages.Items;
 
                 string tmpString = Conversions.ToString(items[e.ItemIndex].Tag);
 
