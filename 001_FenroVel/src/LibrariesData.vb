@@ -1846,7 +1846,7 @@ Public Class LibrariesData
         UpdateMenuSortOrder(FirstNodeID, OrderSecond)
         UpdateMenuSortOrder(SecondNodeID, OrderFirst)
     End Sub
-    Private Function UpdateMenuSortOrder(ByVal NodeID As Integer, ByVal SortOrder As Integer) As Boolean
+    Public Function UpdateMenuSortOrder(ByVal NodeID As Integer, ByVal SortOrder As Integer) As Boolean
         Dim strCommandText As String
         strCommandText = "UPDATE MenuData SET SortOrder = " + CType(SortOrder, String) + " Where NodeID = " + CType(NodeID, String)
         Return TransactedCommandExicuteNonQuery(strCommandText)
