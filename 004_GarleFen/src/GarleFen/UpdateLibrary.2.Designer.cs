@@ -545,11 +545,11 @@ public partial class UpdateLibrary : Form
                 BindingList<HyDrawOnlineService.VisioFilesData> listOfVisioFilesData = new BindingList<HyDrawOnlineService.VisioFilesData>();
                 if (IsNewSymbol)
                 {
-                    listOfVisioFilesData = pblicObj.FetchNewVisioFilesService_new(ref PublicModule.ExceptionOccurred, ref PublicModule.ServiceEx, ComLibraryName, DrNamesArray, bIsLibDownload: false, IsVisioFile);
+                    listOfVisioFilesData = pblicObj.FetchNewVisioFilesService_new(ref PublicModule.ExceptionOccurred, ref PublicModule.ServiceEx, ComLibraryName, DrNamesArray, IsWholeLibUpdated: false, IsVisioFile);
                 }
                 else
                 {
-                    listOfVisioFilesData = pblicObj.FetchUpdatedVisioFilesServices_new(ref PublicModule.ExceptionOccurred, ref PublicModule.ServiceEx, ComLibraryName, DrNamesArray, bIsLibDownload: false, PublicModule.ModifiedSymbolDT, IsVisioFile);
+                    listOfVisioFilesData = pblicObj.FetchUpdatedVisioFilesServices_new(ref PublicModule.ExceptionOccurred, ref PublicModule.ServiceEx, ComLibraryName, DrNamesArray, IsWholeLibUpdated: false, PublicModule.ModifiedSymbolDT, IsVisioFile);
                 }
                 if (PublicModule.ExceptionOccurred)
                 {
@@ -759,10 +759,7 @@ public partial class UpdateLibrary : Form
             var childRows = sourceRow.GetChildRows(symbolDrawingsRel);
             if (childRows == null || childRows.Length == 0)
             {
-                // Server-only row: load the key columns
-                var keyValues = sourceRow.ItemArray.Take(relationColumnsCount).ToArray();
-                changedSymbolsOnly.LoadDataRow(keyValues, true);
-
+                // Server-only row: load the key columns and VESTModified
                 var valuesWithDates = new object[changedSymbolsOnly.Columns.Count];
 
                 // copy key columns (data-only)
