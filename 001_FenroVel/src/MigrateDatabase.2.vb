@@ -813,7 +813,7 @@ Partial Public Class MigrateDatabase
     ''' <summary>Backup step: the backup folder must exist when the files are to be backed up.</summary>
     Private Sub BtnPanelBrowseNext_Click(sender As Object, e As EventArgs) Handles BtnPanelBrowseNext.Click
         If chkBackupFiles.Checked AndAlso (txtbackupPath.Text.Trim = String.Empty OrElse Not IO.Directory.Exists(txtbackupPath.Text.Trim)) Then
-            MsgBox(resManager.GetString("SelectAValidBackupFolder"), MsgBoxStyle.OkOnly, Me.Text)
+            MsgBox(resManager.GetString("InvalidRootPathPleaseSelectAValidPath"), MsgBoxStyle.OkOnly, Me.Text)
             Exit Sub
         End If
         ShowTypeStep(Panel2, DGVCompType, cmbCompGroup, BtnPanalCompTypeNext, False, 2, 1, AddressOf BtnPanalCompTypeNext_Click, sender, e)
