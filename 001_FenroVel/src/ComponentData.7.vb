@@ -303,12 +303,12 @@ Partial Public Class ComponentData
 
         TableName = GetTableName(internalName, LinkedTable, InternalFieldName)
 
-        If IsMasterPropertyValueExists(TableName, InternalFieldName, oldPropertyValue.Replace("'", "''")) Then
+        If IsMasterPropertyValueExists(TableName, InternalFieldName, oldPropertyValue) Then
             SQLString = "Update " & TableName & " Set " & InternalFieldName & " = '" & newPropertyValue.Replace("'", "''") & "' Where " & InternalFieldName & " = '" & oldPropertyValue.Replace("'", "''") & "'"
 
             Return TransactedCommandExicuteNonQuery(SQLString)
         Else
-            Return InsertMasterPropertyValue(internalName, newPropertyValue.Replace("'", "''"))
+            Return InsertMasterPropertyValue(internalName, newPropertyValue)
         End If
 
     End Function
