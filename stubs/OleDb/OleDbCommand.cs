@@ -91,9 +91,30 @@ namespace System.Data.OleDb
 
         public OleDbCommand SelectCommand { get; set; }
 
-        public int Fill(DataTable dataTable) => Fill(adapter => adapter.Fill(dataTable));
-        public int Fill(DataSet dataSet) => Fill(adapter => adapter.Fill(dataSet, "Table"));
-        public int Fill(DataSet dataSet, string srcTable) => Fill(adapter => adapter.Fill(dataSet, srcTable));
+        public int Fill(DataTable dataTable) => Fill(adapter => Fill(adapter, dataTable));
+        public int Fill(DataSet dataSet) => Fill(dataSet, "Table");
+        public int Fill(DataSet dataSet, string srcTable) => Fill(adapter => Fill(adapter, dataSet.Tables.Contains(srcTable) ? dataSet.Tables[srcTable] : dataSet.Tables.Add(srcTable)));
+
+        /// <summary>
+        /// Access (Long, AutoNumber) and SQL Server (int) give their whole numbers as Int32, SQLite as Int64: a column
+        /// the fill adds takes Int32 for them, as the providers give it, so the code may key and convert it as Int32.
+        /// </summary>
+        private static int Fill(SqliteDataAdapter adapter, DataTable dataTable)
+        {
+            var read = new DataTable();
+            int rows = adapter.Fill(read);
+            foreach (DataColumn column in read.Columns)
+                if (!dataTable.Columns.Contains(column.ColumnName))
+                    dataTable.Columns.Add(column.ColumnName, column.DataType == typeof(long) ? typeof(int) : column.DataType);
+            foreach (DataRow row in read.Rows)
+            {
+                DataRow added = dataTable.NewRow();
+                foreach (DataColumn column in read.Columns) added[column.ColumnName] = row[column];
+                dataTable.Rows.Add(added);
+                added.AcceptChanges();
+            }
+            return rows;
+        }
 
         /// <summary>Like the framework adapter, opens a closed connection for the fill and closes it again.</summary>
         private int Fill(Func<SqliteDataAdapter, int> fill)

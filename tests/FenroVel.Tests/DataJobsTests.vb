@@ -133,4 +133,74 @@ Public Class DataJobsTests
             Assert.Equal("Pumps", data.GetComponentTypeGroupName("Pumps Gear"))
         End Using
     End Sub
+
+    ''' <summary>A list value with an apostrophe, added and saved on the list screen as a user does, is kept as typed.</summary>
+    <Fact>
+    Public Sub PropertyListValueWithAnApostropheSavedFromTheListScreen()
+        Dim internalName As String
+        Using data As New ComponentData(DataFolder)
+            internalName = data.InsertModelProperty("Text", 0, True, "Seal")
+        End Using
+        ManagePropertyList.SetResourceManager(New VestLocalization.ResManager)
+        Using screen As New ManagePropertyList(internalName)
+            screen.Show()
+            ToolItem(screen, "tbsAddNew").PerformClick()
+            screen.Controls.Find("txtSelctdPropertyName", True)(0).Text = "Operator's seal"
+            ToolItem(screen, "tbsSave").PerformClick()
+        End Using
+        Using data As New ComponentData(DataFolder)
+            Assert.Equal({"Operator's seal"}, data.GetModelPropertyValues(internalName).Rows.Cast(Of DataRow).Select(Function(row) row(0).ToString).ToArray)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Export on the model data screen with "All component types": a model with more symbols linked than the export's
+    ''' fixed columns gets a column for each, in the workbook saved through the file dialog.
+    ''' </summary>
+    <Fact>
+    Public Sub ExportAllWritesEverySymbolOfAModelToTheWorkbook()
+        Using data As New ComponentData(DataFolder)
+            data.InsertManufacturer("Acme")
+            Dim model As New Properties
+            model.AddProperty(New PropertySpec("ModelCode", "Model Code", "DV-10"))
+            model.AddProperty(New PropertySpec("Manufacturer", "Manufacturer", "Acme"))
+            model.AddProperty(New PropertySpec("Description", "Description", "4/3 valve"))
+            Assert.True(data.InsertCompData(model, 1, 1, Utilities.EnumUnitType.Metric))
+            For i As Integer = 1 To 4
+                data.LinkComponentToSymbol("DV" & i, data.getModelCodeIDbyModelCode("DV-10"), 1)
+            Next
+        End Using
+        Dim workbook As String = Path.Combine(LibraryFolder, "Parts list.xlsx")
+        ' The file dialog gets the workbook's name and Save; the message boxes are closed.
+        Dim answer As New Timer With {.Interval = 200, .Enabled = True}
+        AddHandler answer.Tick, Sub()
+                                    For Each dialog As Form In Application.OpenForms.Cast(Of Form).Where(Function(form) form.Modal).ToArray
+                                        Dim name As Control = AllControls(dialog).OfType(Of ComboBox).FirstOrDefault(Function(box) box.DropDownStyle = ComboBoxStyle.DropDown AndAlso box.GetType() Is GetType(ComboBox))
+                                        If name Is Nothing Then dialog.Close() : Continue For
+                                        name.Text = workbook
+                                        AllControls(dialog).OfType(Of Button).First(Function(button) button.Text = "Save").PerformClick()
+                                    Next
+                                End Sub
+        ManageModelData.SetResourceManager(New VestLocalization.ResManager)
+        Using screen As New ManageModelData(True, False)
+            screen.Show()
+            ToolItem(screen, "tsbExport").PerformClick()
+        End Using
+        answer.Dispose()
+
+        Using book As New ClosedXML.Excel.XLWorkbook(workbook)
+            Dim sheet = book.Worksheet(1)
+            Dim column As Integer = sheet.Row(1).CellsUsed().Single(Function(cell) cell.GetString() = "Symbol4").Address.ColumnNumber
+            Assert.Contains("DV-10", sheet.Row(2).CellsUsed().Select(Function(cell) cell.GetString()))
+            Assert.Equal("DV4", sheet.Cell(2, column).GetString())
+        End Using
+    End Sub
+
+    Private Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(child) {child}.Concat(AllControls(child)))
+    End Function
+
+    Private Shared Function ToolItem(ByVal parent As Control, ByVal name As String) As ToolStripItem
+        Return AllControls(parent).OfType(Of ToolStrip).SelectMany(Function(strip) strip.Items.Find(name, True)).First()
+    End Function
 End Class
