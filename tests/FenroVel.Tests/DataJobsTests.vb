@@ -196,6 +196,30 @@ Public Class DataJobsTests
         End Using
     End Sub
 
+    ''' <summary>A symbol's type and stackable flag changed on the symbol properties screen are stored in its library.</summary>
+    <Fact>
+    Public Sub SymbolPropertiesChangedOnTheSymbolScreen()
+        Dim library As String = Path.Combine(LibraryFolder, "Symbol Library", "Miscellaneous Symbols", "MenuData", "Miscellaneous Symbols.mdb")
+        Using data As New LibrariesData(library, DataFolder)
+            Assert.True(data.AddNewSymbolData("DV-1", 1, "Valves", "Directional Valve", "Hydraulic", False))
+        End Using
+        EditSymbolProperties.SetResourceManager(New VestLocalization.ResManager)
+        Using screen As New EditSymbolProperties("DV-1", library, 1, False)
+            screen.Show()
+            Dim type As ComboBox = screen.Controls.Find("cmbComponentType", True)(0)
+            Assert.Equal("Directional Valve", type.Text)
+            type.SelectedItem = "Pump"
+            CType(screen.Controls.Find("chkIsStackable", True)(0), CheckBox).Checked = True
+            CType(screen.Controls.Find("butOK", True)(0), Button).PerformClick()
+            Assert.Equal(DialogResult.OK, screen.DialogResult)
+        End Using
+        Using data As New LibrariesData(library, DataFolder)
+            Dim symbol As DataRow = data.GetSymbolDetailsByDrawingName("DV-1").Rows(0)
+            Assert.Equal(2, CInt(symbol("ComponentTypeID")))
+            Assert.True(CBool(symbol("IsStackable")))
+        End Using
+    End Sub
+
     Private Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control).SelectMany(Function(child) {child}.Concat(AllControls(child)))
     End Function
