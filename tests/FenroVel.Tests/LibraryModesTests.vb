@@ -9,7 +9,7 @@ Imports System.Data.OleDb
 ''' <summary>The settings that the data classes read late-bound from the utility object they are given.</summary>
 Public Class SqlServerLibrarySettings
     Public ReadOnly Property UseSQLLibrary As Boolean = True
-    Public ReadOnly Property SQLServerName As String = "127.0.0.1"
+    Public ReadOnly Property SQLServerName As String = "localhost"
     Public ReadOnly Property SQLUserName As String = String.Empty
     Public ReadOnly Property SQLPassword As String = String.Empty
     Public ReadOnly Property SQLComponentData As String = "ComponentData"

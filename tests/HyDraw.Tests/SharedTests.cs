@@ -34,7 +34,7 @@ namespace HyDraw.Tests
             // As the Options dialog saves a SQL Server library and the proxy.
             var options = new CUtility();
             options.UseSQLLibrary = true;
-            options.SQLServerName = "127.0.0.1";
+            options.SQLServerName = "localhost";
             options.SQLUserName = "dXNlcg==";
             options.SQLComponentData = "ComponentData";
             options.SaveConfigFile("");
@@ -44,7 +44,7 @@ namespace HyDraw.Tests
             string host = "", port = "", user = "", password = "";
             bool proxy = false, authentication = false;
             Assert.True(next.UseSQLLibrary);
-            Assert.Equal("127.0.0.1", next.SQLServerName);
+            Assert.Equal("localhost", next.SQLServerName);
             Assert.Equal("dXNlcg==", next.SQLUserName);
             Assert.Equal("ComponentData", next.SQLComponentData);
             Assert.True(next.ReadProxySettings(ref host, ref port, ref user, ref password, ref proxy, ref authentication));
