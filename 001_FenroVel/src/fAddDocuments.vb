@@ -365,11 +365,12 @@ Public Class fAddDocuments
 
     ''' <summary>
     ''' CheckedChanged is raised on uncheck as well as check, so both this handler and
-    ''' WebDocument_CheckedChanged run on every switch. A SplitContainer collapses only one panel at
-    ''' a time, so collapsing one panel shows the other.
+    ''' WebDocument_CheckedChanged run on every switch. Each shows its own panel before it collapses
+    ''' the other, as Mono's SplitContainer does not show the other panel by itself.
     ''' </summary>
     Private Sub DocumentOnLAN_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DocumentOnLAN.CheckedChanged
         Me.Height = 580
+        SplitContainer1.Panel1Collapsed = False
         SplitContainer1.Panel2Collapsed = True
         My.Settings.IsWebDocSelected = False
         My.Settings.Save()
@@ -378,6 +379,7 @@ Public Class fAddDocuments
 
     Private Sub WebDocument_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WebDocument.CheckedChanged
         Me.Height = 250
+        SplitContainer1.Panel2Collapsed = False
         SplitContainer1.Panel1Collapsed = True
         My.Settings.IsWebDocSelected = True
         My.Settings.Save()
