@@ -1,0 +1,267 @@
+' The screens that the main window opens for the library's definitions (model and design properties, connection
+' types and lines, cavities, documents, CAD files, the library path), driven as a user drives them on a library laid
+' out by library/make-library.sh: what a screen writes is listed again when it is opened anew.
+Imports System.Data.OleDb
+Imports HyDrawLibraryManager_AddGeometry
+
+Public Class ScreenJobsTests
+    Implements IDisposable
+
+    Private ReadOnly LibraryFolder As String = Path.Combine(Path.GetTempPath(), "FenroVelScreens" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly DataFolder As String = Path.Combine(LibraryFolder, "Data")
+    ''' <summary>Answers each message box with Answer and counts it; runs the dialog jobs when their dialog shows.</summary>
+    Private WithEvents Answerer As New Timer With {.Interval = 100, .Enabled = True}
+    Private Answer As DialogResult = DialogResult.OK
+    Private Messages As Integer
+    Private ReadOnly DialogJobs As New Dictionary(Of Type, Action(Of Form))
+
+    Public Sub New()
+        Dim folder As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Do Until File.Exists(Path.Combine(folder.FullName, "library", "make-library.sh"))
+            folder = folder.Parent
+        Loop
+        Dim make As Process = Process.Start(New ProcessStartInfo("bash", """" & Path.Combine(folder.FullName, "library", "make-library.sh") & """ """ & LibraryFolder & """") With {.UseShellExecute = False})
+        make.WaitForExit()
+        Assert.Equal(0, make.ExitCode)
+        ' The screens open the library of the settings, which the data classes keep in DataFodlerPath.
+        MComponent.DataFodlerPath = DataFolder
+        ' The definition screens share one resource manager (ItemListEditor's).
+        ComponentModelProperties.SetResourceManager(New VestLocalization.ResManager)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Answerer.Dispose()
+        OleDbConnection.ReleaseObjectPool()
+        Directory.Delete(LibraryFolder, True)
+    End Sub
+
+    Private Sub Answerer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Answerer.Tick
+        For Each dialog As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If dialog.GetType().Name = "MessageBoxForm" Then
+                Messages += 1
+                dialog.DialogResult = Answer
+            ElseIf DialogJobs.ContainsKey(dialog.GetType()) Then
+                Dim job As Action(Of Form) = DialogJobs(dialog.GetType())
+                DialogJobs.Remove(dialog.GetType())
+                job(dialog)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Shows the screen as the main window does, runs the job on it and closes it.</summary>
+    Private Shared Sub Run(Of T As Form)(ByVal screen As T, ByVal job As Action(Of T))
+        screen.Show()
+        Try
+            job(screen)
+        Finally
+            screen.Close()
+            screen.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Function Find(Of T As Control)(ByVal screen As Form, ByVal name As String) As T
+        Return screen.Controls.Find(name, True).Cast(Of T).Single()
+    End Function
+
+    Private Shared Function Listed(ByVal screen As Form) As String()
+        Return Find(Of ListBox)(screen, "lbItems").Items.Cast(Of Object).Select(Function(item) item.ToString).ToArray
+    End Function
+
+    Private Shared Sub Click(ByVal screen As Form, ByVal button As String)
+        Find(Of ToolStrip)(screen, "ToolStrip1").Items(button).PerformClick()
+    End Sub
+
+    ''' <summary>New, the name and the category typed, Save.</summary>
+    Private Shared Function Add(ByVal screen As ItemListEditor, ByVal name As String, Optional ByVal category As String = Nothing) As Boolean
+        Click(screen, "tbsAddNew")
+        Find(Of TextBox)(screen, "txtName").Text = name
+        If category IsNot Nothing Then Find(Of ComboBox)(screen, "cmbCategory").Text = category
+        Return screen.SaveItem()
+    End Function
+
+    ''' <summary>Selects the item, then types the new name (and category) and saves, or ticks the link list as given.</summary>
+    Private Shared Function Edit(ByVal screen As ItemListEditor, ByVal item As String, Optional ByVal name As String = Nothing, Optional ByVal category As String = Nothing, Optional ByVal link As String = Nothing) As Boolean
+        Find(Of ListBox)(screen, "lbItems").SelectedItem = item
+        If link IsNot Nothing Then
+            Dim links As CheckedListBox = Find(Of CheckedListBox)(screen, "clbLinks")
+            links.SetItemChecked(links.Items.IndexOf(link), True)
+        End If
+        If category IsNot Nothing Then Find(Of ComboBox)(screen, "cmbCategory").Text = category
+        If name Is Nothing Then Return True
+        Find(Of TextBox)(screen, "txtName").Text = name
+        Return screen.SaveItem()
+    End Function
+
+    Private Shared Function Linked(ByVal screen As Form) As String()
+        Return Find(Of CheckedListBox)(screen, "clbLinks").CheckedItems.Cast(Of Object).Select(Function(item) item.ToString).ToArray
+    End Function
+
+    <Fact>
+    Public Sub ModelPropertyAddedAndLinkedToAComponentTypeIsListedOnReopening()
+        Dim componentType As String = Nothing
+        Run(New ComponentModelProperties(False, False, True), Sub(screen)
+                                                                  Assert.True(Add(screen, "Seal Material"))
+                                                                  componentType = Find(Of CheckedListBox)(screen, "clbLinks").Items(0).ToString
+                                                                  Edit(screen, "Seal Material", link:=componentType)
+                                                              End Sub)
+        Run(New ComponentModelProperties(False, False, True), Sub(screen)
+                                                                  Assert.Equal({"Seal Material"}, Listed(screen))
+                                                                  Edit(screen, "Seal Material")
+                                                                  Assert.Equal({componentType}, Linked(screen))
+                                                              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DesignPropertyAddedAndRenamed()
+        Run(New ComponentDesignProperties(False, False), Sub(screen)
+                                                             Assert.True(Add(screen, "Stroke"))
+                                                             Assert.True(Edit(screen, "Stroke", "Max Stroke"))
+                                                         End Sub)
+        Run(New ComponentDesignProperties(False, False), Sub(screen) Assert.Equal({"Max Stroke"}, Listed(screen)))
+    End Sub
+
+    ''' <summary>A connection property is added, linked to a connection line and deleted with its link after a Yes.</summary>
+    <Theory, InlineData(False), InlineData(True)>
+    Public Sub ConnectionPropertyAddedLinkedAndDeleted(ByVal design As Boolean)
+        Dim Open = Function() If(design, New fConnectionDesignProperties(False), New fConnectionModelProperties(False))
+        Run(Open(), Sub(screen) Assert.True(Add(screen, "Flow Rate") AndAlso Edit(screen, "Flow Rate", link:="Pressure")))
+        Run(Open(), Sub(screen)
+                          Assert.Equal({"Flow Rate"}, Listed(screen))
+                          Edit(screen, "Flow Rate")
+                          Assert.Equal({"Pressure"}, Linked(screen))
+                          Answer = DialogResult.Yes
+                          Click(screen, "tbsDelete")
+                      End Sub)
+        Run(Open(), Sub(screen) Assert.Empty(Listed(screen)))
+    End Sub
+
+    <Fact>
+    Public Sub PortPropertyRenamedButNotToTheNameOfAnother()
+        Run(New fPortModelProperties(), Sub(screen)
+                                            Assert.True(Edit(screen, "Port Size", "Port Thread"))
+                                            Assert.False(Edit(screen, "Rated Pressure", "Description"))
+                                            Assert.Equal(1, Messages)
+                                        End Sub)
+        Run(New fPortModelProperties(), Sub(screen) Assert.Equal("Port Thread", Listed(screen)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub ConnectionTypeLinkedToAConnectionProperty()
+        Run(New fConnectionModelProperties(False), Sub(screen) Assert.True(Add(screen, "Wall Thickness")))
+        Run(New DefineConnectionTypes(), Sub(screen) Edit(screen, "Pipe", link:="Wall Thickness"))
+        Run(New DefineConnectionTypes(), Sub(screen)
+                                             Edit(screen, "Pipe")
+                                             Assert.Contains("Wall Thickness", Linked(screen))
+                                         End Sub)
+    End Sub
+
+    ''' <summary>A connection line is added with the line types it is drawn as; the library's own lines stay.</summary>
+    <Fact>
+    Public Sub ConnectionLineAddedWithItsLineTypesAndTheLibrarysLinesKept()
+        Run(New DefineConnectionLines(), Sub(screen)
+                                             Assert.True(Add(screen, "Pilot"))
+                                             Edit(screen, "Pilot", link:="Hose")
+                                             Answer = DialogResult.Yes
+                                             Edit(screen, "Pressure")
+                                             Click(screen, "tbsDelete")
+                                         End Sub)
+        Run(New DefineConnectionLines(), Sub(screen)
+                                             Assert.Equal({"Pilot", "Pneumatic", "Pressure", "Wire"}, Listed(screen))
+                                             Edit(screen, "Pilot")
+                                             Assert.Equal({"Hose"}, Linked(screen))
+                                         End Sub)
+        Assert.Equal(2, Messages)
+    End Sub
+
+    ''' <summary>The cavity keeps its category; a name that exists (in any case) and an empty name are refused.</summary>
+    <Fact>
+    Public Sub CavityAddedWithItsCategoryAndNamesThatExistOrAreEmptyRefused()
+        Run(New ManageCavities(), Sub(screen)
+                                      Assert.True(Add(screen, "SAE-8", "SAE"))
+                                      Assert.False(Add(screen, "sae-8"))
+                                      Find(Of TextBox)(screen, "txtName").Text = " "
+                                      Assert.False(screen.SaveItem())
+                                      Assert.Equal(2, Messages)
+                                      Answer = DialogResult.No
+                                  End Sub)
+        Run(New ManageCavities(), Sub(screen)
+                                      Assert.Equal({"SAE-8"}, Listed(screen))
+                                      Edit(screen, "SAE-8")
+                                      Assert.Equal("SAE", Find(Of ComboBox)(screen, "cmbCategory").Text)
+                                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WebDocumentAddedThroughNewAndItsCategoryChanged()
+        Using data As New ComponentData(DataFolder)
+            data.InsertDocsDescription("Manuals")
+            data.InsertDocsDescription("Data Sheets")
+        End Using
+        DialogJobs(GetType(fAddDocuments)) = Sub(dialog)
+                                                 Find(Of RadioButton)(dialog, "WebDocument").Checked = True
+                                                 Find(Of TextBox)(dialog, "url").Text = "http://docs.example.org/manuals/valve.pdf"
+                                                 Find(Of ComboBox)(dialog, "cmbWebCategory").Text = "Manuals"
+                                                 Find(Of Button)(dialog, "AddWebDoc").PerformClick()
+                                                 dialog.Close()
+                                             End Sub
+        Run(New FManageDocuments(), Sub(screen)
+                                        Click(screen, "tbsAddNew")
+                                        Assert.Equal({"valve.pdf"}, Listed(screen))
+                                        Edit(screen, "valve.pdf", "valve-10.pdf", "Data Sheets")
+                                    End Sub)
+        Run(New FManageDocuments(), Sub(screen)
+                                        Edit(screen, "valve-10.pdf")
+                                        Assert.Equal("Data Sheets", Find(Of ComboBox)(screen, "cmbCategory").Text)
+                                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CadFilesAddedOnceAndDescribed()
+        Dim cadFile As String = Path.Combine(LibraryFolder, "valve.dwg")
+        File.WriteAllText(cadFile, String.Empty)
+        Run(New fManageCADFiles(), Sub(screen)
+                                       screen.AddFiles({cadFile, cadFile})
+                                       Assert.Equal(1, Messages)
+                                   End Sub)
+        Run(New fManageCADFiles(), Sub(screen) Assert.True(Edit(screen, "valve.dwg", "valve.dwg", "Body")))
+        Run(New fManageCADFiles(), Sub(screen)
+                                       Assert.Equal({"valve.dwg"}, Listed(screen))
+                                       Edit(screen, "valve.dwg")
+                                       Assert.Equal("Body", Find(Of ComboBox)(screen, "cmbCategory").Text)
+                                   End Sub)
+    End Sub
+
+    ''' <summary>The settings live under the user's data folder, here one of the test's own.</summary>
+    <Fact>
+    Public Sub LibraryPathTakesOnlyAFolderThatHoldsALibrary()
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(LibraryFolder, "Settings"))
+        Try
+            fSetLibraryPath.SetResourceManager(New VestLocalization.ResManager)
+            Using screen As New fSetLibraryPath()
+                Dim formerPath As String = New HyDrawLibraryManager_Utility.CUtility().DataPath
+                Assert.False(screen.SetLibraryPath(Path.Combine(LibraryFolder, "Symbol Library")))
+                Assert.Equal(formerPath, New HyDrawLibraryManager_Utility.CUtility().DataPath)
+                Assert.True(screen.SetLibraryPath(LibraryFolder))
+                Assert.Equal(DataFolder, New HyDrawLibraryManager_Utility.CUtility().DataPath)
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("XDG_DATA_HOME", Nothing)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DataOfAnOlderReleaseUpdated()
+        Using data As New ComponentData(DataFolder)
+            Call New OleDbCommand("ALTER TABLE ComponentTypes DROP COLUMN IsSubSystems", data.oConn).ExecuteNonQuery()
+            Assert.False(data.IsDataAlreadyMigratedInCAD2018())
+        End Using
+        Using screen As New FUpdateData(DataFolder)
+            screen.Show()
+            Find(Of Button)(screen, "butUpdate").PerformClick()
+            Assert.Equal(DialogResult.OK, screen.DialogResult)
+        End Using
+        Using data As New ComponentData(DataFolder)
+            Assert.True(data.IsDataAlreadyMigratedInCAD2018())
+        End Using
+    End Sub
+End Class
