@@ -193,7 +193,7 @@ Public Class fAddDocuments
                     If subFolderPath = TxtPath.Text Then
                         subFolderPath = String.Empty
                     Else
-                        subFolderPath = subFolderPath.Replace(TxtPath.Text + "\", String.Empty)
+                        subFolderPath = subFolderPath.Replace(TxtPath.Text + Path.DirectorySeparatorChar, String.Empty)
                     End If
                     ' An existing name is replaced only after the user answers Yes; No skips that
                     ' file. A failed insert or update shows a message and the loop goes on with
