@@ -11,6 +11,7 @@ using Xunit;
 
 namespace HyDraw.Tests
 {
+    [Collection("Settings folder")]
     public class SharedTests : IDisposable
     {
         private readonly string mvarHome = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName());
