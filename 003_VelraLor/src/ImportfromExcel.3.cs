@@ -67,8 +67,9 @@ public partial class ImportfromExcel : Form
                     { headerList[headerList.IndexOf(k)] = MapProp[k]; }
                 }
             }
-            // FindColumnIndexFromExcel returns 0 when it finds no match, so the first sheet column
-            // is used as the model code column in that case.
+            // With a header row, FindColumnIndexFromExcel returns 0 when it finds no match, so the
+            // first sheet column is used as the model code column in that case. Without one, the
+            // mapped name is the generic column name, which the table's columns carry.
             var IndexOfModelCode = ChkMyDataHasHeader.Checked ? FindColumnIndexFromExcel(FindColumnNameInExcelUsingTag()) : oExcelTable.Columns.IndexOf(FindColumnNameInExcelUsingTag());
             String ColumnNames = oExcelTable.Columns[IndexOfModelCode].ColumnName;
             var excelModelCodeList = oExcelTable.AsEnumerable().Select(row => row.Field<string>(ColumnNames)).ToList();
