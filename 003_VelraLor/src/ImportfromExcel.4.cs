@@ -408,12 +408,11 @@ namespace VelraLor
             }
 
             int TagNo;
-            // The stored component type is looked up among the selected column names. Only an
-            // index above zero restores it. Both -1 for a missing name and 0 for the first column
-            // clear the text box.
+            // The stored component type is looked up among the selected column names. A found
+            // index restores it; -1 for a missing name clears the text box.
             TagNo = ColumnsSelectedToImport.IndexOf(propertySetings.ComponentType);
             // if type found assign it to 
-            if (TagNo > 0)
+            if (TagNo >= 0)
             {
                 // The Tag holds the list index that ShowHideGridViewRow later uses as a grid row
                 // number.
@@ -504,7 +503,7 @@ namespace VelraLor
                 for (i = 0; i <= loopTo; i++)
                 {
                     var connColumn = ConnPropertySetings.propertyFormats.Columns[i];
-                    if ((connColumn.ColumnName ?? "") == (ColumnName ?? "") && !string.IsNullOrEmpty(connColumn.HyDrawPropertyName))
+                    if (connColumn is object && (connColumn.ColumnName ?? "") == (ColumnName ?? "") && !string.IsNullOrEmpty(connColumn.HyDrawPropertyName))
                     {
                         return connColumn.HyDrawPropertyName.Trim();
                     }
@@ -521,7 +520,7 @@ namespace VelraLor
                 for (i = 0; i <= loopTo; i++)
                 {
                     var modelColumn = propertySetings.propertyFormats.Columns[i];
-                    if ((modelColumn.ColumnName ?? "") == (ColumnName ?? "") && !string.IsNullOrEmpty(modelColumn.HyDrawPropertyName))
+                    if (modelColumn is object && (modelColumn.ColumnName ?? "") == (ColumnName ?? "") && !string.IsNullOrEmpty(modelColumn.HyDrawPropertyName))
                     {
                         return modelColumn.HyDrawPropertyName.Trim();
                     }
