@@ -41,7 +41,11 @@ CREATE TABLE InterfaceEmptyCavity (InterfaceCavityID INTEGER CONSTRAINT PrimaryK
 CREATE TABLE InterfaceCavityPropertyValue (InterfaceCavityID long, PropertyID long, PropertyValue TEXT(255) COLLATE NOCASE);
 
 -- The rows the program looks up by name. Applications: 1 Hydraulic, 2 Pneumatic, 3 Electrical.
-INSERT INTO LastUsedPropertyID (LastModelPropId, LastDesignPropId) VALUES (0, 0);
+-- The mandatory model properties: every model stores them in Components / Manufacturer.
+INSERT INTO Properties (PropertyID, InternalName, DisplayName, PropertyDataType, UnitCategory, MandatoryItem, InternalFieldName, TableName) VALUES
+  (1, 'ModelCode', 'Model Code', 1, 0, -1, 'ModelCode', 'Components'), (2, 'Manufacturer', 'Manufacturer', 1, 0, -1, 'Manufacturer', 'Manufacturer'),
+  (3, 'Description', 'Description', 1, 0, -1, 'Description', 'Components'), (4, 'BaseModel', 'Model Family', 1, 0, -1, 'BaseModel', 'Components');
+INSERT INTO LastUsedPropertyID (LastModelPropId, LastDesignPropId) VALUES (4, 0);
 INSERT INTO ComponentTypeGroup (ID, GroupInternalName, GroupDisplayName, IsHydraulic, IsPneumatic, IsElectrical, IsAccessory, IsSubSystems, MediumCode) VALUES
   (1, 'ValvesH', 'Valves', -1, 0, 0, 0, 0, 'H'),
   (2, 'ValvesP', 'Valves', 0, -1, 0, 0, 0, 'P'),

@@ -105,7 +105,7 @@ Public Class ScreenJobsTests
                                                                   Edit(screen, "Seal Material", link:=componentType)
                                                               End Sub)
         Run(New ComponentModelProperties(False, False, True), Sub(screen)
-                                                                  Assert.Equal({"Seal Material"}, Listed(screen))
+                                                                  Assert.Contains("Seal Material", Listed(screen))
                                                                   Edit(screen, "Seal Material")
                                                                   Assert.Equal({componentType}, Linked(screen))
                                                               End Sub)

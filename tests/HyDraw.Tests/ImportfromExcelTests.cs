@@ -37,10 +37,6 @@ namespace HyDraw.Tests
             while (!File.Exists(Path.Combine(folder.FullName, "library", "make-library.sh"))) folder = folder.Parent;
             Run("bash", "\"" + Path.Combine(folder.FullName, "library", "make-library.sh") + "\" \"" + library + "\"");
             Run("sqlite3", "\"" + Path.Combine(library, "Data", "ComponentData.mdb") + "\" \"" +
-                "INSERT INTO Properties (PropertyID, InternalName, DisplayName, PropertyDataType, UnitCategory, MandatoryItem, InternalFieldName, TableName) VALUES " +
-                "(1,'ModelCode','Model Code',1,0,-1,'ModelCode','Components'), (2,'Manufacturer','Manufacturer',1,0,-1,'Manufacturer','Manufacturer'), " +
-                "(3,'Description','Description',1,0,-1,'Description','Components'), (4,'BaseModel','Model Family',1,0,-1,'BaseModel','Components'); " +
-                "UPDATE LastUsedPropertyID SET LastModelPropId = 4; " +
                 "INSERT INTO ComponentProperties (ComponentTypeID, PropertyID, SortKey) VALUES (2,1,1), (2,2,2), (2,3,3), (2,4,4);\"");
             Environment.SetEnvironmentVariable("HYDRAW_LIBRARY", library);
             Environment.SetEnvironmentVariable("XDG_DATA_HOME", Folder);
