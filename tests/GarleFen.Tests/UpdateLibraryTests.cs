@@ -1,5 +1,10 @@
 using System;
+using System.ComponentModel;
 using System.Data;
+using System.Data.OleDb;
+using System.Diagnostics;
+using System.Drawing;
+using System.Drawing.Imaging;
 using System.Linq;
 using System.IO;
 using System.Reflection;
@@ -10,60 +15,101 @@ using Xunit;
 
 namespace GarleFen.Tests
 {
-    /// <summary>Web Update (004_GarleFen.UpdateLibrary): the check for updates against the server's page data, and the download into the local library.</summary>
-    public class UpdateLibraryTests
+    /// <summary>A library laid out by library/make-library.sh as the program's own (HYDRAW_LIBRARY), another as the
+    /// server's copy, and the online service stand-in (stubs/OnlineService) answering from the server's copy at the
+    /// address that the appsettings.json beside GarleFen names.</summary>
+    public sealed class LibraryAndService : IDisposable
     {
+        public readonly string Root = Path.Combine(Path.GetTempPath(), "GarleFenTests" + Guid.NewGuid().ToString("N"));
+        public string Local => Path.Combine(Root, "local");
+        public string Server => Path.Combine(Root, "server");
+        private readonly Process service;
+
+        public LibraryAndService()
+        {
+            string dir = AppDomain.CurrentDomain.BaseDirectory;
+            while (!File.Exists(Path.Combine(dir, "library", "make-library.sh")))
+                dir = Path.GetDirectoryName(dir);
+            foreach (string library in new[] { Local, Server })
+                Process.Start(new ProcessStartInfo("bash", "\"" + Path.Combine(dir, "library", "make-library.sh") + "\" \"" + library + "\"") { UseShellExecute = false }).WaitForExit();
+            Environment.SetEnvironmentVariable("HYDRAW_LIBRARY", Local);
+
+            string bin = Path.GetDirectoryName(typeof(UpdateLibrary).Assembly.Location);
+            service = Process.Start(new ProcessStartInfo("mono", "\"" + Path.Combine(bin, "OnlineService.exe") + "\" \"" + Path.Combine(bin, "appsettings.json") + "\" \"" + Server + "\"")
+                { UseShellExecute = false, RedirectStandardOutput = true });
+            Assert.StartsWith("Online service stand-in listening", service.StandardOutput.ReadLine());
+        }
+
+        public void Dispose()
+        {
+            service.Kill();
+            service.WaitForExit();
+            OleDbConnection.ReleaseObjectPool();
+            Directory.Delete(Root, true);
+        }
+    }
+
+    /// <summary>Web Update (004_GarleFen.UpdateLibrary): the check for updates against the server's page data, and the download into the local library.</summary>
+    public class UpdateLibraryTests : IClassFixture<LibraryAndService>
+    {
+        private const string Library = "Miscellaneous Symbols";
         private static readonly string[] PageColumns = { "DrawingName", "NodeID", "Path", "ComponentTypeID", "ApplicationID", "IsStackable", "DateCreated", "DateModified", "DisplayOrder", "VESTModified", "ModifiedBy" };
+        private readonly LibraryAndService fixture;
 
-        /// <summary>The local GN_PAGEDATA rows as the library database gives them.</summary>
-        private static DataTable LocalPage(params object[][] rows)
+        public UpdateLibraryTests(LibraryAndService fixture)
         {
-            var table = new DataTable("tempTable");
-            Type[] types = { typeof(string), typeof(int), typeof(string), typeof(int), typeof(int), typeof(bool), typeof(DateTime), typeof(DateTime), typeof(int), typeof(DateTime), typeof(string) };
-            for (int i = 0; i < PageColumns.Length; i++)
-                table.Columns.Add(PageColumns[i], types[i]);
-            foreach (object[] row in rows)
-                table.Rows.Add(row);
-            return table;
+            this.fixture = fixture;
         }
 
-        /// <summary>The server's rows as the service reply gives them: every value as text.</summary>
-        private static DataTable ServerPage(DataTable local)
+        /// <summary>Writes the symbols (name, date modified) into a library's page data, each with a gif in Symbols/Valves.</summary>
+        private static string AddSymbols(string root, params (string Name, string Modified)[] symbols)
         {
-            var table = new DataTable("GN_PAGEDATA");
-            foreach (string column in PageColumns)
-                table.Columns.Add(column, typeof(string));
-            foreach (DataRow row in local.Rows)
-                table.Rows.Add(row.ItemArray.Select(v => (object)Convert.ToString(v)).ToArray());
-            return table;
-        }
-
-        private static object[] Symbol(string name, int node, DateTime modified)
-        {
-            var created = new DateTime(2024, 1, 1, 10, 0, 0);
-            return new object[] { name, node, "Valves", 1, 1, false, created, modified, 1, modified, "VEST" };
+            string database = Path.Combine(root, "Symbol Library", Library, "MenuData", Library + ".mdb");
+            string gifs = Path.Combine(root, "Symbol Library", Library, "Symbols", "Valves", "Valvesgif");
+            Directory.CreateDirectory(gifs);
+            using (var connection = new SqliteConnection("Data Source=" + database))
+            {
+                connection.Open();
+                new SqliteCommand("INSERT INTO MenuData VALUES (1, 'Valves', 0, 0, 1, '" + G(1) + "')", connection).ExecuteNonQuery();
+                foreach (var symbol in symbols)
+                {
+                    var insert = new SqliteCommand("INSERT INTO GN_PAGEDATA VALUES (@name, 1, 'Valves', 1, 1, 0, '2024-01-01 10:00:00', @modified, 1, @modified, 'VEST')", connection);
+                    insert.Parameters.AddWithValue("@name", symbol.Name);
+                    insert.Parameters.AddWithValue("@modified", symbol.Modified);
+                    insert.ExecuteNonQuery();
+                    using (var image = new Bitmap(8, 8))
+                        image.Save(Path.Combine(gifs, symbol.Name + ".gif"), ImageFormat.Gif);
+                }
+            }
+            return database;
         }
 
         [Fact]
         public void CheckForUpdatesFindsTheNewAndTheChangedSymbols()
         {
-            var old = new DateTime(2024, 1, 1, 10, 0, 0);
-            var later = new DateTime(2025, 3, 1, 9, 30, 0);
-            DataTable local = LocalPage(Symbol("V1", 1, old), Symbol("V2", 1, old), Symbol("V3", 1, old));
-            DataTable server = ServerPage(LocalPage(Symbol("V1", 1, old), Symbol("V2", 1, later), Symbol("V3", 1, old), Symbol("V4", 1, later), Symbol("V5", 2, later)));
+            // The configurator names appsettings.json by a Windows path: the program runs under MONO_IOMAP=all (.ci/run).
+            Assert.True(Environment.GetEnvironmentVariable("MONO_IOMAP") == "all", "run under MONO_IOMAP=all, as .ci/run does");
+            string old = "2024-01-01 10:00:00", later = "2025-03-01 09:30:00";
+            string local = AddSymbols(fixture.Local, ("V1", old), ("V2", old), ("V3", old));
+            AddSymbols(fixture.Server, ("V1", old), ("V2", later), ("V3", old), ("V4", later), ("V5", later));
+            Set("oLibraryData", new LibrariesData(local, string.Empty, null, 0));
 
-            // The same steps as the check for updates (mode 1 of the form's worker).
-            Type module = typeof(UpdateLibrary).Assembly.GetType("GarleFen.PublicModule");
-            module.GetField("LocalPAGEDATA").SetValue(null, local);
+            // The check for updates (mode 1 of the form's worker) for the library, against the service.
             var form = new UpdateLibrary();
-            DataTable newAndModified = form.FetchNewAndModifiedSymbolsFromServer(server, local);
-            DataTable newSymbols = form.FetchNewSymbolsFromServer(server.Copy(), local.Copy());
-            DataTable modified = form.FetchModifiedSymbolsFromServer(newAndModified, newSymbols);
-            modified = (DataTable)typeof(UpdateLibrary).GetMethod("RemoveUpdatedRow", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form, new object[] { modified });
+            typeof(UpdateLibrary).GetField("ComLibraryName", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(form, Library);
+            typeof(UpdateLibrary).GetField("ModeForbackgrndWorker", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(form, 1);
+            typeof(UpdateLibrary).GetMethod("backgrndWorker_DoWork", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form, new object[] { null, new DoWorkEventArgs(null) });
 
-            Assert.Equal(new[] { "V4", "V5" }, newSymbols.Rows.Cast<DataRow>().Select(r => r["DrawingName"]));
-            Assert.Equal(new[] { "V2" }, modified.Rows.Cast<DataRow>().Select(r => r["DrawingName"]));
+            Assert.Null(Get("ServiceEx"));
+            Assert.Equal(new[] { "V4", "V5" }, ((DataTable)Get("NewsymbolDT")).Rows.Cast<DataRow>().Select(r => r["DrawingName"]));
+            Assert.Equal(new[] { "V2" }, ((DataTable)Get("ModifiedSymbolDT")).Rows.Cast<DataRow>().Select(r => r["DrawingName"]));
         }
+
+        private static object Get(string field)
+        {
+            return typeof(UpdateLibrary).Assembly.GetType("GarleFen.PublicModule").GetField(field).GetValue(null);
+        }
+
         private static void Set(string field, object value)
         {
             typeof(UpdateLibrary).Assembly.GetType("GarleFen.PublicModule").GetField(field).SetValue(null, value);
@@ -82,12 +128,12 @@ namespace GarleFen.Tests
         private static string G(int n) => new Guid(n, 0, 0, new byte[8]).ToString();
 
         /// <summary>A new local symbol library (the shipped schema) with the folders Valves (holding Check) and Pumps.</summary>
-        private static string NewLibrary()
+        private string NewLibrary()
         {
             string dir = AppDomain.CurrentDomain.BaseDirectory;
             while (!File.Exists(Path.Combine(dir, "library", "SymbolLibrary.sql")))
                 dir = Path.GetDirectoryName(dir);
-            string file = Path.Combine(Path.GetTempPath(), "UpdateLibraryTests-" + Guid.NewGuid().ToString("N") + ".mdb");
+            string file = Path.Combine(fixture.Root, "UpdateLibraryTests.mdb");
             using (var connection = new SqliteConnection("Data Source=" + file))
             {
                 connection.Open();
@@ -100,7 +146,7 @@ namespace GarleFen.Tests
         [Fact]
         public void DownloadedSymbolGoesIntoItsServerFolderAddedToTheLocalMenu()
         {
-            var library = new LibrariesData(NewLibrary(), string.Empty, null, 0);
+            var library = new LibrariesData(NewLibrary(), Path.Combine(fixture.Local, "Data"), null, 0);
             Set("oLibraryData", library);
             // The server's menu, with its own node IDs: the symbol sits in Shuttle (9), new, after Check (8) in Valves (3).
             Set("tempMenuDataTable", Strings("MenuData", new[] { "NodeID", "NodeName", "ParentID", "IsStackable", "SortOrder", "FolderID" },
