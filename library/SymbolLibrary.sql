@@ -6,4 +6,6 @@ CREATE TABLE MenuData (NodeID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, NodeNam
 CREATE TABLE GN_PAGEDATA (DrawingName TEXT(255) COLLATE NOCASE, NodeID long, Path TEXT(255) COLLATE NOCASE, ComponentTypeID long, ApplicationID long, IsStackable YESNO NOT NULL DEFAULT 0,
   DateCreated DATETIME, DateModified DATETIME, DisplayOrder integer, VESTModified DATETIME, ModifiedBy TEXT(255) COLLATE NOCASE);
 CREATE TABLE Last_Update_Info (Item_Name char(25) COLLATE NOCASE, Update_Date Date);
+-- The Web Update stamps these rows by name (never set: the library was never updated).
+INSERT INTO Last_Update_Info (Item_Name, Update_Date) VALUES ('Server_Time', NULL), ('Update_Client_Time', NULL), ('Server_Time_DWG', NULL), ('Update_Client_Time_DWG', NULL);
 CREATE TABLE Last_Import_Info (Item_Name char(25) COLLATE NOCASE, Update_Date Date);

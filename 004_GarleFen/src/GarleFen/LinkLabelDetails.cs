@@ -311,7 +311,7 @@ namespace GarleFen
 			this.Controls.Add(this.LblUM);
 			this.Controls.Add(this.LblMB);
 			this.Controls.Add(this.LblVM);
-			this.ForeColor = SystemColors.ActiveCaptionText;
+			this.ForeColor = SystemColors.ControlText;
 			this.FormBorderStyle = FormBorderStyle.Fixed3D;
 			this.MaximizeBox = false;
 			this.MinimizeBox = false;

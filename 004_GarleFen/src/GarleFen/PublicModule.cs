@@ -601,7 +601,7 @@ namespace GarleFen
 				}
 				try
 				{
-					DataRow[] array = dataTable2.Select("ComponentTypeID=" + serverComponentTypeID);
+					DataRow[] array = dataTable2.Select("ComponentTypeID='" + serverComponentTypeID + "'");
 					if (array.Length != 0)
 					{
 						dataRow = array[0];

@@ -35,7 +35,10 @@ namespace GarleFen
             lstComponentTypes.Size = new Size(276, 280);
             using (ComponentData compData = new ComponentData())
             {
-                lstComponentTypes.Items.AddRange(compData.GetComponentTypeList(appType, false, false));
+                // The list holds one empty slot past the last name (and is null when there is none).
+                foreach (string type in compData.GetComponentTypeList(appType, false, false) ?? new string[0])
+                    if (type != null)
+                        lstComponentTypes.Items.Add(type);
             }
             var butOK = new Button { Text = "OK", DialogResult = DialogResult.OK, Location = new Point(132, 304), Size = new Size(75, 26), Enabled = false };
             var butCancel = new Button { Text = "Cancel", DialogResult = DialogResult.Cancel, Location = new Point(213, 304), Size = new Size(75, 26) };

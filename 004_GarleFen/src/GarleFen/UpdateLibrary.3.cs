@@ -316,8 +316,9 @@ namespace GarleFen
 					{
 						// Select returns an array of matching rows. When the ID is missing from
 						// the table, GetValue(0) throws and the catch below skips the rest of that
-						// row, so the row keeps its server ID.
-						dr = (System.Data.DataRow)PublicModule.HydComponentTypes.Select("ComponentTypeID=" + oldCompTypeID.ToString()).GetValue(0);
+						// row, so the row keeps its server ID. The reply's columns are text (it is read
+						// without its schema), so the ID is compared as text.
+						dr = (System.Data.DataRow)PublicModule.HydComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
 						// Under the Italian culture the Italian type name is used, so the local
 						// lookup compares names in the user's language.
 						if (PublicModule.oUtility.Language == "it-IT")
@@ -365,7 +366,7 @@ namespace GarleFen
 					{
 						// Pneumatic rows follow the same steps as the hydraulic branch, using the
 						// pneumatic type table and assignments.
-						dr = (System.Data.DataRow)PublicModule.PneumComponentTypes.Select("ComponentTypeID=" + oldCompTypeID.ToString()).GetValue(0);
+						dr = (System.Data.DataRow)PublicModule.PneumComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
 						if (PublicModule.oUtility.Language == "it-IT")
 						{
 							CompType = Conversions.ToString(dr["ComponentType_IT"]);
@@ -401,7 +402,7 @@ namespace GarleFen
 					{
 						// Electrical rows follow the same steps, using the electrical type table
 						// and assignments.
-						dr = (System.Data.DataRow)PublicModule.ElectComponentTypes.Select("ComponentTypeID=" + oldCompTypeID.ToString()).GetValue(0);
+						dr = (System.Data.DataRow)PublicModule.ElectComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
 						if (PublicModule.oUtility.Language == "it-IT")
 						{
 							CompType = Conversions.ToString(dr["ComponentType_IT"]);
@@ -470,7 +471,7 @@ namespace GarleFen
 					{
 						int modifiedIndex = Conversions.ToInteger(ModifiedRowIndices[i]);
 						int oldCompTypeID = Conversions.ToInteger(PublicModule.PageDataTableWithUpdates.Rows[modifiedIndex]["ComponentTypeID"]);
-						System.Data.DataRow dr = (System.Data.DataRow)PublicModule.HydComponentTypes.Select("ComponentTypeID=" + oldCompTypeID.ToString()).GetValue(0);
+						System.Data.DataRow dr = (System.Data.DataRow)PublicModule.HydComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
 						string CompType;
 						if (PublicModule.oUtility.Language == "it-IT")
 						{
@@ -505,7 +506,7 @@ namespace GarleFen
 					{
 						int modifiedIndex = Conversions.ToInteger(ModifiedRowIndices[i]);
 						int oldCompTypeID = Conversions.ToInteger(PublicModule.PageDataTableWithUpdates.Rows[modifiedIndex]["ComponentTypeID"]);
-						System.Data.DataRow dr = (System.Data.DataRow)PublicModule.PneumComponentTypes.Select("ComponentTypeID=" + oldCompTypeID.ToString()).GetValue(0);
+						System.Data.DataRow dr = (System.Data.DataRow)PublicModule.PneumComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
 						string CompType;
 						if (PublicModule.oUtility.Language == "it-IT")
 						{
@@ -540,7 +541,7 @@ namespace GarleFen
 					{
 						int modifiedIndex = Conversions.ToInteger(ModifiedRowIndices[i]);
 						int oldCompTypeID = Conversions.ToInteger(PublicModule.PageDataTableWithUpdates.Rows[modifiedIndex]["ComponentTypeID"]);
-						System.Data.DataRow dr = (System.Data.DataRow)PublicModule.ElectComponentTypes.Select("ComponentTypeID=" + oldCompTypeID.ToString()).GetValue(0);
+						System.Data.DataRow dr = (System.Data.DataRow)PublicModule.ElectComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
 						string CompType;
 						if (PublicModule.oUtility.Language == "it-IT")
 						{
