@@ -170,5 +170,20 @@ namespace GarleFen.Tests
             Assert.Equal("VEST", symbol["ModifiedBy"]);
             library.Dispose();
         }
+
+        [Fact]
+        public void ServerComponentTypeBecomesTheLocalTypeOfTheSameName()
+        {
+            // The server's hydraulic types as its reply gives them (text); its "Cylinder" is 20, the library's is 3.
+            Set("HydComponentTypes", Strings("ComponentTypes", new[] { "ComponentTypeID", "ComponentType" },
+                new[] { "1", "Directional Valve" }, new[] { "2", "Pump" }, new[] { "4", "Motor Pump Adapter" }, new[] { "8", "Power Unit" }, new[] { "20", "Cylinder" }));
+            DataTable rows = Strings("GN_PAGEDATA", PageColumns,
+                new[] { "Double Acting", "9", "Cylinders", "20", "1", "False", "2025-02-01 10:00:00", "2025-02-01 10:00:00", "1", "2025-02-01 10:00:00", "VEST" });
+            Set("PageDataTableWithUpdates", rows);
+
+            var form = new UpdateLibrary();
+            Assert.True((bool)typeof(UpdateLibrary).GetMethod("CheckAndUpdateComponentTypes", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form, null));
+            Assert.Equal(3, Convert.ToInt32(rows.Rows[0]["ComponentTypeID"]));
+        }
     }
 }
