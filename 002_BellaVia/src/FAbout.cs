@@ -149,7 +149,7 @@ namespace BellaVia
                     // "A\B\C" failing becomes a retry of "A\B" with rmvdPart "\C".
                     if (keyAdrs.Contains("\\") || parentKey.GetSubKeyNames().Contains(keyAdrs))
                     {
-                        var rmvdString = keyAdrs.Split("\\").Last();
+                        var rmvdString = keyAdrs.Split('\\').Last();
                         keyAdrs = keyAdrs.Replace("\\" + rmvdString, string.Empty);
                         if (!rmvdPart.Contains(rmvdString))
                             rmvdPart = "\\" + rmvdString + rmvdPart;

@@ -248,10 +248,10 @@ namespace BellaVia
             // still false.
             if (GeneralData_Addin.oConn.State == 0)
                 return;
-            // The code goes on only when isLibraryExist returns true for the new name. A false
+            // The code goes on only when isLibraryExist returns false for the new name. A true
             // result disposes the data object and returns after showing strReturnParentID as the
             // message.
-            if (!GeneralData_Addin.isLibraryExist(strNewLibrary))
+            if (GeneralData_Addin.isLibraryExist(strNewLibrary))
             {
                 MessageBox.Show(strReturnParentID, this.Text);
                 GeneralData_Addin.Dispose();
@@ -261,7 +261,7 @@ namespace BellaVia
 
             
             // The record is renamed first; a false result returns before the folder is touched.
-            if (GeneralData_Addin.EditLibrary(LibraryID, strNewLibrary))
+            if (GeneralData_Addin.EditLibrary(Conversions.ToInteger(LibraryID), strNewLibrary))
             {
 
             }
@@ -296,6 +296,7 @@ namespace BellaVia
             for (i = 0; i <= iCount; i += 1)
             {
                 strLibraryName = MExplorer.myLibrary.get_GetLibraryName(i);
+                ComboBoxLibraryName.Items.Add(strLibraryName);
             }
             if (ComboBoxLibraryName.Items.Count > 0)
                 ComboBoxLibraryName.Text = Conversions.ToString(ComboBoxLibraryName.Items[0]);

@@ -30,7 +30,7 @@ namespace BellaVia
                 if (windManageComponents == null)
                 {
                     ComponentLibraryManager.SetResourceManager(OresManager);
-                    windManageComponents = new ComponentLibraryManager(false, "Hydraulic", false);
+                    windManageComponents = new ComponentLibraryManager(false, "Hydraulic Symbols", false);
                     windManageComponents.Text = OresManager.GetString("ComponentsSymbols");
                     windManageComponents.MdiParent = this;
                     windManageComponents.BringToFront();
@@ -432,7 +432,7 @@ namespace BellaVia
         private bool GetWebsiteLinkFromConfigurationFile()
         {
             string path = System.Reflection.Assembly.GetExecutingAssembly().CodeBase;
-            path = path.Remove(0, 8);
+            path = new Uri(path).LocalPath;
             string ApplicationPath = Path.GetDirectoryName(path)!;
             XmlDocument docPath = new XmlDocument();
             string filePath = ApplicationPath + "\\" + "HLM Config.xml";

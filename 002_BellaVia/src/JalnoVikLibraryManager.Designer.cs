@@ -1,6 +1,6 @@
 namespace BellaVia;
 
-public partial class JalnoVikLibraryManager : System.Windows.Forms.Form
+public partial class HyDrawLibraryManager : System.Windows.Forms.Form
 {
     private void CavityFootprintToolStripMenuItem_Click(object sender, System.EventArgs e)
     {

@@ -242,7 +242,6 @@ namespace BellaVia
             }
             objUtil = null;
             CurrentUnitType = 0;
-            resManager = null;
         }
         #endregion
 
