@@ -191,6 +191,8 @@ namespace BellaVia
             // Load has already read the version strings from oUtility before this call, and
             // nothing later on the form uses it.
             oUtility = null;
+            if (rtKey is null)
+                return;
             foreach (string oGUID in rtKey.GetSubKeyNames())
             {
                 try
