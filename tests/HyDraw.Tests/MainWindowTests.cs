@@ -1,0 +1,125 @@
+/*
+ * The main window of 002_BellaVia on a library laid out by library/make-library.sh, clicked as the
+ * user does. The settings file is kept in a folder of the test's own (XDG_DATA_HOME).
+ */
+using System;
+using System.Diagnostics;
+using System.IO;
+using System.Linq;
+using System.Windows.Forms;
+using BellaVia;
+using HyDrawLibraryManager_Utility;
+using Xunit;
+
+// The settings and the library are process-wide (environment, the data classes' module state).
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
+namespace HyDraw.Tests
+{
+    /// <summary>Two libraries, made once: the data classes keep the last one opened.</summary>
+    public class MainWindowLibraries : IDisposable
+    {
+        public readonly string Home = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName());
+        private readonly string mvarDataHome = Environment.GetEnvironmentVariable("XDG_DATA_HOME");
+
+        public MainWindowLibraries()
+        {
+            var root = new DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory);
+            while (!File.Exists(Path.Combine(root.FullName, "library", "make-library.sh")))
+                root = root.Parent;
+            foreach (string library in new[] { "Library", "Other" })
+            {
+                Process make = Process.Start(new ProcessStartInfo("bash", "\"" + Path.Combine(root.FullName, "library", "make-library.sh") + "\" \"" + Path.Combine(Home, library) + "\"") { UseShellExecute = false });
+                make.WaitForExit();
+                Assert.Equal(0, make.ExitCode);
+            }
+            Environment.SetEnvironmentVariable("XDG_DATA_HOME", Home);
+        }
+
+        public void Dispose()
+        {
+            Environment.SetEnvironmentVariable("XDG_DATA_HOME", mvarDataHome);
+            Directory.Delete(Home, true);
+        }
+    }
+
+    public class MainWindowTests : IClassFixture<MainWindowLibraries>, IDisposable
+    {
+        private readonly string mvarHome;
+        private readonly HyDrawLibraryManager mvarMain;
+
+        public MainWindowTests(MainWindowLibraries libraries)
+        {
+            mvarHome = libraries.Home;
+            new CUtility { DataPath = Path.Combine(mvarHome, "Library", "Data"), SymbolLibraryPath = Path.Combine(mvarHome, "Library", "Symbol Library"), SubSystemDataPath = Path.Combine(mvarHome, "Library", "SubSystems") };
+            mvarMain = new HyDrawLibraryManager();
+            mvarMain.Show();
+        }
+
+        public void Dispose()
+        {
+            mvarMain.Dispose();
+        }
+
+        private void Click(string toolStrip, string item)
+        {
+            ((ToolStrip)mvarMain.Controls.Find(toolStrip, true)[0]).Items[item].PerformClick();
+        }
+
+        /// <summary>Clicks the main window's item while the dialog it opens is answered by answer.</summary>
+        private void ClickDialog<TDialog>(string item, Action<TDialog> answer) where TDialog : Form
+        {
+            int ticks = 0;
+            var timer = new Timer { Interval = 300 };
+            timer.Tick += (s, e) =>
+            {
+                TDialog dialog = Application.OpenForms.OfType<TDialog>().FirstOrDefault(f => f.Visible);
+                if (dialog != null)
+                {
+                    timer.Stop();
+                    answer(dialog);
+                }
+                else if (++ticks > 100)
+                    timer.Stop();
+            };
+            timer.Start();
+            Click("MiniToolBarMenuStrip", item);
+            timer.Dispose();
+        }
+
+        private static void Press(Form dialog, string button)
+        {
+            ((Button)dialog.Controls.Find(button, true)[0]).PerformClick();
+        }
+
+        [Fact]
+        public void ACategoryButtonShowsItsWindowAndHomeHidesIt()
+        {
+            Click("ToolStrip1", "tsbAccessories");
+            Form accessories = mvarMain.MdiChildren.Single(f => f.Visible);
+            Assert.IsType<FenroVel.ManageModelData>(accessories);
+            Assert.Equal("Accessories", accessories.Text);
+
+            Click("MiniToolBarMenuStrip", "tsbHome");
+            Assert.False(accessories.Visible);
+        }
+
+        [Fact]
+        public void OptionsSavesTheLibraryPathsAndOpensAgain()
+        {
+            string other = Path.Combine(mvarHome, "Other");
+            ClickDialog<BellaVia.Settings>("tsbsettings", options =>
+            {
+                options.Controls.Find("TextCompDataPath", true)[0].Text = Path.Combine(other, "Data");
+                options.Controls.Find("TextLibraryDataPath", true)[0].Text = Path.Combine(other, "Symbol Library");
+                options.Controls.Find("TextStackDataPath", true)[0].Text = Path.Combine(other, "SubSystems");
+                Press(options, "butOK");
+            });
+            Assert.Equal(Path.Combine(other, "Data"), new CUtility().DataPath);
+
+            bool opened = false;
+            ClickDialog<BellaVia.Settings>("tsbsettings", options => { opened = true; Press(options, "butCancel"); });
+            Assert.True(opened);
+        }
+    }
+}
