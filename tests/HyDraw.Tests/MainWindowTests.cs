@@ -69,18 +69,14 @@ namespace HyDraw.Tests
         /// <summary>Clicks the main window's item while the dialog it opens is answered by answer.</summary>
         private void ClickDialog<TDialog>(string item, Action<TDialog> answer) where TDialog : Form
         {
-            int ticks = 0;
             var timer = new Timer { Interval = 300 };
             timer.Tick += (s, e) =>
             {
                 TDialog dialog = Application.OpenForms.OfType<TDialog>().FirstOrDefault(f => f.Visible);
-                if (dialog != null)
-                {
-                    timer.Stop();
-                    answer(dialog);
-                }
-                else if (++ticks > 100)
-                    timer.Stop();
+                if (dialog == null)
+                    return;
+                timer.Stop();
+                answer(dialog);
             };
             timer.Start();
             Click("MiniToolBarMenuStrip", item);
