@@ -259,7 +259,8 @@ Public Class HyDrawGenData
         Return GetTable("Select " & LibraryColumns & " From Libraries where IsSubSystem = ? order by LibraryName", False)
     End Function
     Public Function GetLibraryDetailsWithSubSystem() As DataTable
-        Return GetTable("Select " & LibraryColumns & " From Libraries order by LibraryName")
+        ' CLibraryList reads the folder as SymbolLibraryPath.
+        Return GetTable("Select " & LibraryColumns & ", LibraryPath AS SymbolLibraryPath From Libraries order by LibraryName")
     End Function
     Public Function isLibraryExist(ByVal LibraryName As String) As Boolean
         Return GetLibraryID(LibraryName) <> 0
@@ -284,6 +285,12 @@ Public Class HyDrawGenData
     Public Sub SetDefaultLibrary(ByVal LibraryName As String, ByVal IsDefault As Integer)
         Execute("Update Libraries Set IsDefaultData = ? where LibraryName = ?", IsDefault <> 0, LibraryName)
     End Sub
+    ' The library SetDefaultLibrary marked last; empty when none is.
+    Public Function GetDefaultLibrary() As String
+        Dim value As Object = GetValue("Select LibraryName From Libraries where IsDefaultData = ?", True)
+        If value Is Nothing Then Return String.Empty
+        Return value.ToString()
+    End Function
     ' SQL Server mode: each library is a catalog of the server.
     Public Sub CreateNewSQLDatabase(ByVal DatabaseName As String)
         Execute("CREATE DATABASE [" & DatabaseName.Replace("]", "]]") & "]")

@@ -390,7 +390,7 @@ namespace BellaVia
                 {
                     string modelCode = Conversions.ToString(singlerow.Cells[0].Value);
                     int modelCodeID = symblInfo.getModelCodeIDbyModelCode(modelCode);
-                    symblInfo.UpdatePropertyValue(colname, modelCodeID, (180).ToString());
+                    symblInfo.UpdatePropertyValue(colname, modelCodeID.ToString(), (180).ToString());
                 }
 
                 symblInfo = null;
