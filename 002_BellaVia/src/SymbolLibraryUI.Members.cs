@@ -65,12 +65,51 @@ namespace BellaVia
         {
             mvarIsSubSystem = IsSubSystem;
             InitializeComponent();
+            // The folder images (DragSelectedNode.ImageIndex); they also set the nodes' text
+            // bounds right of the image, where TreeViewHyDwExplorer_DrawNode draws.
+            TreeViewHyDwExplorer.ImageList = ImageList2;
+
+            // A resource set is applied in no fixed order under Mono: the splitters are placed
+            // again once the sizes and orientations stand.
+            var resources = new System.ComponentModel.ComponentResourceManager(typeof(SymbolLibraryUI));
+            foreach (SplitContainer oSplit in new SplitContainer[] { SplitContnrMain, SplitContnrLibSearch, SplitContainerSearchOptions, SplitContainerListView, SplitContainerLinkedModels })
+            {
+                oSplit.SplitterDistance = (int)resources.GetObject(oSplit.Name + ".SplitterDistance");
+            }
+
             string strCaption = this.Text;
             oResManager.UpdateFromResourceFile(this.Controls, ref strCaption);
             foreach (ToolStrip oStrip in new ToolStrip[] { tbFolders, tbSymols, tbLinkedModels, ToolStrip2, ContextMenuFolder, ContextMenuSymbols, ContextMenuLinkedModels })
             {
                 oResManager.UpdateContexControls(oStrip);
             }
+        }
+
+        /// <summary>
+        /// The screen's DPI, which ExColButtonDisplayProp_Click scales by; Mono's Windows Forms has
+        /// no Control.DeviceDpi.
+        /// </summary>
+        private new int DeviceDpi
+        {
+            get
+            {
+                using (Graphics g = CreateGraphics())
+                    return (int)g.DpiX;
+            }
+        }
+
+        /// <summary>
+        /// Mono places a splitter's fixed panel only when the splitter lays out: they are laid out
+        /// before SymbolLibraryUI_Load changes their widths, which would keep a passing distance.
+        /// </summary>
+        protected override void OnLoad(EventArgs e)
+        {
+            foreach (SplitContainer oSplit in new SplitContainer[] { SplitContnrMain, SplitContnrLibSearch, SplitContainerSearchOptions, SplitContainerListView, SplitContainerLinkedModels })
+            {
+                oSplit.PerformLayout();
+            }
+
+            base.OnLoad(e);
         }
 
         public bool IsSubSystem
