@@ -1,0 +1,140 @@
+/*
+ * The symbol library window (002: ComponentLibraryManager hosting SymbolLibraryUI) on a library laid
+ * out by library/make-library.sh: the folder tree and symbol list it shows, and a folder made with
+ * New Folder. HYDRAW_LIBRARY points the program at the library; the settings file is kept in a
+ * folder of the tests' own (XDG_DATA_HOME).
+ */
+using System;
+using System.Diagnostics;
+using System.Drawing;
+using System.Drawing.Imaging;
+using System.IO;
+using System.Linq;
+using System.Windows.Forms;
+using BellaVia;
+using VestLocalization;
+using Xunit;
+
+// The program's settings and data classes are process-wide, so the tests run one at a time.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
+namespace HyDraw.Tests
+{
+    /// <summary>
+    /// One library for the class: the data classes keep the library folder they first opened.
+    /// </summary>
+    public class SymbolLibraryFolder : IDisposable
+    {
+        public readonly string Folder = Path.Combine(Path.GetTempPath(), "SymbolLibrary" + Guid.NewGuid().ToString("N"));
+        private readonly string mvarLibrary = Environment.GetEnvironmentVariable("HYDRAW_LIBRARY");
+        private readonly string mvarDataHome = Environment.GetEnvironmentVariable("XDG_DATA_HOME");
+
+        public SymbolLibraryFolder()
+        {
+            var folder = new DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory);
+            while (!File.Exists(Path.Combine(folder.FullName, "library", "make-library.sh")))
+                folder = folder.Parent;
+            var make = Process.Start(new ProcessStartInfo("bash", "\"" + Path.Combine(folder.FullName, "library", "make-library.sh") + "\" \"" + Folder + "\"") { UseShellExecute = false });
+            make.WaitForExit();
+            Assert.Equal(0, make.ExitCode);
+            Directory.CreateDirectory(Path.Combine(Folder, "Home"));
+            Environment.SetEnvironmentVariable("HYDRAW_LIBRARY", Folder);
+            Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Folder, "Home"));
+        }
+
+        public void Dispose()
+        {
+            Environment.SetEnvironmentVariable("HYDRAW_LIBRARY", mvarLibrary);
+            Environment.SetEnvironmentVariable("XDG_DATA_HOME", mvarDataHome);
+            Directory.Delete(Folder, true);
+        }
+    }
+
+    public class SymbolLibraryTests : IClassFixture<SymbolLibraryFolder>
+    {
+        private readonly string SymbolLibrary;
+        private string SymbolDatabase => Path.Combine(SymbolLibrary, "MenuData", "Miscellaneous Symbols.mdb");
+
+        public SymbolLibraryTests(SymbolLibraryFolder library)
+        {
+            SymbolLibrary = Path.Combine(library.Folder, "Symbol Library", "Miscellaneous Symbols");
+        }
+
+        private static ComponentLibraryManager OpenWindow()
+        {
+            ComponentLibraryManager.SetResourceManager(new ResManager());
+            var form = new ComponentLibraryManager(false, "Miscellaneous Symbols", false);
+            form.Show();
+            Application.DoEvents();
+            return form;
+        }
+
+        private static T Find<T>(Control parent, string name) where T : Control
+        {
+            return (T)parent.Controls.Find(name, true)[0];
+        }
+
+        [Fact]
+        public void TheWindowShowsTheLibraryFoldersAndAFolderListsItsSymbols()
+        {
+            using (var data = new FenroVel.LibrariesData(SymbolDatabase))
+            {
+                Assert.True(data.AddMenuItem(0, "Valves"));
+                int valves = data.GetMenuItemID(0, "Valves");
+                Assert.True(data.AddMenuItem(valves, "Check Valves"));
+                Assert.True(data.AddNewSymbolData("V1", valves, "Valves", 1, 0, false, DateTime.Now, DateTime.Now, 0));
+            }
+            // A symbol's image: <library>\Symbols\<Path>\<Path>gif\<DrawingName>.gif.
+            Directory.CreateDirectory(Path.Combine(SymbolLibrary, "Symbols", "Valves", "Valvesgif"));
+            using (var image = new Bitmap(20, 20))
+                image.Save(Path.Combine(SymbolLibrary, "Symbols", "Valves", "Valvesgif", "V1.gif"), ImageFormat.Gif);
+
+            using (var form = OpenWindow())
+            {
+                var tree = Find<TreeView>(form, "TreeViewHyDwExplorer");
+                TreeNode valves = tree.Nodes.Cast<TreeNode>().Single(node => node.Text == "Valves");
+                Assert.Equal("Check Valves", valves.Nodes.Cast<TreeNode>().Single().Text);
+
+                tree.SelectedNode = valves;
+                Assert.EndsWith(@"\Valvesgif\V1.gif", Find<ListView>(form, "ListViewHyDwExplorer").Items.Cast<ListViewItem>().Single().Tag.ToString());
+            }
+        }
+
+        [Fact]
+        public void NewFolderAddsAFolderUnderTheSelectedOneToTheLibrary()
+        {
+            int pumps;
+            using (var data = new FenroVel.LibrariesData(SymbolDatabase))
+            {
+                Assert.True(data.AddMenuItem(0, "Pumps"));
+                pumps = data.GetMenuItemID(0, "Pumps");
+            }
+
+            using (var form = OpenWindow())
+            {
+                var tree = Find<TreeView>(form, "TreeViewHyDwExplorer");
+                TreeNode pumpsNode = tree.Nodes.Cast<TreeNode>().Single(node => node.Text == "Pumps");
+                tree.SelectedNode = pumpsNode;
+                // Fills in the dialog once it is open, as the user would.
+                var timer = new Timer { Interval = 200 };
+                timer.Tick += (sender, e) =>
+                {
+                    var dialog = Application.OpenForms.OfType<FNewUserMenuItem>().FirstOrDefault();
+                    if (dialog == null)
+                        return;
+                    timer.Stop();
+                    Find<TextBox>(dialog, "_TextBoxNodeName").Text = "Gear Pumps";
+                    Find<Button>(dialog, "_ButtonOK").PerformClick();
+                };
+                timer.Start();
+                Find<ToolStrip>(form, "tbFolders").Items["tsbCreateNewFolder"].PerformClick();
+                timer.Dispose();
+
+                TreeNode folder = pumpsNode.Nodes.Cast<TreeNode>().Single();
+                Assert.Equal("Gear Pumps", folder.Text);
+                using (var data = new FenroVel.LibrariesData(SymbolDatabase))
+                    Assert.Equal(Convert.ToInt32(folder.Tag), data.GetMenuItemID(pumps, "Gear Pumps"));
+            }
+        }
+    }
+}
