@@ -159,7 +159,7 @@ namespace BellaVia
             MExplorer.PopulateLVWithModelCode(oSymbolList, ListViewSymbols, mvarParentLibraryName, true);
             foreach (ListViewItem item in ListViewSymbols.Items)
             {
-                item.Text = Convert.ToString(item.Tag);
+                item.ToolTipText = Convert.ToString(item.Tag);
             }
         }
 
