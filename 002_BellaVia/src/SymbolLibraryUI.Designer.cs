@@ -608,7 +608,7 @@ namespace BellaVia
             string symbolName = MExplorer.oUtility.GetFileName(Conversions.ToString(dgvLinkedModels.Tag));
             symbolName = MExplorer.oUtility.GetFileNameWithOutExt(symbolName);
             var oLibraryData = new FenroVel.ComponentData("", null, 0);
-            var modelLinkData = oLibraryData.GetModelDataLinkedToSymbol(symbolName, mvarCurrentLibraryID);
+            var modelLinkData = oLibraryData.GetModelDataLinkedToSymbol(symbolName, mvarParentLibraryID > 0 ? mvarParentLibraryID : mvarCurrentLibraryID);
             if (modelLinkData.Rows.Count > 0)
             {
                 Clipboard.SetData("CopieData", modelLinkData);
