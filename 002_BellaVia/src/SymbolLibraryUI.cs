@@ -702,6 +702,8 @@ namespace BellaVia
         private void RenameFolder(object sender, EventArgs e)
         {
             FEditUserMenuItem.SetResourceManager(oResManager);
+            if (TreeViewHyDwExplorer.SelectedNode == null)
+                return;
             var oEditUserMenuItem = new FEditUserMenuItem(TreeViewHyDwExplorer.SelectedNode.Text);
             if (TreeViewHyDwExplorer.SelectedNode != null)
             {
