@@ -15,13 +15,11 @@ using BellaVia;
 using VestLocalization;
 using Xunit;
 
-// The program's settings and data classes are process-wide, so the tests run one at a time.
-[assembly: CollectionBehavior(DisableTestParallelization = true)]
-
 namespace HyDraw.Tests
 {
     /// <summary>
-    /// One library for the class: the data classes keep the library folder they first opened.
+    /// One library for the class: the data classes keep the data folder they were last given
+    /// (FenroVel's DataFodlerPath), so each test first opens the library with its data folder.
     /// </summary>
     public class SymbolLibraryFolder : IDisposable
     {
@@ -53,11 +51,13 @@ namespace HyDraw.Tests
     public class SymbolLibraryTests : IClassFixture<SymbolLibraryFolder>
     {
         private readonly string SymbolLibrary;
+        private readonly string DataFolder;
         private string SymbolDatabase => Path.Combine(SymbolLibrary, "MenuData", "Miscellaneous Symbols.mdb");
 
         public SymbolLibraryTests(SymbolLibraryFolder library)
         {
             SymbolLibrary = Path.Combine(library.Folder, "Symbol Library", "Miscellaneous Symbols");
+            DataFolder = Path.Combine(library.Folder, "Data");
         }
 
         private static ComponentLibraryManager OpenWindow()
@@ -77,7 +77,7 @@ namespace HyDraw.Tests
         [Fact]
         public void TheWindowShowsTheLibraryFoldersAndAFolderListsItsSymbols()
         {
-            using (var data = new FenroVel.LibrariesData(SymbolDatabase))
+            using (var data = new FenroVel.LibrariesData(SymbolDatabase, DataFolder))
             {
                 Assert.True(data.AddMenuItem(0, "Valves"));
                 int valves = data.GetMenuItemID(0, "Valves");
@@ -104,7 +104,7 @@ namespace HyDraw.Tests
         public void NewFolderAddsAFolderUnderTheSelectedOneToTheLibrary()
         {
             int pumps;
-            using (var data = new FenroVel.LibrariesData(SymbolDatabase))
+            using (var data = new FenroVel.LibrariesData(SymbolDatabase, DataFolder))
             {
                 Assert.True(data.AddMenuItem(0, "Pumps"));
                 pumps = data.GetMenuItemID(0, "Pumps");
