@@ -27,6 +27,7 @@ namespace BellaVia
         private string mvarParentLibraryName = string.Empty;
         private int mvarParentLibraryID;
         private int mvarTreeNodeID;
+        private int mvarListingNodeID;
         private bool mvarUpdatingLinkedModelList;
         private bool oIsDeleted;
         private string strSelectedmodelCode = string.Empty;
@@ -206,7 +207,16 @@ namespace BellaVia
         {
             mvarTreeNodeID = NodeID;
             DataTable dtSymbols = oDataLayer.GetPageData(NodeID);
-            ShowSymbols(dtSymbols);
+            mvarListingNodeID = NodeID;
+            try
+            {
+                ShowSymbols(dtSymbols);
+            }
+            finally
+            {
+                mvarListingNodeID = 0;
+            }
+
             Label1.Text = oResManager.GetString("AvailableSymbols") + " ( " + Conversions.ToString(ListViewHyDwExplorer.Items.Count) + " )";
         }
 
@@ -261,7 +271,10 @@ namespace BellaVia
 
         private void TreeViewHyDwExplorer_AfterSelect(object sender, TreeViewEventArgs e)
         {
-            if (e.Node is null)
+            // Mono selects a clicked folder again on mouse up, which can come while the folder's
+            // symbols are being listed (PopulateLVWithModelCode lets events through): the folder
+            // is not listed twice into one list.
+            if (e.Node is null || Conversions.ToInteger(e.Node.Tag) == mvarListingNodeID)
                 return;
             ListViewHyDwExplorer.Clear();
             ViewPageDetails(Conversions.ToInteger(e.Node.Tag));
