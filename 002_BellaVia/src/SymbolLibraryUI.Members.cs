@@ -153,6 +153,7 @@ namespace BellaVia
         public void PopulateLibraryDropDown()
         {
             string strDefaultLibrary = string.Empty;
+            string strSelectedLibrary = mvarSelectedLibrary;
             cmboLibrary.Items.Clear();
             for (int i = 0, loopTo = MExplorer.myLibrary.GetCount - 1; i <= loopTo; i++)
             {
@@ -164,7 +165,7 @@ namespace BellaVia
                 }
             }
 
-            int index = cmboLibrary.FindStringExact(mvarSelectedLibrary);
+            int index = cmboLibrary.FindStringExact(strSelectedLibrary);
             if (index < 0)
                 index = cmboLibrary.FindStringExact(strDefaultLibrary);
             if (index < 0 && cmboLibrary.Items.Count > 0)
