@@ -40,7 +40,7 @@ namespace HyDraw.Tests
                 "INSERT INTO ComponentProperties (ComponentTypeID, PropertyID, SortKey) VALUES (2,1,1), (2,2,2), (2,3,3), (2,4,4);\"");
             Environment.SetEnvironmentVariable("HYDRAW_LIBRARY", library);
             Environment.SetEnvironmentVariable("XDG_DATA_HOME", Folder);
-            using (var data = new ComponentData())
+            using (var data = new ComponentData(Path.Combine(library, "Data")))
             {
                 data.InsertModelProperty("Text", 0, false, "Rated Pressure");
                 data.LinkPropertytoComponentType(2, data.GetPropertyID("Rated Pressure"), 5);

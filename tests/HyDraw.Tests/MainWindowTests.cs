@@ -52,6 +52,7 @@ namespace HyDraw.Tests
         {
             mvarHome = libraries.Home;
             new CUtility { DataPath = Path.Combine(mvarHome, "Library", "Data"), SymbolLibraryPath = Path.Combine(mvarHome, "Library", "Symbol Library"), SubSystemDataPath = Path.Combine(mvarHome, "Library", "SubSystems") };
+            new FenroVel.ComponentData(Path.Combine(mvarHome, "Library", "Data")).Dispose();
             mvarMain = new HyDrawLibraryManager();
             mvarMain.Show();
         }
