@@ -124,7 +124,8 @@ public partial class HyDrawLibraryManager : Form
             }
             else
             {
-                this.windManageComponents.Dock = DockStyle.Fill;
+                // Shown again maximized, not docked: Mono lays a docked maximized MDI child out
+                // again and again (the window hangs).
                 this.windManageComponents.FormBorderStyle = FormBorderStyle.None;
             }
 
@@ -168,7 +169,6 @@ public partial class HyDrawLibraryManager : Form
             }
             else
             {
-                this.windManageSubsystem.Dock = DockStyle.Fill;
                 this.windManageSubsystem.FormBorderStyle = FormBorderStyle.None;
             }
 

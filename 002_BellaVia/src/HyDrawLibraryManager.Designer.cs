@@ -39,7 +39,8 @@ namespace BellaVia
                 else
                 {
                     windManageComponents.Text = OresManager.GetString("ComponentsSymbols");
-                    windManageComponents.Dock = DockStyle.Fill;
+                    // Shown again maximized, not docked: Mono lays a docked maximized MDI child out
+                    // again and again (the window hangs).
                     windManageComponents.FormBorderStyle = FormBorderStyle.None;
                 }
 
@@ -61,7 +62,6 @@ namespace BellaVia
                 else
                 {
                     windManageSubsystem.Text = OresManager.GetString("SubSystemSymbol");
-                    windManageSubsystem.Dock = DockStyle.Fill;
                     windManageSubsystem.FormBorderStyle = FormBorderStyle.None;
                 }
 
@@ -109,7 +109,6 @@ namespace BellaVia
                 {
                     ModelVwFirstTimeClick = false;
                     windManageComponentModels.Text = OresManager.GetString("ComponentsModelData");
-                    windManageComponentModels.Dock = DockStyle.Fill;
                     windManageComponentModels.FormBorderStyle = FormBorderStyle.None;
                 }
 
@@ -143,7 +142,6 @@ namespace BellaVia
                     ModelVwFirstTimeClick = false;
                     windManageSubsytemModels.Text = OresManager.GetString("SubSystemModelData");
                     tsbComponentTypes.Text = OresManager.GetString("SubSystemTypes");
-                    windManageSubsytemModels.Dock = DockStyle.Fill;
                     windManageSubsytemModels.FormBorderStyle = FormBorderStyle.None;
                 }
 
