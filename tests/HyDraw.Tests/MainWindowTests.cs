@@ -101,6 +101,25 @@ namespace HyDraw.Tests
         }
 
         [Fact]
+        public void SymbolViewShownAgainAfterModelDataViewKeepsItsSize()
+        {
+            Click("ToolStrip1", "tsbComponents");
+            Click("ToolStrip2", "tsbutModelDataView");
+            Click("ToolStrip2", "tsbutSymbolView");
+            Form symbols = mvarMain.MdiChildren.Single(f => f.Visible);
+            int resized = 0;
+            symbols.SizeChanged += (s, e) => resized++;
+            for (int i = 0; i < 50; i++)
+            {
+                Application.DoEvents();
+                System.Threading.Thread.Sleep(10);
+            }
+
+            Assert.IsType<ComponentLibraryManager>(symbols);
+            Assert.True(resized < 5, resized + " resizes");
+        }
+
+        [Fact]
         public void OptionsSavesTheLibraryPathsAndOpensAgain()
         {
             string other = Path.Combine(mvarHome, "Other");
