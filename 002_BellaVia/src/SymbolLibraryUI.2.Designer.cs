@@ -71,7 +71,8 @@ namespace BellaVia
             if (!string.IsNullOrEmpty(txtDate.Text))
             {
                 dtFr = MonthCalendar1.SelectionStart;
-                dtTo = MonthCalendar1.SelectionEnd;
+                // The last chosen day up to its end: the calendar gives its midnight.
+                dtTo = MonthCalendar1.SelectionEnd.AddDays(1).AddSeconds(-1);
                 if (txtDate.Text.Equals(dtTodaysDate))
                 {
                     dtTo = dtNow;

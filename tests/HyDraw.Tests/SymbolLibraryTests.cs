@@ -101,6 +101,36 @@ namespace HyDraw.Tests
         }
 
         [Fact]
+        public void SearchByADayFindsTheSymbolsModifiedThatDay()
+        {
+            var modified = new DateTime(2025, 3, 10, 14, 0, 0);
+            using (var data = new FenroVel.LibrariesData(SymbolDatabase, DataFolder))
+            {
+                Assert.True(data.AddMenuItem(0, "Filters"));
+                Assert.True(data.AddNewSymbolData("F1", data.GetMenuItemID(0, "Filters"), "Filters", 1, 0, false, modified, modified, 0));
+            }
+            Directory.CreateDirectory(Path.Combine(SymbolLibrary, "Symbols", "Filters", "Filtersgif"));
+            using (var image = new Bitmap(20, 20))
+                image.Save(Path.Combine(SymbolLibrary, "Symbols", "Filters", "Filtersgif", "F1.gif"), ImageFormat.Gif);
+
+            using (var form = OpenWindow())
+            {
+                Find<Button>(form, "ExColButtonDisplayProp").PerformClick();
+                // The day chosen in the calendar, as its DateSelected handler shows it.
+                Find<MonthCalendar>(form, "MonthCalendar1").SetDate(modified.Date);
+                Find<TextBox>(form, "txtDate").Text = modified.ToShortDateString();
+                // Answers the "no result" message, should it come.
+                var timer = new Timer { Interval = 200 };
+                timer.Tick += (sender, e) => Application.OpenForms.Cast<Form>().FirstOrDefault(f => f != form && f.Visible)?.Close();
+                timer.Start();
+                Find<Button>(form, "btnSearch").PerformClick();
+                timer.Dispose();
+
+                Assert.EndsWith(@"\F1.gif", Find<ListView>(form, "ListViewHyDwExplorer").Items.Cast<ListViewItem>().Single().Tag.ToString());
+            }
+        }
+
+        [Fact]
         public void NewFolderAddsAFolderUnderTheSelectedOneToTheLibrary()
         {
             int pumps;
