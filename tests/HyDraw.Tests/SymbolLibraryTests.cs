@@ -5,6 +5,7 @@
  * folder of the tests' own (XDG_DATA_HOME).
  */
 using System;
+using System.Data;
 using System.Diagnostics;
 using System.Drawing;
 using System.Drawing.Imaging;
@@ -164,6 +165,50 @@ namespace HyDraw.Tests
                 Assert.Equal("Gear Pumps", folder.Text);
                 using (var data = new FenroVel.LibrariesData(SymbolDatabase))
                     Assert.Equal(Convert.ToInt32(folder.Tag), data.GetMenuItemID(pumps, "Gear Pumps"));
+            }
+        }
+
+        [Fact]
+        public void CopyAndPasteIntoAnotherFolderAddsTheSymbolThere()
+        {
+            int hoses;
+            using (var data = new FenroVel.LibrariesData(SymbolDatabase, DataFolder))
+            {
+                Assert.True(data.AddMenuItem(0, "Fittings"));
+                Assert.True(data.AddMenuItem(0, "Hoses"));
+                hoses = data.GetMenuItemID(0, "Hoses");
+                Assert.True(data.AddNewSymbolData("T1", data.GetMenuItemID(0, "Fittings"), "Fittings", 1, 0, false, DateTime.Now, DateTime.Now, 0));
+            }
+            // Paste copies the symbol's image and its drawing (<Path>dwg\<DrawingName>.dwg).
+            Directory.CreateDirectory(Path.Combine(SymbolLibrary, "Symbols", "Fittings", "Fittingsgif"));
+            Directory.CreateDirectory(Path.Combine(SymbolLibrary, "Symbols", "Fittings", "Fittingsdwg"));
+            using (var image = new Bitmap(20, 20))
+                image.Save(Path.Combine(SymbolLibrary, "Symbols", "Fittings", "Fittingsgif", "T1.gif"), ImageFormat.Gif);
+            File.WriteAllText(Path.Combine(SymbolLibrary, "Symbols", "Fittings", "Fittingsdwg", "T1.dwg"), "");
+
+            using (var form = OpenWindow())
+            {
+                var tree = Find<TreeView>(form, "TreeViewHyDwExplorer");
+                var list = Find<ListView>(form, "ListViewHyDwExplorer");
+                // The symbol list's context menu, which the list shows on a right click.
+                var menu = (ContextMenuStrip)typeof(SymbolLibraryUI).GetField("ContextMenuSymbols", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic)
+                    .GetValue(Find<SymbolLibraryUI>(form, "SymbolLibraryUI1"));
+                tree.SelectedNode = tree.Nodes.Cast<TreeNode>().Single(node => node.Text == "Fittings");
+                list.Items[0].Selected = true;
+                menu.Items["TsmCopySymbl"].PerformClick();
+                tree.SelectedNode = tree.Nodes.Cast<TreeNode>().Single(node => node.Text == "Hoses");
+                // Answers an error message, should one come.
+                var timer = new Timer { Interval = 200 };
+                timer.Tick += (sender, e) => Application.OpenForms.Cast<Form>().FirstOrDefault(f => f != form && f.Visible)?.Close();
+                timer.Start();
+                menu.Items["TsmPasteSymbl"].PerformClick();
+                timer.Dispose();
+            }
+            using (var data = new FenroVel.LibrariesData(SymbolDatabase))
+            {
+                DataRow pasted = data.GetSymbolListForNodeID(hoses).Rows.Cast<DataRow>().Single();
+                Assert.NotEqual("T1", pasted["DrawingName"]);
+                Assert.Equal("Fittings", pasted["Path"]);
             }
         }
     }
