@@ -1,7 +1,8 @@
 /*
  * The symbol library window (002: ComponentLibraryManager hosting SymbolLibraryUI) on a library laid
- * out by library/make-library.sh: the folder tree and symbol list it shows, and a folder made with
- * New Folder. HYDRAW_LIBRARY points the program at the library; the settings file is kept in a
+ * out by library/make-library.sh: the folder tree and symbol list it shows, a folder made with
+ * New Folder, a symbol copied and pasted, and a library added and renamed in Manage Libraries (the
+ * new library's template is made beside the program, the test folder). HYDRAW_LIBRARY points the program at the library; the settings file is kept in a
  * folder of the tests' own (XDG_DATA_HOME).
  */
 using System;
@@ -33,7 +34,7 @@ namespace HyDraw.Tests
             var folder = new DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory);
             while (!File.Exists(Path.Combine(folder.FullName, "library", "make-library.sh")))
                 folder = folder.Parent;
-            var make = Process.Start(new ProcessStartInfo("bash", "\"" + Path.Combine(folder.FullName, "library", "make-library.sh") + "\" \"" + Folder + "\"") { UseShellExecute = false });
+            var make = Process.Start(new ProcessStartInfo("bash", "\"" + Path.Combine(folder.FullName, "library", "make-library.sh") + "\" \"" + Folder + "\" \"" + AppDomain.CurrentDomain.BaseDirectory + "\"") { UseShellExecute = false });
             make.WaitForExit();
             Assert.Equal(0, make.ExitCode);
             Directory.CreateDirectory(Path.Combine(Folder, "Home"));
@@ -209,6 +210,56 @@ namespace HyDraw.Tests
                 DataRow pasted = data.GetSymbolListForNodeID(hoses).Rows.Cast<DataRow>().Single();
                 Assert.NotEqual("T1", pasted["DrawingName"]);
                 Assert.Equal("Fittings", pasted["Path"]);
+            }
+        }
+
+        [Fact]
+        public void ManageLibrariesAddsALibraryAndRenamesIt()
+        {
+            using (var form = OpenWindow())
+            {
+                // Answers the dialog step by step as the user would: add Valve Blocks, select it,
+                // rename it to Manifolds, close; every question is answered Yes.
+                int step = 0;
+                var timer = new Timer { Interval = 200 };
+                timer.Tick += (sender, e) =>
+                {
+                    Form message = Application.OpenForms.Cast<Form>().FirstOrDefault(f => f != form && !(f is fManageSymbolLibrary) && f.Visible);
+                    if (message != null)
+                    {
+                        Button yes = message.Controls.OfType<Button>().FirstOrDefault(b => b.Text.Replace("&", "") == "Yes");
+                        message.BeginInvoke(yes != null ? (Action)yes.PerformClick : message.Close);
+                        return;
+                    }
+                    var dialog = Application.OpenForms.OfType<fManageSymbolLibrary>().FirstOrDefault(f => f.Visible);
+                    if (dialog == null)
+                        return;
+                    step++;
+                    if (step == 1)
+                    {
+                        Find<TextBox>(dialog, "TextBoxLibraryName").Text = "Valve Blocks";
+                        dialog.BeginInvoke((Action)Find<Button>(dialog, "ButtonAddNew").PerformClick);
+                    }
+                    else if (step == 2)
+                    {
+                        Find<ListBox>(dialog, "ListLibraries").SelectedItem = "Valve Blocks";
+                        Find<TextBox>(dialog, "TextBoxLibraryName").Text = "Manifolds";
+                        dialog.BeginInvoke((Action)Find<Button>(dialog, "ButtonRename").PerformClick);
+                    }
+                    else
+                    {
+                        timer.Stop();
+                        dialog.Close();
+                    }
+                };
+                timer.Start();
+                Find<Button>(form, "butManageLibrary").PerformClick();
+                timer.Dispose();
+            }
+            using (var data = new FenroVel.HyDrawGenData("", null, 0))
+            {
+                Assert.True(data.isLibraryExist("Manifolds"));
+                Assert.False(data.isLibraryExist("Valve Blocks"));
             }
         }
     }
