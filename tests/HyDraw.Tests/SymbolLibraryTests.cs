@@ -262,5 +262,64 @@ namespace HyDraw.Tests
                 Assert.False(data.isLibraryExist("Valve Blocks"));
             }
         }
+
+        [Fact]
+        public void LinkModelsLinksATickedModelAndDeleteLinkRemovesIt()
+        {
+            using (var data = new FenroVel.LibrariesData(SymbolDatabase, DataFolder))
+            {
+                Assert.True(data.AddMenuItem(0, "Motors"));
+                Assert.True(data.AddNewSymbolData("M1", data.GetMenuItemID(0, "Motors"), "Motors", 1, 0, false, DateTime.Now, DateTime.Now, 0));
+            }
+            Directory.CreateDirectory(Path.Combine(SymbolLibrary, "Symbols", "Motors", "Motorsgif"));
+            using (var image = new Bitmap(20, 20))
+                image.Save(Path.Combine(SymbolLibrary, "Symbols", "Motors", "Motorsgif", "M1.gif"), ImageFormat.Gif);
+            // A hydraulic model the dialog lists for the symbol (application 1, any type).
+            string links = "SELECT count(*) FROM SymbolComponentLink WHERE ModelCodeID=901 AND SymbolName='M1';";
+            Sqlite("INSERT INTO Manufacturer (ManufacturerID, Manufacturer) VALUES (901, 'Acme'); " +
+                "INSERT INTO Components (ModelCodeID, ModelCode, ManufacturerID, Description, ComponentTypeID, BaseModel, ApplicationID) VALUES (901, 'MO-1', 901, 'Motor', 0, 'MO', 1);");
+
+            using (var form = OpenWindow())
+            using (var timer = new Timer { Interval = 200 })
+            {
+                var tree = Find<TreeView>(form, "TreeViewHyDwExplorer");
+                var grid = Find<DataGridView>(form, "dgvLinkedModels");
+                tree.SelectedNode = tree.Nodes.Cast<TreeNode>().Single(node => node.Text == "Motors");
+                Find<ListView>(form, "ListViewHyDwExplorer").Items[0].Selected = true;
+                // Ticks the model in Link Models and clicks OK; answers OK to the delete question.
+                timer.Tick += (sender, e) =>
+                {
+                    var dialog = Application.OpenForms.OfType<FenroVel.AddSymbolDataLink>().FirstOrDefault(f => f.Visible);
+                    if (dialog != null)
+                    {
+                        var models = Find<CheckedListBox>(dialog, "clbModels");
+                        models.SetItemChecked(models.Items.IndexOf("MO-1"), true);
+                        dialog.BeginInvoke((Action)Find<Button>(dialog, "butOK").PerformClick);
+                        return;
+                    }
+                    Form message = Application.OpenForms.Cast<Form>().FirstOrDefault(f => f != form && f.Visible);
+                    if (message == null)
+                        return;
+                    Button ok = message.Controls.OfType<Button>().FirstOrDefault(b => b.Text.Replace("&", "") == "OK");
+                    message.BeginInvoke(ok != null ? (Action)ok.PerformClick : message.Close);
+                };
+                timer.Start();
+                Find<ToolStrip>(form, "tbLinkedModels").Items.OfType<ToolStripSplitButton>().Single().PerformButtonClick();
+                Assert.Equal("1", Sqlite(links));
+                Assert.Equal("MO-1", grid.Rows[0].Cells[0].Value);
+
+                grid.CurrentCell = grid.Rows[0].Cells[0];
+                Find<ToolStrip>(form, "tbLinkedModels").Items["tsbDeleteLink"].PerformClick();
+            }
+            Assert.Equal("0", Sqlite(links));
+        }
+
+        private string Sqlite(string sql)
+        {
+            var run = Process.Start(new ProcessStartInfo("sqlite3", "\"" + Path.Combine(DataFolder, "ComponentData.mdb") + "\" \"" + sql + "\"") { UseShellExecute = false, RedirectStandardOutput = true });
+            string output = run.StandardOutput.ReadToEnd().Trim();
+            run.WaitForExit();
+            return output;
+        }
     }
 }
