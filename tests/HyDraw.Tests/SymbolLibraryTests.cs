@@ -1,7 +1,7 @@
 /*
  * The symbol library window (002: ComponentLibraryManager hosting SymbolLibraryUI) on a library laid
  * out by library/make-library.sh: the folder tree and symbol list it shows, a folder made with
- * New Folder, a symbol copied and pasted, and a library added and renamed in Manage Libraries (the
+ * New Folder, a symbol copied and pasted, a model linked to a symbol and unlinked, and a library added and renamed in Manage Libraries (the
  * new library's template is made beside the program, the test folder). HYDRAW_LIBRARY points the program at the library; the settings file is kept in a
  * folder of the tests' own (XDG_DATA_HOME).
  */
