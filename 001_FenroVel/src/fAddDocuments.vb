@@ -126,13 +126,14 @@ Public Class fAddDocuments
     Private Sub TreeView1_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles trvSubFolder.NodeMouseClick
         If e.Node Is Nothing Then Exit Sub
         If e.Node.Nodes.Count > 0 And e.Clicks = 1 Then 'This is for Expand and Collapse FUNCIONALITY (Expand/Collapse with single click)
-            e.Node.TreeView.SelectedNode = e.Node
             If e.Node.IsExpanded = True Then
                 e.Node.Collapse()
             Else
                 e.Node.Expand()
             End If
         End If
+        ' Selected after the toggle, which clears the selection: OK adds from the clicked folder.
+        e.Node.TreeView.SelectedNode = e.Node
         ListView1.Items.Clear()
         PopulateFileList(e.Node.Name, cbIncludeSubFolders.Checked)
         EnableControls()
@@ -505,7 +506,7 @@ Public Class fAddDocuments
     End Sub
 
     ''' <summary>
-    ''' The tree is OwnerDrawAll, so this draws every node; nodes whose bounds start at X 0 are left
+    ''' The tree is OwnerDrawAll, so this draws every node; nodes with empty bounds are left
     ''' blank. The expand glyph is placed at X-1, the folder icon at X+17, and the text starts 35
     ''' right of X.
     ''' </summary>
@@ -524,7 +525,7 @@ Public Class fAddDocuments
         If e.Node.Nodes.Count > 0 Then
             Dim PrimaryPoint As Point = New Point(PrimaryBounds.Location.X - 1, PrimaryBounds.Location.Y + 2)
             Dim PrimaryNeedle As Image = Nothing
-            If Not e.Node.Bounds.X = "0" Then
+            If Not e.Node.Bounds.IsEmpty Then
                 If e.Node.IsExpanded = True OrElse e.Node.Nodes.Count < 1 Then
                     PrimaryNeedle = My.Resources.collapse_16
                 Else
@@ -553,7 +554,7 @@ Public Class fAddDocuments
                 e.Graphics.DrawString(e.Node.Text, Tfont, TText, Rectangle.Inflate(CopyBounds, -35, 0))
             End If
         Else
-            If Not e.Node.Bounds.X = "0" Then
+            If Not e.Node.Bounds.IsEmpty Then
                 Dim SecondaryPoint As Point = New Point(PrimaryBounds.Location.X + 17, PrimaryBounds.Location.Y + 2)
                 Dim SecondaryNeedle As Image
                 If e.Node.IsSelected Then
