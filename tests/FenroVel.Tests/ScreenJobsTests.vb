@@ -9,7 +9,7 @@ Public Class ScreenJobsTests
 
     Private ReadOnly LibraryFolder As String = Path.Combine(Path.GetTempPath(), "FenroVelScreens" & Guid.NewGuid().ToString("N"))
     Private ReadOnly DataFolder As String = Path.Combine(LibraryFolder, "Data")
-    ''' <summary>Answers each message box with Answer and counts it; runs the dialog jobs when their dialog shows.</summary>
+    ''' <summary>Answers each message box with Answer and counts it; runs the dialog jobs when their dialog shows, enabled.</summary>
     Private WithEvents Answerer As New Timer With {.Interval = 100, .Enabled = True}
     Private Answer As DialogResult = DialogResult.OK
     Private Messages As Integer
@@ -40,7 +40,7 @@ Public Class ScreenJobsTests
             If dialog.GetType().Name = "MessageBoxForm" Then
                 Messages += 1
                 dialog.DialogResult = Answer
-            ElseIf DialogJobs.ContainsKey(dialog.GetType()) Then
+            ElseIf DialogJobs.ContainsKey(dialog.GetType()) AndAlso dialog.Enabled Then
                 Dim job As Action(Of Form) = DialogJobs(dialog.GetType())
                 DialogJobs.Remove(dialog.GetType())
                 job(dialog)
@@ -213,6 +213,50 @@ Public Class ScreenJobsTests
                                         Edit(screen, "valve-10.pdf")
                                         Assert.Equal("Data Sheets", Find(Of ComboBox)(screen, "cmbCategory").Text)
                                     End Sub)
+    End Sub
+
+    ''' <summary>Clicks Valves in Select folder as the tree raises the click, ticks the file, picks the category, OK.</summary>
+    Private Shared Sub AddFromValves(ByVal dialog As Form, ByVal file As String, ByVal includeSubFolders As Boolean, ByVal category As String)
+        Dim tree As TreeView = Find(Of TreeView)(dialog, "trvSubFolder")
+        Dim valves As TreeNode = tree.Nodes.Cast(Of TreeNode).Single(Function(node) node.Text = "Valves")
+        GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, {New TreeNodeMouseClickEventArgs(valves, MouseButtons.Left, 1, 0, 0)})
+        Find(Of CheckBox)(dialog, "cbIncludeSubFolders").Checked = includeSubFolders
+        Find(Of ListView)(dialog, "ListView1").Items.Cast(Of ListViewItem).Single(Function(item) item.Text = file).Checked = True
+        Find(Of ComboBox)(dialog, "cmbCategory").Text = category
+        Find(Of Button)(dialog, "ButOK").PerformClick()
+    End Sub
+
+    ''' <summary>Files ticked in a folder that has a subfolder are added from the clicked folder, its own and, with
+    ''' "List files in subfolders", the subfolder's; OK without a category adds none.</summary>
+    <Fact>
+    Public Sub LanDocumentsAddedFromAFolderThatHasSubfolders()
+        Dim root As String = Path.Combine(LibraryFolder, "Docs")
+        Directory.CreateDirectory(Path.Combine(root, "Valves", "Sub"))
+        File.WriteAllText(Path.Combine(root, "Valves", "valve.pdf"), String.Empty)
+        File.WriteAllText(Path.Combine(root, "Valves", "Sub", "seal.pdf"), String.Empty)
+        Using data As New ComponentData(DataFolder)
+            data.InsertDocsDescription("Manuals")
+        End Using
+        ' The dialog opens on the folder browsed last, in the layout chosen last (the settings).
+        Dim settings As Object = GetType(fAddDocuments).Assembly.GetType("My.MySettings").GetProperty("Default").GetValue(Nothing)
+        settings.GetType().GetProperty("LastPath").SetValue(settings, root)
+        settings.GetType().GetProperty("IsWebDocSelected").SetValue(settings, False)
+        Run(New FManageDocuments(), Sub(screen)
+                                        ' Begun outside the timer's tick, which answers no message box while it runs.
+                                        DialogJobs(GetType(fAddDocuments)) = Sub(dialog) dialog.BeginInvoke(New Action(Sub()
+                                                                                                                           AddFromValves(dialog, "valve.pdf", False, String.Empty)
+                                                                                                                           Find(Of ComboBox)(dialog, "cmbCategory").Text = "Manuals"
+                                                                                                                           Find(Of Button)(dialog, "ButOK").PerformClick()
+                                                                                                                       End Sub))
+                                        Click(screen, "tbsAddNew")
+                                        DialogJobs(GetType(fAddDocuments)) = Sub(dialog) AddFromValves(dialog, "seal.pdf", True, "Manuals")
+                                        Click(screen, "tbsAddNew")
+                                        Assert.Equal({"seal.pdf", "valve.pdf"}, Listed(screen))
+                                    End Sub)
+        Assert.Equal(1, Messages)
+        Using data As New ComponentData(DataFolder)
+            Assert.Equal({"seal.pdf " & Path.Combine("Valves", "Sub"), "valve.pdf Valves"}, data.GetDocuments(String.Empty, String.Empty).Select("", "FileName").Select(Function(row) row("FileName") & " " & row("FolderName")).ToArray)
+        End Using
     End Sub
 
     <Fact>
