@@ -14,6 +14,7 @@ Public Class EditModelProperties
     Private mvarIsSubSystem As Boolean = False
     Private mvarModelWithSymbol As Boolean = True
     Private mvarAllowChangeComponentType As Boolean = True
+    Private mvarIsNewModel As Boolean = False
     Private WithEvents mvarTypeProperties As Properties
 
     Friend WithEvents PropGridType As Editproperties
@@ -173,6 +174,9 @@ Public Class EditModelProperties
             mvarTypeProperties.Item("ComponentType").SelectionList = GetComponentTypeList(e.PropertyChanged.Value)
             mvarTypeProperties.Item("ComponentType").Value = String.Empty
             PropGridType.propgrid.Refresh()
+        ElseIf e.PropertyChanged.InternalName = "ComponentType" AndAlso mvarIsNewModel Then
+            ' A new model takes the model properties of the type chosen, as in PrepareGUIForNewModel.
+            ShowNewModelProperties(mvarTypeProperties.Item("Application").Value, e.PropertyChanged.Value)
         End If
     End Sub
 
@@ -206,6 +210,7 @@ Public Class EditModelProperties
     Public Sub ShowModelProperties(ByVal ModelCode As String)
         Dim oData As New ComponentData("", Nothing)
         Try
+            mvarIsNewModel = False
             Dim oModelCodeID As Integer = oData.getModelCodeIDbyModelCode(ModelCode)
             ShowTypeProperties(oData.GetModelApplicationName(oModelCodeID), oData.GetModelComponentType(oModelCodeID))
             PropGridModelProperties.SelectedObject = oData.GetModelProperties(ModelCode, GetUnitType())
@@ -221,6 +226,7 @@ Public Class EditModelProperties
     Public Sub PrepareGUIForNewModel(ByVal Application As String, ByVal ComponentType As String, ByVal IsSubSystem As Boolean, ByVal ModelWithSymbol As Boolean)
         mvarIsSubSystem = IsSubSystem
         mvarModelWithSymbol = ModelWithSymbol
+        mvarIsNewModel = True
         ShowTypeProperties(Application, ComponentType)
         ShowNewModelProperties(Application, ComponentType)
         PropGridAccessories.SelectedObject = Nothing
@@ -337,9 +343,9 @@ Public Class EditModelProperties
         Dim oGenData As New HyDrawGenData("", Nothing)
         Try
             If Not IsRequiredDataPresent(oData, oProps, True) Then Return False
-            Dim oModelCode As String = oProps.Item("ModelCode").Value
+            Dim oModelCode As String = If(oProps.PropertyExists("ModelCode"), oProps.Item("ModelCode").Value, Nothing)
             If oModelCode Is Nothing OrElse oModelCode.Trim = String.Empty Then
-                MsgBox(resManager.GetString("Enter") & " " & oProps.Item("ModelCode").Name & ".", MsgBoxStyle.OkOnly, Me.ParentForm.Text)
+                MsgBox(resManager.GetString("Enter") & " " & resManager.GetString("ModelCode") & ".", MsgBoxStyle.OkOnly, Me.ParentForm.Text)
                 Return False
             End If
             If oData.IsModelCodeExists(oModelCode) Then
