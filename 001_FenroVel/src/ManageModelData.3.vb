@@ -22,8 +22,10 @@ Partial Public Class ManageModelData
         If oComponentProperties Is Nothing Then Exit Sub
         If Not (sender Is Nothing) Then
             oSave = True
-            ' NewRowIndex is -1 when no grid row has been added yet for the model being saved.
-            ' Adding one here gives the new ID a row to land in.
+            ' NewRowIndex is -1 when no grid row has been added yet for the model being saved. A new
+            ' model (ID 0) has its row, the current one, also after a refused save; otherwise adding
+            ' one here gives the new ID a row to land in.
+            If NewRowIndex = -1 AndAlso mvarModelCodeID = 0 AndAlso DGVModelProperties.CurrentRow IsNot Nothing Then NewRowIndex = DGVModelProperties.CurrentRow.Index
             If NewRowIndex = -1 Then
                 NewRowIndex = Me.DGVModelProperties.Rows.Add
             End If
