@@ -293,9 +293,10 @@ Partial Public Class ManageModelData
 
     ''' <summary>
     ''' i is the grid row and rowindex the source row. A source index past the end blanks that grid
-    ''' row's cells.
+    ''' row's cells and hides the row, so the models of a last page are the rows shown.
     ''' </summary>
     Private Sub addDataRowsToDGVModelProperties(ByVal i As Integer, ByVal rowindex As Integer)
+        DGVModelProperties.Rows.Item(i).Visible = rowindex < tempTable.Rows.Count
 
         For j As Integer = 0 To tempTable.Columns.Count - 1
             If rowindex < tempTable.Rows.Count Then
