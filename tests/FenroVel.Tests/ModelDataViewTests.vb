@@ -1,0 +1,120 @@
+' Model Data View (ManageModelData with its EditModelProperties), driven as a user drives it on a library laid out by
+' library/make-library.sh: a new model saved, and the pages of a long model list.
+Imports System.Data.OleDb
+Imports System.Reflection
+
+Public Class ModelDataViewTests
+    Implements IDisposable
+
+    Private ReadOnly LibraryFolder As String = Path.Combine(Path.GetTempPath(), "FenroVelModels" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly DataFolder As String = Path.Combine(LibraryFolder, "Data")
+    ''' <summary>Answers each message box with OK and counts it.</summary>
+    Private WithEvents Answerer As New Timer With {.Interval = 100, .Enabled = True}
+    Private Messages As Integer
+
+    Public Sub New()
+        Dim folder As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Do Until File.Exists(Path.Combine(folder.FullName, "library", "make-library.sh"))
+            folder = folder.Parent
+        Loop
+        Dim make As Process = Process.Start(New ProcessStartInfo("bash", """" & Path.Combine(folder.FullName, "library", "make-library.sh") & """ """ & LibraryFolder & """") With {.UseShellExecute = False})
+        make.WaitForExit()
+        Assert.Equal(0, make.ExitCode)
+        MComponent.DataFodlerPath = DataFolder
+        ManageModelData.SetResourceManager(New VestLocalization.ResManager)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Answerer.Dispose()
+        OleDbConnection.ReleaseObjectPool()
+        Directory.Delete(LibraryFolder, True)
+    End Sub
+
+    Private Sub Answerer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Answerer.Tick
+        For Each dialog As Form In Application.OpenForms.Cast(Of Form).Where(Function(form) form.GetType().Name = "MessageBoxForm").ToArray
+            Messages += 1
+            dialog.DialogResult = DialogResult.OK
+        Next
+    End Sub
+
+    ''' <summary>Shows the screen as the main window does (its Shown lists the models), runs the job on it and closes it.</summary>
+    Private Shared Sub Run(ByVal job As Action(Of ManageModelData, DataGridView))
+        Using screen As New ManageModelData(True, False)
+            screen.Show()
+            Application.DoEvents()
+            job(screen, screen.Controls.Find("DGVModelProperties", True).Cast(Of DataGridView).Single())
+            screen.Close()
+        End Using
+    End Sub
+
+    Private Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(child) {child}.Concat(AllControls(child)))
+    End Function
+
+    Private Shared Function ToolItem(ByVal screen As Form, ByVal name As String) As ToolStripItem
+        Return AllControls(screen).OfType(Of ToolStrip).SelectMany(Function(strip) strip.Items.Find(name, True)).First()
+    End Function
+
+    Private Shared Function Shown(ByVal grid As DataGridView) As String()
+        Return grid.Rows.Cast(Of DataGridViewRow).Where(Function(row) row.Visible).Select(Function(row) CStr(row.Cells(1).Value)).ToArray
+    End Function
+
+    ''' <summary>
+    ''' New, Pump chosen in the Type grid (which then shows the Pump's model properties), Save without a model code is
+    ''' refused with a message, Save with one stores the model as a Pump in the one new row.
+    ''' </summary>
+    <Fact>
+    Public Sub NewModelOfTheTypeChosenInTheTypeGridSaved()
+        Using data As New ComponentData(DataFolder)
+            For propertyID As Integer = 1 To 4
+                data.LinkPropertytoComponentType(2, propertyID, propertyID - 1)
+            Next
+            data.InsertManufacturer("Acme")
+        End Using
+        Run(Sub(screen, grid)
+                ToolItem(screen, "tbsAddNewModel").PerformClick()
+                Dim editor As EditModelProperties = screen.Controls.Find("EditModelPropertiesctl", True).Cast(Of EditModelProperties).Single()
+                Dim typeGrid As HyDrawSystem.Editproperties = editor.Controls.Find("PropGridType", False).Single()
+                CType(typeGrid.SelectedObject, HyDrawSystem.Properties)("ComponentType").Value = "Pump"
+                Dim model As HyDrawSystem.Properties = editor.oReturnModelData()
+                model("Manufacturer").Value = "Acme"
+                model("Description").Value = "Gear pump"
+                model("BaseModel").Value = "P"
+                Dim save As ToolStripSplitButton = ToolItem(screen, "tbsSaveData")
+                save.PerformButtonClick()
+                Assert.Equal(1, Messages)
+                model("ModelCode").Value = "P-100"
+                save.PerformButtonClick()
+                Assert.Equal({"P-100"}, Shown(grid))
+            End Sub)
+        Using data As New ComponentData(DataFolder)
+            Assert.Equal(2, data.GetCompTypeIdByModelCodeID(data.getModelCodeIDbyModelCode("P-100")))
+        End Using
+    End Sub
+
+    ''' <summary>With 510 models and 500 a page, >> shows the last 10 models and no blank rows; << shows page 1 again.</summary>
+    <Fact>
+    Public Sub SecondPageShowsItsModelsOnly()
+        Using data As New ComponentData(DataFolder)
+            data.InsertManufacturer("Acme")
+            Dim insert As New OleDbCommand("INSERT INTO Components (ModelCode, ManufacturerID, Description, ComponentTypeID, BaseModel, ApplicationID) VALUES (?, 1, 'Valve', 1, 'DV', 1)", data.oConn)
+            Dim code As OleDbParameter = insert.Parameters.AddWithValue("ModelCode", "")
+            For i As Integer = 1 To 510
+                code.Value = "DV-" & i.ToString("0000")
+                insert.ExecuteNonQuery()
+            Next
+        End Using
+        Dim Follow = Sub(screen As Form, link As String)
+                         Dim label As LinkLabel = screen.Controls.Find(link, True).Cast(Of LinkLabel).Single()
+                         GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(label, {New LinkLabelLinkClickedEventArgs(label.Links(0))})
+                     End Sub
+        Run(Sub(screen, grid)
+                Assert.Equal(500, Shown(grid).Length)
+                Follow(screen, "LinkNxt")
+                Assert.Equal(Enumerable.Range(501, 10).Select(Function(i) "DV-0" & i).ToArray, Shown(grid).OrderBy(Function(code) code).ToArray)
+                Follow(screen, "LinkPrev")
+                Assert.Equal("DV-0001", Shown(grid)(0))
+                Assert.Equal(500, Shown(grid).Length)
+            End Sub)
+    End Sub
+End Class
