@@ -12,8 +12,8 @@ Public Class SqlServerLibrarySettings
     Public ReadOnly Property SQLServerName As String = "localhost"
     Public ReadOnly Property SQLUserName As String = String.Empty
     Public ReadOnly Property SQLPassword As String = String.Empty
-    Public ReadOnly Property SQLComponentData As String = "ComponentData"
-    Public ReadOnly Property SQLHyDrawData As String = "HyDrawData"
+    Public ReadOnly Property SQLComponentData As String = "HyDrawLibrary"
+    Public ReadOnly Property SQLHyDrawData As String = "HyDrawLibrary"
 End Class
 
 Public Class LibraryModesTests
