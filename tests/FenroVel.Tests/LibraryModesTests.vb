@@ -14,6 +14,7 @@ Public Class SqlServerLibrarySettings
     Public ReadOnly Property SQLPassword As String = String.Empty
     Public ReadOnly Property SQLComponentData As String = "HyDrawLibrary"
     Public ReadOnly Property SQLHyDrawData As String = "HyDrawLibrary"
+    Public ReadOnly Property SQLGeometryData As String = "HyDrawLibrary"
 End Class
 
 Public Class LibraryModesTests
@@ -55,6 +56,19 @@ Public Class LibraryModesTests
             Dim internalName As String = data.GetConnectionTypeData(typeID).Rows(0)("InternalName")
             Assert.True(data.UpdateConnectionLine(internalName, "Return Line", "5", "Dashed", 0.35, "RETURN", 1))
             Assert.Equal("Return Line", data.GetConnectionTypeData(internalName).Rows(0)("ConnectionType"))
+        End Using
+    End Sub
+
+    ''' <summary>Options saves one "Database Name" for the three databases: the units and the CAD files are in that catalog too.</summary>
+    <Fact>
+    Public Sub SqlServerLibrary_OneCatalogHoldsUnitsAndCADFiles()
+        Using data As New HyDrawGenData(DataFolder, New SqlServerLibrarySettings)
+            data.SetCurrentUnit(HyDrawSystem.Utilities.EnumUnitType.Imperial)
+            Assert.Equal(HyDrawSystem.Utilities.EnumUnitType.Imperial, data.GetCurrentDataUnitType())
+        End Using
+        Using data As New HyDrawLibraryManager_AddGeometry.GeometryData(DataFolder, New SqlServerLibrarySettings)
+            Assert.True(data.InsertCADFile("DV-1.dwg", "Valve", "C:\CAD"))
+            Assert.True(data.IsCADFileExists("DV-1.dwg"))
         End Using
     End Sub
 
