@@ -90,6 +90,9 @@ Public Class ExternalPortData
         Next
         Return oProps
     End Function
+    Public Function GetPorts() As DataTable
+        Return mvarHyDrawGenData.GetTable("Select * From ExternalPort order by PortSize")
+    End Function
     Public Function GetPortType() As DataTable
         Return mvarHyDrawGenData.GetTable("Select PortType From PortType order by PortType")
     End Function

@@ -18,9 +18,7 @@ namespace BellaVia
         private ManageModelData windManageComponentModels;
         private ManageModelData windManageSubsytemModels;
         private ManageModelData windManageAccessories;
-        // No screen lists the external ports in this version: their category works through the
-        // child tool bar only, so this window stays unopened.
-        private ItemListEditor windManageExternalPorts;
+        private fManageExternalPorts windManageExternalPorts;
         private fManageConnectionLines windManageConnection;
         private bool IsOpeningModelDataView;
         private bool ModelVwFirstTimeClick;
@@ -42,7 +40,7 @@ namespace BellaVia
 
         private void butManageExternalPorts_Click(object sender, EventArgs e)
         {
-            ShowMainObject(tsbExternalPorts, null, sender, e);
+            ShowMainObject(tsbExternalPorts, windManageExternalPorts, sender, e);
         }
 
         private void butManagerConnectionLines_Click(object sender, EventArgs e)
@@ -112,7 +110,7 @@ namespace BellaVia
         }
 
         /// <summary>
-        /// Loads the windows of the categories that have no symbol view (accessories, connections);
+        /// Loads the windows of the categories that have no symbol view (accessories, external ports, connections);
         /// they stay hidden until their category button shows them.
         /// </summary>
         private void LoadMainObjectWindows()
@@ -120,10 +118,13 @@ namespace BellaVia
             ManageModelData.SetResourceManager(OresManager);
             windManageAccessories = new ManageModelData(false, false);
             windManageAccessories.Text = OresManager.GetString("Accessories");
+            fManageExternalPorts.SetResourceManager(OresManager);
+            windManageExternalPorts = new fManageExternalPorts();
+            windManageExternalPorts.Text = OresManager.GetString("ExternalPorts");
             fManageConnectionLines.SetResourceManager(OresManager);
             windManageConnection = new fManageConnectionLines();
             windManageConnection.Text = OresManager.GetString("Connections");
-            foreach (Form wind in new Form[] { windManageAccessories, windManageConnection })
+            foreach (Form wind in new Form[] { windManageAccessories, windManageExternalPorts, windManageConnection })
             {
                 wind.MdiParent = this;
                 wind.ControlBox = false;
@@ -146,7 +147,7 @@ namespace BellaVia
 
             if (tsbHome.Enabled)
                 tsbHome_Click(sender, e);
-            foreach (Form wind in new Form[] { windManageComponents, windManageSubsystem, windManageComponentModels, windManageSubsytemModels, windManageAccessories, windManageConnection })
+            foreach (Form wind in new Form[] { windManageComponents, windManageSubsystem, windManageComponentModels, windManageSubsytemModels, windManageAccessories, windManageExternalPorts, windManageConnection })
                 wind?.Dispose();
             windManageComponents = windManageSubsystem = null;
             windManageComponentModels = windManageSubsytemModels = null;
