@@ -191,6 +191,36 @@ Public Class ScreenJobsTests
                                   End Sub)
     End Sub
 
+    ''' <summary>New on the External Ports window: AddNewPort gets the port's size, description, type and cavity, then OK.</summary>
+    Private Sub AddPortOnNew(ByVal screen As Form, ByVal size As String)
+        DialogJobs(GetType(AddNewPort)) = Sub(dialog)
+                                              Dim port As HyDrawSystem.Properties = Find(Of PropertyGrid)(dialog, "PortPropGrid").SelectedObject
+                                              port.Item("PortSize").Value = size
+                                              port.Item("Description").Value = "Pressure port"
+                                              port.Item("PortType").Value = "Pressure"
+                                              port.Item("CavityName").Value = "SAE-6"
+                                              ' OK runs after this tick, so that the timer answers AddNewPort's message; a refused
+                                              ' port leaves the dialog open.
+                                              dialog.BeginInvoke(Sub()
+                                                                     Find(Of Button)(dialog, "butOK").PerformClick()
+                                                                     If dialog.Visible Then dialog.Close()
+                                                                 End Sub)
+                                          End Sub
+        Click(screen, "tbsAddNew")
+    End Sub
+
+    ''' <summary>The new port is listed and stored; a port size that exists (in any case) is refused.</summary>
+    <Fact>
+    Public Sub PortAddedThroughNewIsListedAndAPortSizeThatExistsRefused()
+        Run(New fManageExternalPorts(), Sub(screen)
+                                            AddPortOnNew(screen, "3/4 SAE")
+                                            Assert.Equal({"3/4 SAE"}, Listed(screen))
+                                            AddPortOnNew(screen, "3/4 sae")
+                                            Assert.Equal(1, Messages)
+                                        End Sub)
+        Run(New fManageExternalPorts(), Sub(screen) Assert.Equal({"3/4 SAE"}, Listed(screen)))
+    End Sub
+
     <Fact>
     Public Sub WebDocumentAddedThroughNewAndItsCategoryChanged()
         Using data As New ComponentData(DataFolder)
