@@ -63,6 +63,13 @@ INSERT INTO ComponentTypes (ComponentTypeID, ComponentType, ComponentCode, HasSy
   (6, 'Cylinder', 'CY', -1, 2, 4, 0),
   (7, 'Motor', 'M', -1, 3, 6, 0),
   (8, 'Power Unit', 'PWU', -1, 1, 7, -1);
+-- Each type's links to the mandatory model properties, as ComponentData.InsertComponentType makes them for a new type:
+-- Model Code 0, Model Family 1, Manufacturer 2, Description 3.
+INSERT INTO ComponentProperties (ComponentTypeID, PropertyID, SortKey) VALUES
+  (1, 1, 0), (1, 4, 1), (1, 2, 2), (1, 3, 3), (2, 1, 0), (2, 4, 1), (2, 2, 2), (2, 3, 3),
+  (3, 1, 0), (3, 4, 1), (3, 2, 2), (3, 3, 3), (4, 1, 0), (4, 4, 1), (4, 2, 2), (4, 3, 3),
+  (5, 1, 0), (5, 4, 1), (5, 2, 2), (5, 3, 3), (6, 1, 0), (6, 4, 1), (6, 2, 2), (6, 3, 3),
+  (7, 1, 0), (7, 4, 1), (7, 2, 2), (7, 3, 3), (8, 1, 0), (8, 4, 1), (8, 2, 2), (8, 3, 3);
 INSERT INTO InterfaceEmptyCavityType (TypeID, TypeName, InternalName, ApplicationID, SymbolPath) VALUES
   (1, 'Empty Cavity', 'EmptyCavity', 1, 'Miscellaneous Symbols'),
   (2, 'Empty Cavity', 'EmptyCavity', 2, 'Miscellaneous Symbols'),

@@ -2,7 +2,8 @@
 -- writes them, the general data of HyDrawGenData (applications, units, property data types, symbol libraries) and
 -- the external ports of ExternalPortData. Access types; the OleDb stand-in (stubs/OleDb) keeps the file as SQLite. Text compares without case.
 -- Each connection property with its own values has a table TableName<property> (LineID, value), which
--- ConnectionLineData creates with the property.
+-- ConnectionLineData creates with the property. A deleted line leaves its rows there, so LineID, like Access's AutoNumber,
+-- never takes a deleted line's number again.
 CREATE TABLE ConnectionType (ConnectionTypeID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, ConnectionType TEXT(50) COLLATE NOCASE,
   Layer TEXT(50) COLLATE NOCASE, Color TEXT(50) COLLATE NOCASE, LinePattern TEXT(50) COLLATE NOCASE, LineWeight TEXT(20) COLLATE NOCASE, ApplicationID long, AllowEdit YESNO NOT NULL DEFAULT 0);
 CREATE TABLE ConnectionProperty (PropertyID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, InternalName TEXT(50) COLLATE NOCASE UNIQUE, DisplayName TEXT(50) COLLATE NOCASE,
@@ -20,7 +21,7 @@ CREATE TABLE LinkedPhysicalConnectionModelProperties (LineTypeID long, PropertyI
 CREATE TABLE LinkedPhysicalConnectionDesignProperties (LineTypeID long, PropertyID long, SortKey long);
 CREATE TABLE LinkedPhysicalConnectionDisplayProperties (LineTypeID long, PropertyID long, isVisible LOGICAL NOT NULL DEFAULT 0);
 CREATE TABLE PipeNTubeMaterial (MaterialID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, Material TEXT(50) COLLATE NOCASE);
-CREATE TABLE PipesNTubes (LineID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, LineTypeID long, MaterialID long, RatedPressure Double, NominalSize TEXT(20) COLLATE NOCASE,
+CREATE TABLE PipesNTubes (LineID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY AUTOINCREMENT, LineTypeID long, MaterialID long, RatedPressure Double, NominalSize TEXT(20) COLLATE NOCASE,
   ID Double, OD Double, WallThickness Double);
 CREATE TABLE Applications (ApplicationID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, Application TEXT(50) COLLATE NOCASE);
 CREATE TABLE PropertyDataType (PropDataTypeID INTEGER CONSTRAINT PrimaryKey PRIMARY KEY, PropDataType TEXT(50) COLLATE NOCASE);
@@ -70,3 +71,15 @@ INSERT INTO PortProperty (PropertyID, InternalName, DisplayName, PropertyDataTyp
   (4, 'RatedPressure', 'Rated Pressure', 2, 2, -1, 4), (5, 'PressureLineMaxFlow', 'Pressure Line Max Flow', 2, 3, -1, 5),
   (6, 'ReturnLineMaxFlow', 'Return Line Max Flow', 2, 3, -1, 6), (7, 'CavityName', 'Cavity Name', 1, 0, -1, 7), (8, 'Mounting', 'Mounting', 1, 0, -1, 8),
   (9, 'NominalID', 'Nominal ID', 2, 1, -1, 9), (10, 'WithOring', 'With O-ring', 4, 0, 0, 10), (11, 'WithThroughBoltHoles', 'With Through Bolt Holes', 4, 0, 0, 11);
+-- The properties of pipes, tubes and hoses, hidden, not editable and mandatory, with the links that
+-- ConnectionLineData.UpdateDataBaseForConnectionLineProps and AddNewIDODAndOtherProperties make (ID, OD and wall thickness
+-- in the Length category), and rated pressure, the other key of a pipe. Pipes and tubes show them all on Connections, hoses
+-- the four that SaveHoseData asks for.
+INSERT INTO ConnectionProperty (PropertyID, InternalName, DisplayName, PropertyDataType, UnitCategory, DisplayProperty, AllowEdit, MandatoryItem) VALUES
+  (1, 'NominalSize', 'Nominal size', 1, 0, 0, 0, -1), (2, 'ID', 'ID', 2, 1, 0, 0, -1), (3, 'OD', 'OD', 2, 1, 0, 0, -1),
+  (4, 'WallThickness', 'Wall thickness', 2, 1, 0, 0, -1), (5, 'Material', 'Material', 1, 0, 0, 0, -1), (6, 'RatedPressure', 'Rated pressure', 2, 2, 0, 0, -1);
+INSERT INTO LinkConnectionProperty (ConnectionTypeID, PropertyID, SortKey) VALUES
+  (1, 1, 1), (1, 2, 2), (1, 3, 3), (1, 4, 4), (1, 5, 5), (2, 1, 1), (2, 2, 2), (2, 3, 3), (2, 4, 4), (2, 5, 5), (3, 1, 1), (3, 2, 2), (3, 3, 3), (3, 4, 4), (3, 5, 5);
+INSERT INTO LinkedPhysicalConnectionModelProperties (LineTypeID, PropertyID, SortKey) VALUES
+  (1, 5, 1), (1, 1, 2), (1, 6, 3), (1, 2, 4), (1, 3, 5), (1, 4, 6), (2, 5, 1), (2, 1, 2), (2, 6, 3), (2, 2, 4), (2, 3, 5), (2, 4, 6),
+  (3, 1, 1), (3, 6, 2), (3, 2, 3), (3, 3, 4);
