@@ -66,9 +66,6 @@ Public Class ModelDataViewTests
     <Fact>
     Public Sub NewModelOfTheTypeChosenInTheTypeGridSaved()
         Using data As New ComponentData(DataFolder)
-            For propertyID As Integer = 1 To 4
-                data.LinkPropertytoComponentType(2, propertyID, propertyID - 1)
-            Next
             data.InsertManufacturer("Acme")
         End Using
         Run(Sub(screen, grid)
