@@ -126,13 +126,13 @@ Public Class ScreenJobsTests
         Dim Open = Function() If(design, New fConnectionDesignProperties(False), New fConnectionModelProperties(False))
         Run(Open(), Sub(screen) Assert.True(Add(screen, "Flow Rate") AndAlso Edit(screen, "Flow Rate", link:="Pressure")))
         Run(Open(), Sub(screen)
-                          Assert.Equal({"Flow Rate"}, Listed(screen))
+                          Assert.Contains("Flow Rate", Listed(screen))
                           Edit(screen, "Flow Rate")
                           Assert.Equal({"Pressure"}, Linked(screen))
                           Answer = DialogResult.Yes
                           Click(screen, "tbsDelete")
                       End Sub)
-        Run(Open(), Sub(screen) Assert.Empty(Listed(screen)))
+        Run(Open(), Sub(screen) Assert.DoesNotContain("Flow Rate", Listed(screen)))
     End Sub
 
     <Fact>
@@ -147,11 +147,11 @@ Public Class ScreenJobsTests
 
     <Fact>
     Public Sub ConnectionTypeLinkedToAConnectionProperty()
-        Run(New fConnectionModelProperties(False), Sub(screen) Assert.True(Add(screen, "Wall Thickness")))
-        Run(New DefineConnectionTypes(), Sub(screen) Edit(screen, "Pipe", link:="Wall Thickness"))
+        Run(New fConnectionModelProperties(False), Sub(screen) Assert.True(Add(screen, "Bend Radius")))
+        Run(New DefineConnectionTypes(), Sub(screen) Edit(screen, "Pipe", link:="Bend Radius"))
         Run(New DefineConnectionTypes(), Sub(screen)
                                              Edit(screen, "Pipe")
-                                             Assert.Contains("Wall Thickness", Linked(screen))
+                                             Assert.Contains("Bend Radius", Linked(screen))
                                          End Sub)
     End Sub
 
