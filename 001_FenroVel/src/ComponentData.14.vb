@@ -197,6 +197,16 @@ Namespace FenroVel
 
         End Function
 
+        ''' <summary>
+        ''' The ID of the group of this display name that belongs to the application (1 hydraulic, 2 pneumatic, any
+        ''' other electrical, as GetComponentTypeGroup reads it) and is or is not for accessories; 0 when there is none.
+        ''' </summary>
+        Public Function GetCompGroupId(ByVal GroupDisplayName As String, ByVal ApplicationId As Integer, ByVal IsAccessory As Boolean) As Integer
+            Dim strSql As String = "Select ID From ComponentTypeGroup Where GroupDisplayName = ? And " & If(ApplicationId = 1, "IsHydraulic", If(ApplicationId = 2, "IsPneumatic", "IsElectrical")) & " = ? And IsAccessory = ?"
+            Dim dtGroups As DataTable = FillWithParameters(strSql, "ComponentTypeGroup", If(GroupDisplayName, String.Empty), True, IsAccessory)
+            Return If(dtGroups.Rows.Count = 0, 0, CInt(dtGroups.Rows(0)("ID")))
+        End Function
+
         Public Function AddColumnInTableCompAccessories() As Boolean
             Dim StrSQL As String = "Select TOP 1 * from ComponentAccessories"
             Dim dt As New DataTable

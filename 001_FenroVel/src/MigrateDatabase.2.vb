@@ -892,9 +892,12 @@ Partial Public Class MigrateDatabase
             End If
             objComp.AddColumnToTableComponentTypes()
             objComp.UpdateDatabaseForComponentTypeGroup()
-            For Each oGrid As DataGridView In New DataGridView() {DGVCompType, DGVHyAccessory, DGVPneuComponent, DGVPneuAccessory, DGVElectricalComp, DGVElectricalAccessory}
-                For Each oRow As DataGridViewRow In oGrid.Rows
-                    If oRow.Cells(0).Value IsNot Nothing Then objComp.InsertValuesOfCompGroupId(oRow.Cells(0).Value.ToString, oRow.Cells(1).Value)
+            ' The steps go hydraulic, pneumatic, electrical (applications 1 to 3), each components then accessories:
+            ' a type takes the group of its step's application and kind.
+            Dim oGrids As DataGridView() = {DGVCompType, DGVHyAccessory, DGVPneuComponent, DGVPneuAccessory, DGVElectricalComp, DGVElectricalAccessory}
+            For i As Integer = 0 To oGrids.Length - 1
+                For Each oRow As DataGridViewRow In oGrids(i).Rows
+                    If oRow.Cells(0).Value IsNot Nothing Then objComp.UpdateComponentTypesForMultiSelection(oRow.Cells(0).Value.ToString, objComp.GetCompGroupId(CStr(oRow.Cells(1).Value), i \ 2 + 1, i Mod 2 = 1), i \ 2 + 1)
                 Next
             Next
             objComp.AddColumnInTableCompAccessories()
