@@ -134,6 +134,41 @@ Public Class DataJobsTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Migrate gives a hydraulic and a pneumatic type of the same name, and a hydraulic accessory, the group of the
+    ''' display name proposed on their own application's step (ValvesH, ValvesP), not the first group of that name.
+    ''' </summary>
+    <Fact>
+    Public Sub MigrateGivesEachTypeTheGroupOfItsApplication()
+        Using data As New ComponentData(DataFolder)
+            For Each sql As String In {"DROP TABLE ComponentTypes", "DROP TABLE ComponentTypeGroup",
+                                       "CREATE TABLE ComponentTypes (ComponentTypeID COUNTER CONSTRAINT PrimaryKey PRIMARY KEY, ComponentType TEXT(100), ComponentCode TEXT(50), HasSymbol YESNO, ApplicationID long, IsSubSystems YESNO)",
+                                       "INSERT INTO ComponentTypes (ComponentType, HasSymbol, ApplicationID) VALUES ('Valves', True, 1)",
+                                       "INSERT INTO ComponentTypes (ComponentType, HasSymbol, ApplicationID) VALUES ('Motor Pump Adapter', False, 1)",
+                                       "INSERT INTO ComponentTypes (ComponentType, HasSymbol, ApplicationID) VALUES ('Valves', True, 2)"}
+                Call New OleDbCommand(sql, data.oConn).ExecuteNonQuery()
+            Next
+        End Using
+
+        MigrateDatabase.SetResourceManager(New VestLocalization.ResManager)
+        Using screen As New MigrateDatabase(DataFolder)
+            screen.Show()
+            CType(screen.Controls.Find("chkBackupFiles", True)(0), CheckBox).Checked = False
+            For Each name As String In {"BtnPanelBrowseNext", "BtnPanalCompTypeNext", "BtnHyAccessoryNext", "BtnPneuCompNext", "BtnPanelUCategoryNext", "cmdUpgrade"}
+                Dim button As Button = screen.Controls.Find(name, True).Cast(Of Button).Single()
+                Assert.True(button.Visible AndAlso button.Enabled, name)
+                button.PerformClick()
+            Next
+            Assert.Equal(DialogResult.OK, screen.DialogResult)
+        End Using
+
+        Using data As New ComponentData(DataFolder)
+            Dim table As New DataTable
+            Call New OleDbDataAdapter("SELECT ComponentType, ApplicationID, GroupInternalName FROM ComponentTypes INNER JOIN ComponentTypeGroup ON ComponentTypeGroup.ID = ComponentTypes.ComponentTypeGroupID ORDER BY ComponentTypeID", data.oConn).Fill(table)
+            Assert.Equal({"Valves 1 ValvesH", "Motor Pump Adapter 1 MotorPumpAdapter", "Valves 2 ValvesP"}, table.Rows.Cast(Of DataRow).Select(Function(row) String.Join(" ", row.ItemArray)).ToArray)
+        End Using
+    End Sub
+
     ''' <summary>A list value with an apostrophe, added and saved on the list screen as a user does, is kept as typed.</summary>
     <Fact>
     Public Sub PropertyListValueWithAnApostropheSavedFromTheListScreen()
