@@ -96,7 +96,9 @@ namespace BellaVia
 
             symblInfo.Dispose();
             symblInfo = null;
-            var dt = oLibData.SearchForSymbols(dtFr, dtTo, compTypeID, dtModelsLinkedToSymbol);
+            // A model filter that matches no model matches no symbol: an empty list would drop the
+            // name condition from the search.
+            var dt = dtModelsLinkedToSymbol is not null && dtModelsLinkedToSymbol.Rows.Count == 0 ? null : oLibData.SearchForSymbols(dtFr, dtTo, compTypeID, dtModelsLinkedToSymbol);
             if ((dt != null))
             {
                 if (dt.Rows.Count > 0)

@@ -32,6 +32,12 @@ namespace BellaVia
         /// </summary>
         public void PopulateLinkedModelsData(string ListViewItemTag)
         {
+            // A click let through while the grid is being rebound (the model panel's Clear runs
+            // DoEvents; after a drag Mono's list still counts the drag's press as a click) would
+            // rebind it inside the binding, which leaves it without columns: the rebind under way
+            // shows the symbol.
+            if (mvarUpdatingLinkedModelList)
+                return;
 
             lblResultStatus.Visible = false;
             // Set before rebinding so that dgvLinkedModels_SelectionChanged, which fires when the
