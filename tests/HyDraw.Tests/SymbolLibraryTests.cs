@@ -1,7 +1,8 @@
 /*
  * The symbol library window (002: ComponentLibraryManager hosting SymbolLibraryUI) on a library laid
  * out by library/make-library.sh: the folder tree and symbol list it shows, a folder made with
- * New Folder, a symbol copied and pasted, a model linked to a symbol and unlinked, and a library added and renamed in Manage Libraries (the
+ * New Folder, a symbol copied and pasted, a model linked to a symbol and unlinked, clicks on symbols after a reorder, a search by model
+ * code and day, and a library added and renamed in Manage Libraries (the
  * new library's template is made beside the program, the test folder). HYDRAW_LIBRARY points the program at the library; the settings file is kept in a
  * folder of the tests' own (XDG_DATA_HOME).
  */
@@ -312,6 +313,98 @@ namespace HyDraw.Tests
                 Find<ToolStrip>(form, "tbLinkedModels").Items["tsbDeleteLink"].PerformClick();
             }
             Assert.Equal("0", Sqlite(links));
+        }
+
+        [Fact]
+        public void AfterAReorderClickingSymbolsShowsTheirLinkedModels()
+        {
+            using (var data = new FenroVel.LibrariesData(SymbolDatabase, DataFolder))
+            {
+                Assert.True(data.AddMenuItem(0, "Cylinders"));
+                foreach (string name in new[] { "R1", "R2", "R3" })
+                    Assert.True(data.AddNewSymbolData(name, data.GetMenuItemID(0, "Cylinders"), "Cylinders", 1, 0, false, DateTime.Now, DateTime.Now, 0));
+            }
+            SaveImages("Cylinders", "R1", "R2", "R3");
+            Sqlite("INSERT INTO Manufacturer (ManufacturerID, Manufacturer) VALUES (921, 'Acme'); " +
+                "INSERT INTO Components (ModelCodeID, ModelCode, ManufacturerID, Description, ComponentTypeID, BaseModel, ApplicationID) VALUES (921, 'CY-1', 921, 'Cylinder', 0, 'CY', 1), (923, 'CY-3', 921, 'Cylinder', 0, 'CY', 1); " +
+                "INSERT INTO SymbolComponentLink (ModelCodeID, SymbolName, LibraryID) VALUES (921, 'R1', 1), (923, 'R3', 1);");
+
+            using (var form = OpenWindow())
+            {
+                var tree = Find<TreeView>(form, "TreeViewHyDwExplorer");
+                var list = Find<ListView>(form, "ListViewHyDwExplorer");
+                var grid = Find<DataGridView>(form, "dgvLinkedModels");
+                var ui = Find<SymbolLibraryUI>(form, "SymbolLibraryUI1");
+                tree.SelectedNode = tree.Nodes.Cast<TreeNode>().Single(node => node.Text == "Cylinders");
+                // R1 is dropped after R2, as the list's DragOver marks it.
+                list.Items[0].Selected = true;
+                list.InsertionMark.Index = 1;
+                list.InsertionMark.AppearsAfterItem = true;
+                typeof(SymbolLibraryUI).GetMethod("ListViewHyDwExplorer_DragDrop", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic)
+                    .Invoke(ui, new object[] { list, new DragEventArgs(new DataObject(list.Items[0]), 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move) });
+                Assert.Equal(new[] { "R2", "R1", "R3" }, list.Items.Cast<ListViewItem>().Select(item => Path.GetFileNameWithoutExtension(item.Tag.ToString())));
+
+                // A click selects the symbol on the press; its release, a Click of the list, comes
+                // while the grid is being bound (the model panel lets events through).
+                var click = typeof(Control).GetMethod("OnClick", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic);
+                foreach (var (index, model) in new[] { (2, "CY-3"), (0, (string)null), (1, "CY-1"), (2, "CY-3") })
+                {
+                    list.BeginInvoke((Action)(() => click.Invoke(list, new object[] { EventArgs.Empty })));
+                    list.Items[index].Selected = true;
+                    Application.DoEvents();
+                    if (model == null)
+                        Assert.Equal(0, grid.RowCount);
+                    else
+                        Assert.Equal(model, grid.Rows.Cast<DataGridViewRow>().Single().Cells["Model Code"].Value);
+                }
+            }
+        }
+
+        [Fact]
+        public void SearchByAModelCodeAndADayFindsTheSymbolsThatMeetBoth()
+        {
+            var modified = new DateTime(2024, 6, 5, 9, 0, 0);
+            using (var data = new FenroVel.LibrariesData(SymbolDatabase, DataFolder))
+            {
+                Assert.True(data.AddMenuItem(0, "Gauges"));
+                int gauges = data.GetMenuItemID(0, "Gauges");
+                Assert.True(data.AddNewSymbolData("G1", gauges, "Gauges", 1, 0, false, modified, modified, 0));
+                Assert.True(data.AddNewSymbolData("G2", gauges, "Gauges", 1, 0, false, modified, modified, 0));
+                Assert.True(data.AddNewSymbolData("G3", gauges, "Gauges", 1, 0, false, modified, modified.AddDays(3), 0));
+            }
+            SaveImages("Gauges", "G1", "G2", "G3");
+            Sqlite("INSERT INTO Manufacturer (ManufacturerID, Manufacturer) VALUES (931, 'Acme'); " +
+                "INSERT INTO Components (ModelCodeID, ModelCode, ManufacturerID, Description, ComponentTypeID, BaseModel, ApplicationID) VALUES (931, 'GA-1', 931, 'Gauge', 0, 'GA', 1); " +
+                "INSERT INTO SymbolComponentLink (ModelCodeID, SymbolName, LibraryID) VALUES (931, 'G1', 1), (931, 'G3', 1);");
+
+            using (var form = OpenWindow())
+            using (var timer = new Timer { Interval = 200 })
+            {
+                var list = Find<ListView>(form, "ListViewHyDwExplorer");
+                Find<Button>(form, "ExColButtonDisplayProp").PerformClick();
+                Find<MonthCalendar>(form, "MonthCalendar1").SetDate(modified.Date);
+                Find<TextBox>(form, "txtDate").Text = modified.ToShortDateString();
+                // Answers the "no result" message.
+                timer.Tick += (sender, e) => Application.OpenForms.Cast<Form>().FirstOrDefault(f => f != form && f.Visible)?.Close();
+                timer.Start();
+
+                // A model code that matches no model finds no symbol, whatever the day.
+                Find<TextBox>(form, "TxtModelCode").Text = "ZZ";
+                Find<Button>(form, "btnSearch").PerformClick();
+                Assert.Empty(list.Items);
+
+                Find<TextBox>(form, "TxtModelCode").Text = "GA";
+                Find<Button>(form, "btnSearch").PerformClick();
+                Assert.EndsWith(@"\G1.gif", list.Items.Cast<ListViewItem>().Single().Tag.ToString());
+            }
+        }
+
+        private void SaveImages(string folder, params string[] names)
+        {
+            Directory.CreateDirectory(Path.Combine(SymbolLibrary, "Symbols", folder, folder + "gif"));
+            foreach (string name in names)
+                using (var image = new Bitmap(20, 20))
+                    image.Save(Path.Combine(SymbolLibrary, "Symbols", folder, folder + "gif", name + ".gif"), ImageFormat.Gif);
         }
 
         private string Sqlite(string sql)
