@@ -29,6 +29,7 @@ Public Class ComponentDesignProperties
         mvarDataComponent = New ComponentData("", Nothing)
         ShowLinks(If(mvarIsSubSystem, "Sub-system types", "Component types"))
         ShowApplications()
+        ShowAttributes(cmbDataType, cmbUnitCategory, chkDisplay)
     End Sub
 
     Private Sub ComponentDesignProperties_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
@@ -42,15 +43,25 @@ Public Class ComponentDesignProperties
     Protected Overrides Function ItemExists(ByVal Name As String) As Boolean
         Return mvarDataComponent.isDesignPropertyDisplayNameExists(Name)
     End Function
-    ''' <summary>InsertDesignProperty numbers a new text property; it is then given the name.</summary>
+    ''' <summary>InsertDesignProperty numbers a new property; it is then given the name and its attributes.</summary>
     Protected Overrides Function AddItem(ByVal Name As String) As Boolean
-        Dim oNewName As String = mvarDataComponent.InsertDesignProperty("Text", 0)
+        Dim oNewName As String = mvarDataComponent.InsertDesignProperty(cmbDataType.Text, UnitCategoryID())
         If oNewName = String.Empty Then Return False
-        Return mvarDataComponent.UpdateDesignPropertyDisplayName(mvarDataComponent.GetDesignPropertyInternalName(oNewName), Name)
+        Return UpdateItem(oNewName, Name)
     End Function
+    ''' <summary>The model property and search limit that the screen does not show are saved as stored.</summary>
     Protected Overrides Function UpdateItem(ByVal OldName As String, ByVal Name As String) As Boolean
-        Return mvarDataComponent.UpdateDesignPropertyDisplayName(mvarDataComponent.GetDesignPropertyInternalName(OldName), Name)
+        Dim oInternalName As String = mvarDataComponent.GetDesignPropertyInternalName(OldName)
+        Dim oProperty As DataRow = mvarDataComponent.GetDesignProperties(oInternalName).Rows(0)
+        Dim oModelProperty As String = If(IsDBNull(oProperty("ModelPropertyID")), String.Empty, mvarDataComponent.GetPropertyDisplayname(CInt(oProperty("ModelPropertyID"))))
+        Return mvarDataComponent.UpdateDesignPropertyAttributes(oInternalName, Name, chkDisplay.Checked, cmbDataType.Text, cmbUnitCategory.Text, oModelProperty,
+            oProperty("SearchOperator").ToString, Convert.ToString(oProperty("SearchLimit"), Globalization.CultureInfo.InvariantCulture), String.Empty)
     End Function
+    Protected Overrides Sub ShowDetails(ByVal Name As String)
+        Dim oProperty As DataRow = If(Name = String.Empty, Nothing, mvarDataComponent.GetDesignProperties(mvarDataComponent.GetDesignPropertyInternalName(Name)).Rows(0))
+        ShowDataType(oProperty?("PropertyDataType"), oProperty?("UnitCategory"))
+        chkDisplay.Checked = oProperty IsNot Nothing AndAlso CBool(oProperty("DisplayProperty"))
+    End Sub
     Protected Overrides Function DeleteItem(ByVal Name As String) As Boolean
         Dim strMsg As String = String.Empty
         If mvarDataComponent.DeleteDesignProperty(Name, strMsg) Then Return True

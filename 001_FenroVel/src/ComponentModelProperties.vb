@@ -34,6 +34,7 @@ Public Class ComponentModelProperties
         mvarDataComponent = New ComponentData("", Nothing)
         ShowLinks("Component types")
         ShowApplications()
+        ShowAttributes(cmbDataType, cmbUnitCategory, txtFieldName, chkDisplay, chkUserData, chkMasterList)
     End Sub
 
     Private Sub ComponentModelProperties_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
@@ -47,18 +48,41 @@ Public Class ComponentModelProperties
     Protected Overrides Function ItemExists(ByVal Name As String) As Boolean
         Return mvarDataComponent.GetPropertyID(Name) > 0
     End Function
-    ''' <summary>A new property is a text without a master list; its internal name is its name without spaces.</summary>
+    ''' <summary>
+    ''' A new property's table is made for its data type, with a master list table when it uses one; its internal
+    ''' name is its name without spaces, and so is its field name unless one is given. Its attributes are then saved.
+    ''' </summary>
     Protected Overrides Function AddItem(ByVal Name As String) As Boolean
         If mvarDataComponent.IsModelPropertyExists(Name.Replace(" ", String.Empty)) Then
             MsgBox(Name & " " & resManager.GetString("AlreadyExistEnterADifferentName"), MsgBoxStyle.OkOnly, Me.Text)
             Return False
         End If
-        Return mvarDataComponent.InsertModelProperty("Text", 0, False, Name) <> String.Empty
+        If mvarDataComponent.InsertModelProperty(cmbDataType.Text, UnitCategoryID(), chkMasterList.Checked, Name) = String.Empty Then Return False
+        If txtFieldName.Text.Trim = String.Empty Then txtFieldName.Text = Name.Replace(" ", String.Empty)
+        Return UpdateItem(Name, Name)
     End Function
+    ''' <summary>A changed data type changes the column of the property's values first; the master list stays as made.</summary>
     Protected Overrides Function UpdateItem(ByVal OldName As String, ByVal Name As String) As Boolean
-        Return mvarDataComponent.UpdateModelPropertyDisplayName(mvarDataComponent.GetPropertyInternalName(OldName), Name)
+        Dim oInternalName As String = mvarDataComponent.GetPropertyInternalName(OldName)
+        Dim oProperty As DataRow = mvarDataComponent.GetPropertyAttributes(oInternalName).Rows(0)
+        If CInt(oProperty("PropertyDataType")) <> DataTypeID() AndAlso Not mvarDataComponent.ModifyDataType(oInternalName, cmbDataType.Text) Then Return False
+        Return mvarDataComponent.UpdateModelPropertyAttribute(oInternalName, Name, chkDisplay.Checked, txtFieldName.Text.Trim, chkUserData.Checked, cmbDataType.Text, cmbUnitCategory.Text, CBool(oProperty("UseMasterList")))
     End Function
+    Protected Overrides Sub ShowDetails(ByVal Name As String)
+        Dim oProperty As DataRow = If(Name = String.Empty, Nothing, mvarDataComponent.GetPropertyAttributes(mvarDataComponent.GetPropertyInternalName(Name)).Rows(0))
+        ShowDataType(oProperty?("PropertyDataType"), oProperty?("UnitCategory"))
+        txtFieldName.Text = If(oProperty Is Nothing, String.Empty, oProperty("ExternalFieldName").ToString)
+        chkDisplay.Checked = oProperty IsNot Nothing AndAlso CBool(oProperty("DisplayProperty"))
+        chkUserData.Checked = oProperty IsNot Nothing AndAlso CBool(oProperty("UserData"))
+        chkMasterList.Checked = oProperty IsNot Nothing AndAlso CBool(oProperty("UseMasterList"))
+        chkMasterList.Enabled = oProperty Is Nothing
+    End Sub
+    ''' <summary>Model Code, Manufacturer, Description and Model Family are mandatory and stay.</summary>
     Protected Overrides Function DeleteItem(ByVal Name As String) As Boolean
+        If mvarDataComponent.IsPropertyMandatory(mvarDataComponent.GetPropertyInternalName(Name)) Then
+            MsgBox(Name & " is a mandatory property and cannot be deleted.", MsgBoxStyle.OkOnly, Me.Text)
+            Return False
+        End If
         Dim strMsg As String = String.Empty
         If mvarDataComponent.DeleteModelProperty(Name, strMsg) Then Return True
         If strMsg <> String.Empty Then MsgBox(strMsg, MsgBoxStyle.OkOnly, Me.Text)

@@ -124,6 +124,10 @@ Public Class HyDrawGenData
         If value Is Nothing Then Return 0
         Return CInt(value)
     End Function
+    ''' <summary>The data types a property can take: name, ID.</summary>
+    Public Function GetPropDataTypes() As DataTable
+        Return GetTable("Select PropDataType, PropDataTypeID From PropertyDataType order by PropDataTypeID")
+    End Function
     Public Function GetPropertyTypeByID(ByVal PropDataTypeID As Integer) As String
         Dim value As Object = GetValue("Select PropDataType From PropertyDataType where PropDataTypeID = ?", PropDataTypeID)
         If value Is Nothing Then Return String.Empty
@@ -178,6 +182,10 @@ Public Class HyDrawGenData
         Dim value As Object = GetValue("Select UnitCategoryID From UnitCategory where UnitCategory = ?", UnitCategory)
         If value Is Nothing Then Return 0
         Return CInt(value)
+    End Function
+    ''' <summary>The unit categories: name, ID.</summary>
+    Public Function GetUnitCategoryIDs() As DataTable
+        Return GetTable("Select UnitCategory, UnitCategoryID From UnitCategory order by UnitCategory")
     End Function
     Public Function GetUnitCategoryIDByInterName(ByVal InternalName As String) As Integer
         Dim value As Object = GetValue("Select UnitCategoryID From UnitCategory where InternalName = ?", InternalName)

@@ -34,6 +34,21 @@ Public Class ItemListEditor
     Friend WithEvents lblLinks As Label
     Friend WithEvents clbLinks As CheckedListBox
     Friend WithEvents butClose As Button
+    Friend WithEvents lblDataType As Label
+    Friend WithEvents cmbDataType As ComboBox
+    Friend WithEvents lblUnitCategory As Label
+    Friend WithEvents cmbUnitCategory As ComboBox
+    Friend WithEvents lblFieldName As Label
+    Friend WithEvents txtFieldName As TextBox
+    Friend WithEvents chkDisplay As CheckBox
+    Friend WithEvents chkUserData As CheckBox
+    Friend WithEvents chkMasterList As CheckBox
+    ''' <summary>The attribute fields a property screen shows (ShowAttributes) and their values as shown.</summary>
+    Private mvarAttributes As New List(Of Control)
+    Private mvarShownAttributes As String = String.Empty
+    ''' <summary>The library's data types and unit categories (name, ID).</summary>
+    Private mvarDataTypes As DataTable
+    Private mvarUnitCategories As DataTable
 
     Public Sub New()
         InitializeComponent()
@@ -57,7 +72,17 @@ Public Class ItemListEditor
         lblLinks = New Label With {.Name = "lblLinks", .Location = New Point(0, 84), .AutoSize = True, .Visible = False}
         clbLinks = New CheckedListBox With {.Name = "clbLinks", .Location = New Point(0, 102), .Size = New Size(350, 260), .CheckOnClick = True, .IntegralHeight = False, .Visible = False}
         PanelItem = New Panel With {.Name = "PanelItem", .Location = New Point(280, 50), .Size = New Size(360, 370), .Enabled = False}
-        PanelItem.Controls.AddRange(New Control() {lblName, txtName, lblCategory, cmbCategory, lblApplication, cmbApplication, lblLinks, clbLinks})
+        lblDataType = New Label With {.Name = "lblDataType", .Text = "Data type", .AutoSize = True, .Visible = False}
+        cmbDataType = New ComboBox With {.Name = "cmbDataType", .Size = New Size(260, 21), .DropDownStyle = ComboBoxStyle.DropDownList, .Visible = False}
+        lblUnitCategory = New Label With {.Name = "lblUnitCategory", .Text = "Unit category", .AutoSize = True, .Visible = False}
+        cmbUnitCategory = New ComboBox With {.Name = "cmbUnitCategory", .Size = New Size(260, 21), .DropDownStyle = ComboBoxStyle.DropDownList, .Visible = False}
+        lblFieldName = New Label With {.Name = "lblFieldName", .Text = "Field name", .AutoSize = True, .Visible = False}
+        txtFieldName = New TextBox With {.Name = "txtFieldName", .Size = New Size(260, 20), .Visible = False}
+        chkDisplay = New CheckBox With {.Name = "chkDisplay", .Text = "Display", .Size = New Size(110, 20), .Visible = False}
+        chkUserData = New CheckBox With {.Name = "chkUserData", .Text = "User data", .Size = New Size(110, 20), .Visible = False}
+        chkMasterList = New CheckBox With {.Name = "chkMasterList", .Text = "Master list", .Size = New Size(110, 20), .Visible = False}
+        PanelItem.Controls.AddRange(New Control() {lblName, txtName, lblCategory, cmbCategory, lblApplication, cmbApplication, lblLinks, clbLinks,
+            lblDataType, cmbDataType, lblUnitCategory, cmbUnitCategory, lblFieldName, txtFieldName, chkDisplay, chkUserData, chkMasterList})
         butClose = New Button With {.Name = "butClose", .Text = "Close", .Location = New Point(565, 430), .Size = New Size(75, 23), .Visible = False,
             .Anchor = AnchorStyles.Bottom Or AnchorStyles.Right}
         Me.Controls.AddRange(New Control() {ToolStrip1, lblItems, lbItems, PanelItem, butClose})
@@ -93,7 +118,7 @@ Public Class ItemListEditor
         Return False
     End Function
     Protected Overridable Function IsAnyChange() As Boolean
-        Return CStr(txtName.Tag) <> txtName.Text
+        Return CStr(txtName.Tag) <> txtName.Text OrElse AttributeValues() <> mvarShownAttributes
     End Function
 #End Region
 
@@ -145,6 +170,59 @@ Public Class ItemListEditor
         Next
         mvarUpdating = oUpdating
     End Sub
+    ''' <summary>
+    ''' Shows the given attribute fields (the boxes first, then the check boxes) in rows under the
+    ''' application, the link list below them; the lists hold the library's data types and unit categories.
+    ''' </summary>
+    Protected Sub ShowAttributes(ByVal ParamArray Fields() As Control)
+        Dim oHyDrawData As New HyDrawGenData("", Nothing)
+        mvarDataTypes = oHyDrawData.GetPropDataTypes()
+        mvarUnitCategories = oHyDrawData.GetUnitCategoryIDs()
+        oHyDrawData.Dispose()
+        cmbDataType.Items.AddRange(ColumnValues(mvarDataTypes, "PropDataType").ToArray)
+        cmbUnitCategory.Items.Add(String.Empty)
+        cmbUnitCategory.Items.AddRange(ColumnValues(mvarUnitCategories, "UnitCategory").ToArray)
+        Dim oTop As Integer = 84, oLeft As Integer = 0
+        For Each oField As Control In Fields
+            mvarAttributes.Add(oField)
+            oField.Visible = True
+            If TypeOf oField Is CheckBox Then
+                oField.Location = New Point(oLeft, oTop)
+                oLeft += oField.Width
+            Else
+                PanelItem.Controls("lbl" & oField.Name.Substring(3)).Location = New Point(0, oTop + 3)
+                PanelItem.Controls("lbl" & oField.Name.Substring(3)).Visible = True
+                oField.Location = New Point(90, oTop)
+                oTop += 27
+            End If
+        Next
+        If oLeft > 0 Then oTop += 27
+        lblLinks.Top = oTop
+        clbLinks.Top = oTop + 18
+        clbLinks.Height = 362 - clbLinks.Top
+    End Sub
+    ''' <summary>Shows a stored data type and unit category by their IDs; a new property (Nothing) is of the first data type, without a unit.</summary>
+    Protected Sub ShowDataType(ByVal DataTypeID As Object, ByVal UnitCategoryID As Object)
+        cmbDataType.SelectedIndex = Math.Max(0, cmbDataType.Items.IndexOf(If(ColumnValue(mvarDataTypes, 1, DataTypeID, 0), String.Empty)))
+        cmbUnitCategory.SelectedIndex = Math.Max(0, cmbUnitCategory.Items.IndexOf(If(ColumnValue(mvarUnitCategories, 1, UnitCategoryID, 0), String.Empty)))
+    End Sub
+    ''' <summary>The IDs of the chosen data type and unit category (0: none).</summary>
+    Protected Function DataTypeID() As Integer
+        Return CInt(If(ColumnValue(mvarDataTypes, 0, cmbDataType.Text, 1), 0))
+    End Function
+    Protected Function UnitCategoryID() As Integer
+        Return CInt(If(ColumnValue(mvarUnitCategories, 0, cmbUnitCategory.Text, 1), 0))
+    End Function
+    ''' <summary>The value in column Result of the row whose column Key holds Value.</summary>
+    Private Shared Function ColumnValue(ByVal oTable As DataTable, ByVal Key As Integer, ByVal Value As Object, ByVal Result As Integer) As Object
+        For Each oRow As DataRow In oTable.Rows
+            If Value IsNot Nothing AndAlso Not IsDBNull(Value) AndAlso oRow(Key).ToString = Value.ToString Then Return oRow(Result)
+        Next
+        Return Nothing
+    End Function
+    Private Function AttributeValues() As String
+        Return String.Join("|", mvarAttributes.Select(Function(oField) If(TypeOf oField Is CheckBox, CStr(CType(oField, CheckBox).Checked), oField.Text)))
+    End Function
     ''' <summary>The stored name of the item in the fields; empty for a new one.</summary>
     Protected Function SelectedName() As String
         Return CStr(txtName.Tag)
@@ -176,6 +254,7 @@ Public Class ItemListEditor
         End If
         txtName.Tag = If(Name, String.Empty)
         ShowDetails(If(Name, String.Empty))
+        mvarShownAttributes = AttributeValues()
         clbLinks.Items.Clear()
         mvarLinkIDs.Clear()
         If Not String.IsNullOrEmpty(Name) Then FillLinks(Name)

@@ -31,6 +31,7 @@ Public Class fConnectionModelProperties
     Private Sub fConnectionModelProperties_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         mvarConnectionData = New ConnectionLineData("", Nothing)
         ShowLinks("Connection types")
+        ShowAttributes(cmbDataType, cmbUnitCategory, chkDisplay)
     End Sub
 
     Private Sub fConnectionModelProperties_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
@@ -48,16 +49,24 @@ Public Class fConnectionModelProperties
     Protected Overrides Function ItemExists(ByVal Name As String) As Boolean
         Return If(mvarIsDesign, mvarConnectionData.isDesignPropertyExists(Name), mvarConnectionData.isPropertyExists(Name))
     End Function
-    ''' <summary>InsertProperty numbers a new text property; it is then given the name.</summary>
+    ''' <summary>InsertProperty numbers a new text property; it is then given the name and its attributes.</summary>
     Protected Overrides Function AddItem(ByVal Name As String) As Boolean
         Dim oNewName As String = If(mvarIsDesign, mvarConnectionData.InsertDesignProperty(), mvarConnectionData.InsertProperty())
         If oNewName = String.Empty Then Return False
         Return UpdateItem(oNewName, Name)
     End Function
     Protected Overrides Function UpdateItem(ByVal OldName As String, ByVal Name As String) As Boolean
-        If mvarIsDesign Then Return mvarConnectionData.UpdateDesignPropertyDisplayName(mvarConnectionData.GetDesignPropertyInternalName(OldName), Name)
-        Return mvarConnectionData.UpdatePropertyDisplayName(mvarConnectionData.GetPropertyInternalName(OldName), Name)
+        If mvarIsDesign Then Return mvarConnectionData.UpdateDesignProperty(mvarConnectionData.GetDesignPropertyInternalName(OldName), Name, DataTypeID(), UnitCategoryID(), chkDisplay.Checked)
+        Return mvarConnectionData.UpdateProperty(mvarConnectionData.GetPropertyInternalName(OldName), Name, DataTypeID(), UnitCategoryID(), chkDisplay.Checked)
     End Function
+    Protected Overrides Sub ShowDetails(ByVal Name As String)
+        Dim oProperty As DataRow = Nothing
+        For Each oRow As DataRow In If(mvarIsDesign, mvarConnectionData.GetDesignProperties(), mvarConnectionData.GetProperties()).Rows
+            If CStr(oRow("DisplayName")) = Name Then oProperty = oRow
+        Next
+        ShowDataType(oProperty?("PropertyDataType"), oProperty?("UnitCategory"))
+        chkDisplay.Checked = oProperty IsNot Nothing AndAlso CBool(oProperty("DisplayProperty"))
+    End Sub
     ''' <summary>DeleteProperty leaves the links, so they are removed first.</summary>
     Protected Overrides Function DeleteItem(ByVal Name As String) As Boolean
         If If(mvarIsDesign, mvarConnectionData.IsConnDesignPropManadatory(Name), mvarConnectionData.IsConnPropManadatory(Name)) Then
