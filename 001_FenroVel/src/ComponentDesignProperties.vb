@@ -1,7 +1,7 @@
 Namespace FenroVel
 ''' <summary>
-''' The design properties of the library (DesignProperties): add, rename, delete, and link each
-''' one to component types of an application (sub-system types when IsSubSystem). The main window
+''' The design properties of the library (DesignProperties): add, rename, delete, set each one's data
+''' type, unit category and display, and link it to component types of an application (sub-system types when IsSubSystem). The main window
 ''' opens it as a child window; SelectDesignProperty opens it as a dialog (ShowAsDialog), with a
 ''' Close button.
 ''' </summary>

@@ -1,6 +1,7 @@
 Namespace FenroVel
 ''' <summary>
-''' The model properties of the library (Properties): add, rename, delete, and link each one to
+''' The model properties of the library (Properties): add, rename, delete (the mandatory ones stay), set
+''' each one's data type, unit category, field name, display and user data (and a new one's master list), and link it to
 ''' component types of an application. The main window opens it for Components (bIncludePorts:
 ''' types with a symbol), Accessories (types without) and Sub-systems (bIncludeConnections:
 ''' sub-system types); SelectModelProperty opens it with includeSubSystems, which lists the types

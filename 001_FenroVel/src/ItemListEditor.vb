@@ -2,8 +2,8 @@ Namespace FenroVel
 ''' <summary>
 ''' The list-and-name editor that the definition screens of the main window share (model, design
 ''' properties, connection types, cavities, documents, CAD files): the items on the left, the name
-''' of the selected one (and, where a screen shows them, its category and the types it is linked
-''' to) on the right, and New, Save and Delete on the tool bar. Each screen reads and writes its
+''' of the selected one (and, where a screen shows them, its category, a property's attributes and
+''' the types it is linked to) on the right, and New, Save and Delete on the tool bar. Each screen reads and writes its
 ''' items through its own data class in the Overridable members. Leaving an edited item (selecting
 ''' another, New, closing, or the main window's IsSaveChanges) asks to save it first.
 ''' </summary>

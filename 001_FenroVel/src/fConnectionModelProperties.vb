@@ -1,7 +1,7 @@
 Namespace FenroVel
 ''' <summary>
 ''' The model properties of connection lines (ConnectionProperty in HyDrawData): add, rename,
-''' delete, and link each one to connection types. fConnectionDesignProperties is the same screen
+''' delete, set each one's data type, unit category and display, and link it to connection types. fConnectionDesignProperties is the same screen
 ''' on the design properties (ConnectionDesignProperty). Mandatory properties are not deleted.
 ''' </summary>
 Public Class fConnectionModelProperties
