@@ -71,10 +71,10 @@ Partial Public Class ScreenJobsTests
     <Theory, InlineData(False), InlineData(True)>
     Public Sub ConnectionPropertyStoredWithItsKindAndOfferedToDisplayFormats(ByVal design As Boolean)
         Dim Open = Function() If(design, New fConnectionDesignProperties(False), New fConnectionModelProperties(False))
-        Run(Open(), Sub(screen) Assert.True(AddProperty(screen, "Wall Thickness", "Number", "Length", True)))
-        Run(Open(), Sub(screen) Assert.Equal("Number|Length|True|False", Shown(screen, "Wall Thickness")))
+        Run(Open(), Sub(screen) Assert.True(AddProperty(screen, "Bend Radius", "Number", "Length", True)))
+        Run(Open(), Sub(screen) Assert.Equal("Number|Length|True|False", Shown(screen, "Bend Radius")))
         Using data As New ConnectionLineData(DataFolder)
-            Assert.Equal({"Wall Thickness"}, Names(If(design, data.GetDisplayableDesignProperties(), data.GetDisplayableModelProperties())))
+            Assert.Equal({"Bend Radius"}, Names(If(design, data.GetDisplayableDesignProperties(), data.GetDisplayableModelProperties())))
         End Using
     End Sub
 End Class
