@@ -126,13 +126,13 @@ Public Class ScreenJobsTests
         Dim Open = Function() If(design, New fConnectionDesignProperties(False), New fConnectionModelProperties(False))
         Run(Open(), Sub(screen) Assert.True(Add(screen, "Flow Rate") AndAlso Edit(screen, "Flow Rate", link:="Pressure")))
         Run(Open(), Sub(screen)
-                          Assert.Equal({"Flow Rate"}, Listed(screen))
+                          Assert.Contains("Flow Rate", Listed(screen))
                           Edit(screen, "Flow Rate")
                           Assert.Equal({"Pressure"}, Linked(screen))
                           Answer = DialogResult.Yes
                           Click(screen, "tbsDelete")
                       End Sub)
-        Run(Open(), Sub(screen) Assert.Empty(Listed(screen)))
+        Run(Open(), Sub(screen) Assert.DoesNotContain("Flow Rate", Listed(screen)))
     End Sub
 
     <Fact>
@@ -147,11 +147,11 @@ Public Class ScreenJobsTests
 
     <Fact>
     Public Sub ConnectionTypeLinkedToAConnectionProperty()
-        Run(New fConnectionModelProperties(False), Sub(screen) Assert.True(Add(screen, "Wall Thickness")))
-        Run(New DefineConnectionTypes(), Sub(screen) Edit(screen, "Pipe", link:="Wall Thickness"))
+        Run(New fConnectionModelProperties(False), Sub(screen) Assert.True(Add(screen, "Bend Radius")))
+        Run(New DefineConnectionTypes(), Sub(screen) Edit(screen, "Pipe", link:="Bend Radius"))
         Run(New DefineConnectionTypes(), Sub(screen)
                                              Edit(screen, "Pipe")
-                                             Assert.Contains("Wall Thickness", Linked(screen))
+                                             Assert.Contains("Bend Radius", Linked(screen))
                                          End Sub)
     End Sub
 
@@ -171,6 +171,45 @@ Public Class ScreenJobsTests
                                              Assert.Equal({"Hose"}, Linked(screen))
                                          End Sub)
         Assert.Equal(2, Messages)
+    End Sub
+
+    ''' <summary>Types the pipe's values (Material, NominalSize, RatedPressure, ID, OD, WallThickness) into the panel and saves.</summary>
+    Private Shared Sub SavePipe(ByVal screen As Form, ByVal ParamArray values() As String)
+        Dim pipe As HyDrawSystem.Properties = Find(Of ucPropertyGrid)(screen, "UcPropertyGrid1").propgrid.SelectedObject
+        For i As Integer = 0 To values.Length - 1
+            pipe.Item({"Material", "NominalSize", "RatedPressure", "ID", "OD", "WallThickness"}(i)).Value = values(i)
+        Next
+        CType(Find(Of ToolStrip)(screen, "ToolStrip2").Items("tbsSave"), ToolStripSplitButton).PerformButtonClick()
+    End Sub
+
+    ''' <summary>Two pipes added, one edited and the other deleted; a pipe that exists and an empty nominal size are refused.</summary>
+    <Fact>
+    Public Sub PipesAddedEditedAndDeletedAndMistakesRefused()
+        Dim Pipes = Function(screen As Form) As DataGridView
+                        Find(Of ComboBox)(screen, "cmbType").SelectedItem = "Pipe"
+                        Return Find(Of DataGridView)(screen, "DGVSearchResults")
+                    End Function
+        Run(New fManageConnectionLines(), Sub(screen)
+                                              Dim grid As DataGridView = Pipes(screen)
+                                              Click(screen, "tbsAddNew")
+                                              SavePipe(screen, "Steel", "1/2", "200", "12", "16", "2")
+                                              Click(screen, "tbsAddNew")
+                                              SavePipe(screen, "Steel", "3/4", "150", "18", "22", "2")
+                                              grid.CurrentCell = grid.Rows(0).Cells(1)
+                                              SavePipe(screen, "Steel", "1/2", "250")
+                                              grid.CurrentCell = grid.Rows(1).Cells(1)
+                                              Answer = DialogResult.Yes
+                                              Click(screen, "tbsDelete")
+                                              Answer = DialogResult.OK
+                                              Click(screen, "tbsAddNew")
+                                              SavePipe(screen, "Steel", "1/2", "250", "10", "14", "2")
+                                              SavePipe(screen, "Steel", "")
+                                              Assert.Equal(3, Messages)
+                                          End Sub)
+        Run(New fManageConnectionLines(), Sub(screen)
+                                              Dim grid As DataGridView = Pipes(screen)
+                                              Assert.Equal({"Steel 1/2 250 12 16 2"}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(row) String.Join(" ", row.Cells.Cast(Of DataGridViewCell).Skip(1).Select(Function(cell) cell.Value))).ToArray)
+                                          End Sub)
     End Sub
 
     ''' <summary>The cavity keeps its category; a name that exists (in any case) and an empty name are refused.</summary>

@@ -36,8 +36,6 @@ namespace HyDraw.Tests
             var folder = new DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory);
             while (!File.Exists(Path.Combine(folder.FullName, "library", "make-library.sh"))) folder = folder.Parent;
             Run("bash", "\"" + Path.Combine(folder.FullName, "library", "make-library.sh") + "\" \"" + library + "\"");
-            Run("sqlite3", "\"" + Path.Combine(library, "Data", "ComponentData.mdb") + "\" \"" +
-                "INSERT INTO ComponentProperties (ComponentTypeID, PropertyID, SortKey) VALUES (2,1,1), (2,2,2), (2,3,3), (2,4,4);\"");
             Environment.SetEnvironmentVariable("HYDRAW_LIBRARY", library);
             Environment.SetEnvironmentVariable("XDG_DATA_HOME", Folder);
             using (var data = new ComponentData(Path.Combine(library, "Data")))
