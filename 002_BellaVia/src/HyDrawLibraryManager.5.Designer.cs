@@ -72,6 +72,8 @@ namespace BellaVia
 
             // StatusStrip
             StatusStrip.AccessibleName = "StatusStrip";
+            // Mono sizes the strip to its empty label (5 px) and the What's New / Contact Us links cover the child window.
+            StatusStrip.AutoSize = false;
             StatusStrip.BackColor = SystemColors.GradientInactiveCaption;
             StatusStrip.ImageScalingSize = new Size(28, 28);
             StatusStrip.Items.AddRange(new ToolStripItem[] { ToolStripStatusLabel });
