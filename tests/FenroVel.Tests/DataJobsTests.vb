@@ -10,13 +10,7 @@ Public Class DataJobsTests
     Private ReadOnly DataFolder As String = Path.Combine(LibraryFolder, "Data")
 
     Public Sub New()
-        Dim folder As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        Do Until File.Exists(Path.Combine(folder.FullName, "library", "make-library.sh"))
-            folder = folder.Parent
-        Loop
-        Dim make As Process = Process.Start(New ProcessStartInfo("bash", """" & Path.Combine(folder.FullName, "library", "make-library.sh") & """ """ & LibraryFolder & """") With {.UseShellExecute = False})
-        make.WaitForExit()
-        Assert.Equal(0, make.ExitCode)
+        MakeLibrary(LibraryFolder)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -254,12 +248,4 @@ Public Class DataJobsTests
             Assert.True(CBool(symbol("IsStackable")))
         End Using
     End Sub
-
-    Private Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
-        Return parent.Controls.Cast(Of Control).SelectMany(Function(child) {child}.Concat(AllControls(child)))
-    End Function
-
-    Private Shared Function ToolItem(ByVal parent As Control, ByVal name As String) As ToolStripItem
-        Return AllControls(parent).OfType(Of ToolStrip).SelectMany(Function(strip) strip.Items.Find(name, True)).First()
-    End Function
 End Class

@@ -25,13 +25,7 @@ Public Class LibraryModesTests
     Private ReadOnly SymbolLibrary As String = Path.Combine(LibraryFolder, "Symbol Library", "Miscellaneous Symbols", "MenuData", "Miscellaneous Symbols.mdb")
 
     Public Sub New()
-        Dim folder As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        Do Until File.Exists(Path.Combine(folder.FullName, "library", "make-library.sh"))
-            folder = folder.Parent
-        Loop
-        Dim make As Process = Process.Start(New ProcessStartInfo("bash", """" & Path.Combine(folder.FullName, "library", "make-library.sh") & """ """ & LibraryFolder & """") With {.UseShellExecute = False})
-        make.WaitForExit()
-        Assert.Equal(0, make.ExitCode)
+        MakeLibrary(LibraryFolder)
         Environment.SetEnvironmentVariable("HYDRAW_SQLSERVER_FOLDER", Path.Combine(LibraryFolder, "SQL Server"))
     End Sub
 

@@ -13,13 +13,7 @@ Public Class ModelDataViewTests
     Private Messages As Integer
 
     Public Sub New()
-        Dim folder As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        Do Until File.Exists(Path.Combine(folder.FullName, "library", "make-library.sh"))
-            folder = folder.Parent
-        Loop
-        Dim make As Process = Process.Start(New ProcessStartInfo("bash", """" & Path.Combine(folder.FullName, "library", "make-library.sh") & """ """ & LibraryFolder & """") With {.UseShellExecute = False})
-        make.WaitForExit()
-        Assert.Equal(0, make.ExitCode)
+        MakeLibrary(LibraryFolder)
         MComponent.DataFodlerPath = DataFolder
         ManageModelData.SetResourceManager(New VestLocalization.ResManager)
     End Sub
@@ -46,14 +40,6 @@ Public Class ModelDataViewTests
             screen.Close()
         End Using
     End Sub
-
-    Private Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
-        Return parent.Controls.Cast(Of Control).SelectMany(Function(child) {child}.Concat(AllControls(child)))
-    End Function
-
-    Private Shared Function ToolItem(ByVal screen As Form, ByVal name As String) As ToolStripItem
-        Return AllControls(screen).OfType(Of ToolStrip).SelectMany(Function(strip) strip.Items.Find(name, True)).First()
-    End Function
 
     Private Shared Function Shown(ByVal grid As DataGridView) As String()
         Return grid.Rows.Cast(Of DataGridViewRow).Where(Function(row) row.Visible).Select(Function(row) CStr(row.Cells(1).Value)).ToArray

@@ -16,13 +16,7 @@ Public Class ScreenJobsTests
     Private ReadOnly DialogJobs As New Dictionary(Of Type, Action(Of Form))
 
     Public Sub New()
-        Dim folder As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        Do Until File.Exists(Path.Combine(folder.FullName, "library", "make-library.sh"))
-            folder = folder.Parent
-        Loop
-        Dim make As Process = Process.Start(New ProcessStartInfo("bash", """" & Path.Combine(folder.FullName, "library", "make-library.sh") & """ """ & LibraryFolder & """") With {.UseShellExecute = False})
-        make.WaitForExit()
-        Assert.Equal(0, make.ExitCode)
+        MakeLibrary(LibraryFolder)
         ' The screens open the library of the settings, which the data classes keep in DataFodlerPath.
         MComponent.DataFodlerPath = DataFolder
         ' The definition screens share one resource manager (ItemListEditor's).
