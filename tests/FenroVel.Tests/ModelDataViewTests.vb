@@ -4,31 +4,10 @@ Imports System.Data.OleDb
 Imports System.Reflection
 
 Public Class ModelDataViewTests
-    Implements IDisposable
-
-    Private ReadOnly LibraryFolder As String = Path.Combine(Path.GetTempPath(), "FenroVelModels" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly DataFolder As String = Path.Combine(LibraryFolder, "Data")
-    ''' <summary>Answers each message box with OK and counts it.</summary>
-    Private WithEvents Answerer As New Timer With {.Interval = 100, .Enabled = True}
-    Private Messages As Integer
+    Inherits ScreenTests
 
     Public Sub New()
-        MakeLibrary(LibraryFolder)
-        MComponent.DataFodlerPath = DataFolder
         ManageModelData.SetResourceManager(New VestLocalization.ResManager)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Answerer.Dispose()
-        OleDbConnection.ReleaseObjectPool()
-        Directory.Delete(LibraryFolder, True)
-    End Sub
-
-    Private Sub Answerer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Answerer.Tick
-        For Each dialog As Form In Application.OpenForms.Cast(Of Form).Where(Function(form) form.GetType().Name = "MessageBoxForm").ToArray
-            Messages += 1
-            dialog.DialogResult = DialogResult.OK
-        Next
     End Sub
 
     ''' <summary>Shows the screen as the main window does (its Shown lists the models), runs the job on it and closes it.</summary>

@@ -5,41 +5,11 @@ Imports System.Data.OleDb
 Imports HyDrawLibraryManager_AddGeometry
 
 Public Class ScreenJobsTests
-    Implements IDisposable
-
-    Private ReadOnly LibraryFolder As String = Path.Combine(Path.GetTempPath(), "FenroVelScreens" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly DataFolder As String = Path.Combine(LibraryFolder, "Data")
-    ''' <summary>Answers each message box with Answer and counts it; runs the dialog jobs when their dialog shows, enabled.</summary>
-    Private WithEvents Answerer As New Timer With {.Interval = 100, .Enabled = True}
-    Private Answer As DialogResult = DialogResult.OK
-    Private Messages As Integer
-    Private ReadOnly DialogJobs As New Dictionary(Of Type, Action(Of Form))
+    Inherits ScreenTests
 
     Public Sub New()
-        MakeLibrary(LibraryFolder)
-        ' The screens open the library of the settings, which the data classes keep in DataFodlerPath.
-        MComponent.DataFodlerPath = DataFolder
         ' The definition screens share one resource manager (ItemListEditor's).
         ComponentModelProperties.SetResourceManager(New VestLocalization.ResManager)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Answerer.Dispose()
-        OleDbConnection.ReleaseObjectPool()
-        Directory.Delete(LibraryFolder, True)
-    End Sub
-
-    Private Sub Answerer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Answerer.Tick
-        For Each dialog As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If dialog.GetType().Name = "MessageBoxForm" Then
-                Messages += 1
-                dialog.DialogResult = Answer
-            ElseIf DialogJobs.ContainsKey(dialog.GetType()) AndAlso dialog.Enabled Then
-                Dim job As Action(Of Form) = DialogJobs(dialog.GetType())
-                DialogJobs.Remove(dialog.GetType())
-                job(dialog)
-            End If
-        Next
     End Sub
 
     ''' <summary>Shows the screen as the main window does, runs the job on it and closes it.</summary>

@@ -19,3 +19,42 @@ Module TestLibrary
         Return AllControls(parent).OfType(Of ToolStrip).SelectMany(Function(strip) strip.Items.Find(name, True)).First()
     End Function
 End Module
+
+''' <summary>
+''' The screens' tests, each on a library of its own that the data classes open (DataFodlerPath): each message box
+''' is answered with Answer and counted, and a dialog of DialogJobs gets its job once it shows, enabled.
+''' </summary>
+Public MustInherit Class ScreenTests
+    Implements IDisposable
+
+    Protected ReadOnly LibraryFolder As String = Path.Combine(Path.GetTempPath(), Me.GetType().Name & Guid.NewGuid().ToString("N"))
+    Protected ReadOnly DataFolder As String = Path.Combine(LibraryFolder, "Data")
+    Private WithEvents Answerer As New Timer With {.Interval = 100, .Enabled = True}
+    Protected Answer As DialogResult = DialogResult.OK
+    Protected Messages As Integer
+    Protected ReadOnly DialogJobs As New Dictionary(Of Type, Action(Of Form))
+
+    Protected Sub New()
+        MakeLibrary(LibraryFolder)
+        MComponent.DataFodlerPath = DataFolder
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Answerer.Dispose()
+        System.Data.OleDb.OleDbConnection.ReleaseObjectPool()
+        Directory.Delete(LibraryFolder, True)
+    End Sub
+
+    Private Sub Answerer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Answerer.Tick
+        For Each dialog As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If dialog.GetType().Name = "MessageBoxForm" Then
+                Messages += 1
+                dialog.DialogResult = Answer
+            ElseIf DialogJobs.ContainsKey(dialog.GetType()) AndAlso dialog.Enabled Then
+                Dim job As Action(Of Form) = DialogJobs(dialog.GetType())
+                DialogJobs.Remove(dialog.GetType())
+                job(dialog)
+            End If
+        Next
+    End Sub
+End Class
