@@ -153,6 +153,7 @@ namespace BellaVia
             windManageComponentModels = windManageSubsytemModels = null;
             mainActiveWindow = null;
             MExplorer.oUtility = new CUtility();
+            FenroVel.MComponent.DataFodlerPath = MExplorer.oUtility.DataPath;
             LoadMainObjectWindows();
         }
 

@@ -137,5 +137,37 @@ namespace HyDraw.Tests
             ClickDialog<BellaVia.Settings>("tsbsettings", options => { opened = true; Press(options, "butCancel"); });
             Assert.True(opened);
         }
+
+        /// <summary>Back from SQL Server to an Access library: a data class made without a folder opens the library that Options names.</summary>
+        [Fact]
+        public void OptionsBackFromSqlServerToAccessOpensTheAccessLibraryNamed()
+        {
+            string library = Path.Combine(mvarHome, "Library"), other = Path.Combine(mvarHome, "Other");
+            Environment.SetEnvironmentVariable("HYDRAW_SQLSERVER_FOLDER", Path.Combine(library, "SQL Server"));
+            ClickDialog<BellaVia.Settings>("tsbsettings", options =>
+            {
+                ((RadioButton)options.Controls.Find("rdbbtnMSSQL", true)[0]).Checked = true;
+                foreach (string box in new[] { "TextServerName", "TextUserName", "TextPassword" })
+                    options.Controls.Find(box, true)[0].Text = "localhost";
+                options.Controls.Find("TextDataBaseName", true)[0].Text = "HyDrawLibrary";
+                options.Controls.Find("TextLibraryDataPathSQL", true)[0].Text = Path.Combine(library, "Symbol Library");
+                options.Controls.Find("TextStackDataPathSQL", true)[0].Text = Path.Combine(library, "SubSystems");
+                Press(options, "butOK");
+            });
+            Assert.True(new CUtility().UseSQLLibrary);
+            ClickDialog<BellaVia.Settings>("tsbsettings", options =>
+            {
+                ((RadioButton)options.Controls.Find("rdbbtnMSAcess", true)[0]).Checked = true;
+                options.Controls.Find("TextCompDataPath", true)[0].Text = Path.Combine(other, "Data");
+                options.Controls.Find("TextLibraryDataPath", true)[0].Text = Path.Combine(other, "Symbol Library");
+                options.Controls.Find("TextStackDataPath", true)[0].Text = Path.Combine(other, "SubSystems");
+                Press(options, "butOK");
+            });
+
+            using (var data = new FenroVel.ComponentData(string.Empty))
+                Assert.True(data.InsertComponentType("Operator's Valve", 0, "OV", true, 1, false));
+            using (var data = new FenroVel.ComponentData(Path.Combine(other, "Data")))
+                Assert.True(data.GetCompTypeIDFromCompType("Operator's Valve", 1) > 0);
+        }
     }
 }
