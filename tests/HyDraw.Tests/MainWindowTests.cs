@@ -89,6 +89,14 @@ namespace HyDraw.Tests
             ((Button)dialog.Controls.Find(button, true)[0]).PerformClick();
         }
 
+        /// <summary>Options' Library Path tab: the three folders of an Access library laid out by make-library.sh.</summary>
+        private static void ChooseAccessLibrary(Form options, string library)
+        {
+            options.Controls.Find("TextCompDataPath", true)[0].Text = Path.Combine(library, "Data");
+            options.Controls.Find("TextLibraryDataPath", true)[0].Text = Path.Combine(library, "Symbol Library");
+            options.Controls.Find("TextStackDataPath", true)[0].Text = Path.Combine(library, "SubSystems");
+        }
+
         [Fact]
         public void ACategoryButtonShowsItsWindowAndHomeHidesIt()
         {
@@ -126,9 +134,7 @@ namespace HyDraw.Tests
             string other = Path.Combine(mvarHome, "Other");
             ClickDialog<BellaVia.Settings>("tsbsettings", options =>
             {
-                options.Controls.Find("TextCompDataPath", true)[0].Text = Path.Combine(other, "Data");
-                options.Controls.Find("TextLibraryDataPath", true)[0].Text = Path.Combine(other, "Symbol Library");
-                options.Controls.Find("TextStackDataPath", true)[0].Text = Path.Combine(other, "SubSystems");
+                ChooseAccessLibrary(options, other);
                 Press(options, "butOK");
             });
             Assert.Equal(Path.Combine(other, "Data"), new CUtility().DataPath);
@@ -158,9 +164,7 @@ namespace HyDraw.Tests
             ClickDialog<BellaVia.Settings>("tsbsettings", options =>
             {
                 ((RadioButton)options.Controls.Find("rdbbtnMSAcess", true)[0]).Checked = true;
-                options.Controls.Find("TextCompDataPath", true)[0].Text = Path.Combine(other, "Data");
-                options.Controls.Find("TextLibraryDataPath", true)[0].Text = Path.Combine(other, "Symbol Library");
-                options.Controls.Find("TextStackDataPath", true)[0].Text = Path.Combine(other, "SubSystems");
+                ChooseAccessLibrary(options, other);
                 Press(options, "butOK");
             });
 
