@@ -34,11 +34,13 @@ namespace HyDraw.Tests
                 Assert.Equal(0, make.ExitCode);
             }
             Environment.SetEnvironmentVariable("XDG_DATA_HOME", Home);
+            Environment.SetEnvironmentVariable("HYDRAW_SQLSERVER_FOLDER", Path.Combine(Home, "Library", "SQL Server"));
         }
 
         public void Dispose()
         {
             Environment.SetEnvironmentVariable("XDG_DATA_HOME", mvarDataHome);
+            Environment.SetEnvironmentVariable("HYDRAW_SQLSERVER_FOLDER", null);
             Directory.Delete(Home, true);
         }
     }
@@ -149,7 +151,6 @@ namespace HyDraw.Tests
         public void OptionsBackFromSqlServerToAccessOpensTheAccessLibraryNamed()
         {
             string library = Path.Combine(mvarHome, "Library"), other = Path.Combine(mvarHome, "Other");
-            Environment.SetEnvironmentVariable("HYDRAW_SQLSERVER_FOLDER", Path.Combine(library, "SQL Server"));
             ClickDialog<BellaVia.Settings>("tsbsettings", options =>
             {
                 ((RadioButton)options.Controls.Find("rdbbtnMSSQL", true)[0]).Checked = true;
