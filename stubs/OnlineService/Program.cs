@@ -27,9 +27,6 @@ namespace OnlineService
             var binding = new WSHttpBinding((SecurityMode)Enum.Parse(typeof(SecurityMode), security.GetProperty("mode").GetString()));
             binding.MaxReceivedMessageSize = int.MaxValue;
             binding.ReaderQuotas = System.Xml.XmlDictionaryReaderQuotas.Max;
-            // With the default receive timeout (10 minutes) Mono's HTTP listener now and then leaves a request unanswered
-            // and the client waits out its own 10 minutes; with a short one the service keeps answering.
-            binding.ReceiveTimeout = TimeSpan.FromSeconds(2);
 
             var host = new ServiceHost(new HyDrawDataService(Path.GetFullPath(args[1])), new Uri(address));
             host.AddServiceEndpoint(typeof(IHyDrawDataService), binding, "");

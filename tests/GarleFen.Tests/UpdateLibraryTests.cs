@@ -8,6 +8,7 @@ using System.Drawing.Imaging;
 using System.Linq;
 using System.IO;
 using System.Reflection;
+using System.Threading;
 using FenroVel;
 using GarleFen;
 using Mono.Data.Sqlite;
@@ -98,7 +99,11 @@ namespace GarleFen.Tests
             var form = new UpdateLibrary();
             typeof(UpdateLibrary).GetField("ComLibraryName", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(form, Library);
             typeof(UpdateLibrary).GetField("ModeForbackgrndWorker", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(form, 1);
-            typeof(UpdateLibrary).GetMethod("backgrndWorker_DoWork", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form, new object[] { null, new DoWorkEventArgs(null) });
+            // On a thread of its own, as the form's BackgroundWorker runs it: the thread that made the form holds its Windows Forms
+            // synchronization context, where Mono's web request would post its continuations while that thread waits for them.
+            var worker = new Thread(() => typeof(UpdateLibrary).GetMethod("backgrndWorker_DoWork", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form, new object[] { null, new DoWorkEventArgs(null) }));
+            worker.Start();
+            worker.Join();
 
             Assert.Null(Get("ServiceEx"));
             Assert.Equal(new[] { "V4", "V5" }, ((DataTable)Get("NewsymbolDT")).Rows.Cast<DataRow>().Select(r => r["DrawingName"]));
