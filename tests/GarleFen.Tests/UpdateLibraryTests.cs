@@ -99,7 +99,7 @@ namespace GarleFen.Tests
             var form = new UpdateLibrary();
             typeof(UpdateLibrary).GetField("ComLibraryName", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(form, Library);
             typeof(UpdateLibrary).GetField("ModeForbackgrndWorker", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(form, 1);
-            // On a thread of its own, as the form's BackgroundWorker runs it: the thread that made the form holds its Windows Forms
+            // Off the thread that made the form, as the form's BackgroundWorker runs it: that thread holds the form's Windows Forms
             // synchronization context, where Mono's web request would post its continuations while that thread waits for them.
             var worker = new Thread(() => typeof(UpdateLibrary).GetMethod("backgrndWorker_DoWork", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form, new object[] { null, new DoWorkEventArgs(null) }));
             worker.Start();
