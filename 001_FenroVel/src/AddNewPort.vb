@@ -191,6 +191,7 @@ Public Class AddNewPort
                 ' Cancelling the cavity picker leaves the previous value unchanged.
                 e.PropertyChanged.Value = cavencl.SelectedItem
             End If
+            cavencl.Dispose()
         End If
     End Sub
 End Class
