@@ -60,6 +60,7 @@ Public Class AddNewSubSystem
             If oForm.ShowDialog() = DialogResult.OK Then
                 e.PropertyChanged.Value = oForm.SelectedItem
             End If
+            oForm.Dispose()
         End If
 
     End Sub
@@ -81,6 +82,7 @@ Public Class AddNewSubSystem
             End Try
             e.PropertyChanged.Value = oPropertyvalue
         End If
+        oForm.Dispose()
     End Sub
     Private Sub butOK_Click(sender As Object, e As EventArgs) Handles butOK.Click
         ' Check for valid type
