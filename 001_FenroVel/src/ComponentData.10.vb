@@ -172,6 +172,7 @@ Partial Public Class ComponentData
         Catch ex As Exception
             Dim myException As Exception
             myException = ex
+            Throw
 
         End Try
     End Sub
@@ -193,7 +194,7 @@ Partial Public Class ComponentData
             Try
 
                 ' Prefix match: "AB1" keeps "AB1", "AB10" and "AB1-X".
-                Expression = "PartNumber LIKE '" & oPartNumber.Trim & "%'"
+                Expression = "PartNumber LIKE '" & Replace(oPartNumber.Trim, "'", "''") & "%'"
                 Dim rows() As DataRow = oDataTable.Select(Expression)
 
                 If rows.GetUpperBound(0) >= 0 Then
@@ -534,6 +535,7 @@ Partial Public Class ComponentData
                 oReader.Close()
                 Return comp
             Catch ex As Exception
+                oReader.Close()
                 Return Nothing
 
             End Try
@@ -565,6 +567,7 @@ Partial Public Class ComponentData
                 oReader.Close()
                 Return comp
             Catch ex As Exception
+                oReader.Close()
                 Return Nothing
 
             End Try
@@ -579,7 +582,7 @@ Partial Public Class ComponentData
     Public Function GetDocPath(ByVal documentID As Integer) As String()
         Dim sqlCmd As String
         sqlCmd = "Select FileName,DocumentSubFolders.FolderName,DocumentMainFolders.FolderPath  From Document,DocumentSubFolders,DocumentMainFolders"
-        sqlCmd += " Where Document.SubFolderID = DocumentSubFolders.subFolderID And DocumentSubFolders.subFolderID = DocumentMainFolders.FolderID " & _
+        sqlCmd += " Where Document.SubFolderID = DocumentSubFolders.subFolderID And DocumentSubFolders.FolderID = DocumentMainFolders.FolderID " & _
         " and Document.DocumentID = " & documentID
 
         Dim oReader As System.Data.OleDb.OleDbDataReader
@@ -603,6 +606,7 @@ Partial Public Class ComponentData
             oReader.Close()
             Return FilePaths
         Catch ex As Exception
+            If oReader IsNot Nothing Then oReader.Close()
             Return Nothing
 
         End Try
@@ -635,6 +639,7 @@ Partial Public Class ComponentData
             oReader.Close()
             Return Table
         Catch ex As Exception
+            If oReader IsNot Nothing Then oReader.Close()
             Return String.Empty
 
         End Try
