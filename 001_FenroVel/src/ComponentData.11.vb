@@ -642,7 +642,7 @@ Partial Public Class ComponentData
         End If
     End Function
     Private Function IsModelFamilyExists(ByVal ModelFamily As String) As Boolean
-        Dim sqlCommand As String = "Select Count( *) from BaseModel Where Components = ?"
+        Dim sqlCommand As String = "Select Count( *) from Components Where BaseModel = ?"
         Dim currentCount As Integer = GetIntegerValueUsingCommandExecuteScalar(sqlCommand, ModelFamily)
         If currentCount = 0 Then
             Return False
@@ -660,7 +660,7 @@ Partial Public Class ComponentData
         End If
     End Function
     Private Function IsDescriptionExists(ByVal description As String) As Boolean
-        Dim sqlCommand As String = "Select Count( *) from Description Where Components = ?"
+        Dim sqlCommand As String = "Select Count( *) from Components Where Description = ?"
         Dim currentCount As Integer = GetIntegerValueUsingCommandExecuteScalar(sqlCommand, description)
         If currentCount = 0 Then
             Return False
