@@ -83,7 +83,7 @@ Partial Public Class ComponentData : Implements IDisposable
 
         If Not oDt Is Nothing Then
             If (oDt.Rows.Count > 0) Then
-                ReDim CompTypeList(oDt.Rows.Count)
+                ReDim CompTypeList(oDt.Rows.Count - 1)
                 For CompIndex As Integer = 0 To oDt.Rows.Count - 1
                     ' The type name is taken from column index 1.
                     CompTypeList(CompIndex) = oDt.Rows(CompIndex).Item(1)
@@ -145,7 +145,7 @@ Partial Public Class ComponentData : Implements IDisposable
                 DeleteDocsSubFolder(oldSubFolderID)
             Else
                 Dim tSQL As String
-                tSQL = "Update DocumentSubFolders set FolderID=" & newRootID & " Where FolderID=" & oldRootID
+                tSQL = "Update DocumentSubFolders set FolderID=" & newRootID & " Where FolderID=" & oldRootID & " And FolderName = " + AddQuotes(SubFolderPath)
                 TransactedCommandExicuteNonQuery(tSQL)
             End If
 
@@ -368,10 +368,9 @@ Partial Public Class ComponentData : Implements IDisposable
             ' The data-type code 2 turns ShowUnit on by default. Every other code leaves it off.
             If PropDataType = 2 Then ShowUnitDefault = True
             If AddDisplayProperty(PropName, PropInt) = True Then
-                ' The new row's PropertyID is an autonumber, so it is read back by DisplayName.
-                ' DisplayName has no UNIQUE constraint, so a repeated name can match a different
-                ' row.
-                Dim DisplayPropID As Integer = GetDisplayPropertyID(PropName)
+                ' The new row's PropertyID is an autonumber, so it is read back by InternalName,
+                ' which is UNIQUE.
+                Dim DisplayPropID As Integer = GetIntegerValueUsingCommandExecuteScalar("Select PropertyID From DisplayProperties Where InternalName = " + AddQuotes(PropInt))
                 If (AddDisplayPropertyInfo(DisplayPropID, PropID, False, String.Empty, String.Empty, ShowUnitDefault, 1) = True) Then
                     Dim oDtComput As DataTable = GetComponentsWithProperty(PropID)
                     For Each ComponentRow As DataRow In oDtComput.Rows
@@ -561,7 +560,7 @@ Partial Public Class ComponentData : Implements IDisposable
     Public Function UpdateDisplayPropertyInfo(ByVal displayPropID As Integer, ByVal PropertyID As Integer, ByVal isDesignProp As Boolean, ByVal Prefix As String, ByVal Suffix As String, ByVal ShowUnit As Boolean, ByVal PropIndex As Integer) As Object
         Dim tSQL As String
         If UseSQLLibrary Then
-            tSQL = "Update DisplayPropertyInfo Set PropertyID = " & PropertyID & ",isDesignProperty =" & GetBooleanValue(isDesignProp) & ",Prefix ='" & Replace(Prefix, "'", "''") & "',Suffix ='" & Replace(Suffix, "'", "''") & "',ShowUnit =" & GetBooleanValue(ShowUnit) & " where DisplayPropID = " & displayPropID & " and PropIndex =" & PropIndex
+            tSQL = "Update DisplayPropertyInfo Set PropertyID = " & PropertyID & ",isDesignProperty =" & GetBooleanValue(isDesignProp) & ",Prefix =N'" & Replace(Prefix, "'", "''") & "',Suffix =N'" & Replace(Suffix, "'", "''") & "',ShowUnit =" & GetBooleanValue(ShowUnit) & " where DisplayPropID = " & displayPropID & " and PropIndex =" & PropIndex
         Else
             tSQL = "Update DisplayPropertyInfo Set PropertyID = " & PropertyID & ",isDesignProperty =" & GetBooleanValue(isDesignProp) & ",Prefix ='" & Replace(Prefix, "'", "''") & "',Suffix ='" & Replace(Suffix, "'", "''") & "',ShowUnit =" & GetBooleanValue(ShowUnit) & " where DisplayPropID = " & displayPropID & " and PropIndex =" & PropIndex
         End If
@@ -579,20 +578,20 @@ Partial Public Class ComponentData : Implements IDisposable
             DeleteDisplayPropertyCompTypelink(PropID)
             DeleteDisplayPropertyInfo(PropID)
             Dim tSQL As String = "Delete From DisplayProperties where PropertyID = " & PropID
-            TransactedCommandExicuteNonQuery(tSQL)
+            Return TransactedCommandExicuteNonQuery(tSQL)
         End If
 
     End Function
 
     Public Function DeleteDisplayPropertyInfo(ByVal DisplayPropID As Integer, ByVal PropertyIndex As Integer) As Boolean
         Dim tSQL As String = "Delete From DisplayPropertyInfo where DisplayPropID = " & DisplayPropID & " and PropIndex =" & PropertyIndex
-        TransactedCommandExicuteNonQuery(tSQL)
+        Return TransactedCommandExicuteNonQuery(tSQL)
     End Function
 
 
     Public Function DeleteDisplayPropertyInfo(ByVal DisplayPropID As Integer) As Boolean
         Dim tSQL As String = "Delete From DisplayPropertyInfo where DisplayPropID = " & DisplayPropID
-        TransactedCommandExicuteNonQuery(tSQL)
+        Return TransactedCommandExicuteNonQuery(tSQL)
     End Function
 
     Public Function DisplayPropertyInfoExist(ByVal DisplayPropID As Integer, ByVal PropertyIndex As Integer) As Boolean
