@@ -56,7 +56,7 @@ Partial Public Class ComponentData
         Dim strCommand As String
 
         ' Only a strict greater-than is used, so the anchor row itself keeps its SortKey.
-        strCommand = "Select PropertyID, SortKey from ComponentDesignProperties Where SortKey >" & sortKey
+        strCommand = "Select PropertyID, SortKey from ComponentDesignProperties Where ComponentTypeID = " & compTypeID & " and SortKey >" & sortKey
 
         Return Me.FillUsingAdapterAndReturnDataTable(strCommand, "ModelProperties")
 
@@ -235,6 +235,7 @@ Partial Public Class ComponentData
                 sqlCondtion = sqlCondtion & "," & dtModelcodeID.Rows(i).Item(0)
             End If
         Next
+        If dtModelcodeID.Rows.Count = 0 Then sqlCondtion = sqlCondtion & "NULL"
         sqlCondtion = sqlCondtion & ")"
         'End Part number link condition
 
@@ -402,6 +403,7 @@ Partial Public Class ComponentData
                 End If
             End If
 
+            If colModelCodes Is Nothing OrElse colModelCodes.Count = 0 Then strCommand = strCommand & "NULL"
             strCommand = strCommand & ")"
         End If
 
@@ -529,9 +531,9 @@ Partial Public Class ComponentData
             SqlCommand = "Select Properties.PropertyID , Properties.DisplayName ,Properties.InternalName From Properties INNER JOIN ComponentProperties ON Properties.PropertyID=ComponentProperties.PropertyID where ComponentProperties.ComponentTypeID = " & CompIDTable.Rows(i).Item("ComponentTypeID") & ""
             dt = Me.FillUsingAdapterAndReturnDataTable(SqlCommand, "ModelProperties")
 
-            ' The first table seeds the result. Whenever the running result has no rows, the next
-            ' type's properties replace it rather than being intersected with it.
-            If dtTemp.Rows.Count = 0 Then
+            ' The first table seeds the result. Each later type's properties are intersected with
+            ' the running result.
+            If i = 0 Then
                 dtTemp = dt
             Else
                 'delete the row which is not common
