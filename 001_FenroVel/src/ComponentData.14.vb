@@ -489,7 +489,7 @@ Namespace FenroVel
             strSql = "Insert into Components (ModelCode,ManufacturerID,Description,ComponentTypeID,BaseModel,ApplicationID) Values(?, ?, ?, " & comtypId & ", ?, " & appid & ")"
 
             ' Nothing values are written as empty strings.
-            ExecuteNonQueryWithParameters(strSql, If(MID, String.Empty), If(MfgId, String.Empty), If(Desc, String.Empty), If(BseMdl, String.Empty))
+            Return ExecuteNonQueryWithParameters(strSql, If(MID, String.Empty), If(MfgId, String.Empty), If(Desc, String.Empty), If(BseMdl, String.Empty))
         End Function
 
         Public Function RemoveSpacesCharString(ByVal myString As String)
@@ -556,6 +556,7 @@ Namespace FenroVel
             If Not IsDataAlreadyMigratedInCAD2019() Then
                 Dim frm As New FUpdateData(oPath)
                 frm.UpdateforCAD2019()
+                frm.Dispose()
             End If
             Return True
         End Function
