@@ -27,7 +27,7 @@ Namespace FenroVel
             Try
                 T_CadPlant = oConn.BeginTransaction
             Catch ex As Exception
-
+                Return New DataTable
             End Try
 
             Try
@@ -93,8 +93,14 @@ Namespace FenroVel
                 Return True
             Else
                 Dim MyForm As FUpdateData
+                Dim dlgResult As System.Windows.Forms.DialogResult
                 MyForm = New FUpdateData(oPath)
-                If MyForm.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then
+                Try
+                    dlgResult = MyForm.ShowDialog()
+                Finally
+                    MyForm.Dispose()
+                End Try
+                If dlgResult = System.Windows.Forms.DialogResult.Cancel Then
                     MyForm = Nothing
                     Return False
                 End If
@@ -116,16 +122,16 @@ Namespace FenroVel
 
         ''' <summary>
         ''' Pass at least one non-blank name: one entry adds an = test, several an IN list, and an
-        ''' empty array or a single blank name leaves the WHERE clause without a condition.
+        ''' empty array or a single blank name gives every row.
         ''' </summary>
         Public Function GetPropertyUnitCategoryIDFromInternalName(ByVal InternalName() As String) As DataTable
-            Dim cmdTxt As String = "Select InternalName,UnitCategory,DisplayName From Properties where"
+            Dim cmdTxt As String = "Select InternalName,UnitCategory,DisplayName From Properties"
             If InternalName.Length = 1 Then
                 If Not InternalName(0).Trim = String.Empty Then
                     If UseSQLLibrary Then
-                        cmdTxt = cmdTxt + " InternalName = N'" + Replace(InternalName(0), "'", "''") + "'"
+                        cmdTxt = cmdTxt + " where InternalName = N'" + Replace(InternalName(0), "'", "''") + "'"
                     Else
-                        cmdTxt = cmdTxt + " InternalName='" + Replace(InternalName(0), "'", "''") + "'"
+                        cmdTxt = cmdTxt + " where InternalName='" + Replace(InternalName(0), "'", "''") + "'"
                     End If
 
                 End If
@@ -133,9 +139,9 @@ Namespace FenroVel
                 If UseSQLLibrary Then
                     ' The first entry is added without a Nothing or blank check; later Nothing or
                     ' blank entries are skipped.
-                    cmdTxt = cmdTxt + " InternalName IN (N'" + Replace(InternalName(0), "'", "''") + "'"
+                    cmdTxt = cmdTxt + " where InternalName IN (N'" + Replace(InternalName(0), "'", "''") + "'"
                 Else
-                    cmdTxt = cmdTxt + " InternalName IN ('" + Replace(InternalName(0), "'", "''") + "'"
+                    cmdTxt = cmdTxt + " where InternalName IN ('" + Replace(InternalName(0), "'", "''") + "'"
                 End If
                 For i As Integer = 1 To InternalName.Length - 1
                     If Not InternalName(i) Is Nothing Then
@@ -320,22 +326,22 @@ Namespace FenroVel
             sqlCmd = "Select ComponentTypeID"
             sqlCmd = sqlCmd & " from ComponentTypes"
             sqlCmd = sqlCmd & " where ApplicationID=" & ApplicationID
-            sqlCmd = sqlCmd & " and componenttype IN("
+            sqlCmd = sqlCmd & " and"
 
             If CompType.Length = 1 Then
                 If Not CompType(0).Trim = String.Empty Then
                     If UseSQLLibrary Then
-                        sqlCmd = sqlCmd + " InternalName = N '" + Replace(CompType(0), "'", "''") + "'"
+                        sqlCmd = sqlCmd + " componenttype = N'" + Replace(CompType(0), "'", "''") + "'"
                     Else
-                        sqlCmd = sqlCmd + " InternalName='" + Replace(CompType(0), "'", "''") + "'"
+                        sqlCmd = sqlCmd + " componenttype='" + Replace(CompType(0), "'", "''") + "'"
                     End If
                 End If
             ElseIf CompType.Length > 1 Then
 
                 If UseSQLLibrary Then
-                    sqlCmd = sqlCmd + " InternalName IN (N'" + Replace(CompType(0), "'", "''") + "'"
+                    sqlCmd = sqlCmd + " componenttype IN (N'" + Replace(CompType(0), "'", "''") + "'"
                 Else
-                    sqlCmd = sqlCmd + " InternalName IN ('" + Replace(CompType(0), "'", "''") + "'"
+                    sqlCmd = sqlCmd + " componenttype IN ('" + Replace(CompType(0), "'", "''") + "'"
                 End If
                 For i As Integer = 1 To CompType.Length - 1
                     If UseSQLLibrary Then
@@ -360,8 +366,8 @@ Namespace FenroVel
             Dim dtt As DataTable
 
             ' The ID list comes from column 0 of each row, joined with commas: rows holding 3, 7
-            ' and 9 give "3,7,9". The same list feeds both queries, so pass at least one row or
-            ' the IN list is empty.
+            ' and 9 give "3,7,9". The same list feeds both queries; with no row it is NULL, which
+            ' matches nothing.
             If DisplayPropIDs.Rows.Count = 1 Then
                 idsStr = idsStr + DisplayPropIDs.Rows(0)(0).ToString
             ElseIf DisplayPropIDs.Rows.Count > 1 Then
@@ -373,6 +379,7 @@ Namespace FenroVel
 
             ' This pre-query only decides the join type used below; any nonzero isDesignProperty
             ' value counts as set.
+            If idsStr = String.Empty Then idsStr = "NULL"
             sqlstr1 = "Select * from DisplayPropertyInfo where DisplayPropID In (" + idsStr + ") and isDesignProperty <> 0"
             dtt = FillUsingAdapterAndReturnDataTable(sqlstr1, "isDesignProperty")
             If dtt.Rows.Count > 0 Then
@@ -497,6 +504,9 @@ Namespace FenroVel
 
             PropData = New HyDrawSystem.PropertySpec
             DataTable1 = GetComponentModelProperties(componentType, ApplicationId)
+            If DataTable1 Is Nothing Then
+                Exit Function
+            End If
 
             For i As Integer = 0 To DataTable1.Rows.Count - 1
                 PropData = New HyDrawSystem.PropertySpec
