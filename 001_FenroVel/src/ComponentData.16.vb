@@ -66,7 +66,7 @@ Partial Public Class ComponentData
     ''' </summary>
     Private Function IsPropertyLinkedWithEmptyCavity(ByVal CavityName As String, ByVal PropInternalName As String) As Boolean
         Try
-            Dim strSQL As String = "SELECT Count(*) FROM InterfaceCavityPropertyValue_ WHERE InterfaceCavityID = " & _
+            Dim strSQL As String = "SELECT Count(*) FROM InterfaceCavityPropertyValue WHERE InterfaceCavityID = " & _
                                    Me.GetInterfaceCavityID(CavityName) & " AND PropertyID =" & Me.GetPropertyIDFromInternalName(PropInternalName)
             Dim cnt As Integer = Me.GetIntegerValueUsingCommandExecuteScalar(strSQL)
             If cnt = 0 Then
@@ -78,7 +78,7 @@ Partial Public Class ComponentData
             End If
 
         Catch ex As System.Exception
-            Return False
+            Throw
         End Try
     End Function
 
