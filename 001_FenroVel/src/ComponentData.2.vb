@@ -13,7 +13,7 @@ Partial Public Class ComponentData
         'IsAccessory:used to make sure that we dont remove the primary column or completely empty columns in case of group accessories when calling this function from GetAccessoriesData
         Dim strSQL As String
         If compTypeId = 0 Then Exit Sub
-        If Not compDataTable Is Nothing And compDataTable.Rows.Count > 0 Then
+        If Not compDataTable Is Nothing AndAlso compDataTable.Rows.Count > 0 Then
             'Added on 28-Aug-2023 For maintain unique table
             Dim tableNames As Dictionary(Of String, String) = New Dictionary(Of String, String)()
             Dim pk(1) As DataColumn
@@ -52,7 +52,7 @@ Partial Public Class ComponentData
                 Dim strSelectColumn As String = "Select Components.ModelCodeID "
                 Dim strFromTable As String = " FROM "
                 Dim strWhereClause As String = "where  ComponentTypeID = " & compTypeId
-                Dim strSelectTables As String = ""
+                Dim strSelectTables As String = "Components "
                 Dim bIsFirstTable As Boolean = True
                 Dim objDic As New Dictionary(Of String, Integer)
                 ' Each query covers at most 15 property definitions. A mandatory definition still
@@ -377,7 +377,7 @@ Partial Public Class ComponentData
     Private Sub PopulateOptionalProperties(ByRef compDataTable As DataTable, ByVal compTypeId As Integer, ByVal SearchCriteria() As String)
         Dim strSQL As String
         If compTypeId = 0 Then Exit Sub
-        If Not compDataTable Is Nothing And compDataTable.Rows.Count > 0 Then
+        If Not compDataTable Is Nothing AndAlso compDataTable.Rows.Count > 0 Then
             'Added on 28-Aug-2023 For maintain unique table
             Dim tableNames As Dictionary(Of String, String) = New Dictionary(Of String, String)()
             Dim pk(1) As DataColumn
@@ -409,7 +409,7 @@ Partial Public Class ComponentData
                 Dim strSelectColumn As String = "Select Components.ModelCodeID "
                 Dim strFromTable As String = " FROM "
                 Dim strWhereClause As String = "where  ComponentTypeID = " & compTypeId
-                Dim strSelectTables As String = ""
+                Dim strSelectTables As String = "Components "
                 Dim bIsFirstTable As Boolean = True
                 Dim objDic As New Dictionary(Of String, Integer)
                 Dim batchSize As Integer = 15
@@ -657,7 +657,7 @@ Partial Public Class ComponentData
     ''' </summary>
     Private Sub PopulateOptionalProperties_Old(ByRef compDataTable As DataTable, ByVal compTypeId As Integer)
         If compTypeId = 0 Then Exit Sub
-        If Not compDataTable Is Nothing And compDataTable.Rows.Count > 0 Then
+        If Not compDataTable Is Nothing AndAlso compDataTable.Rows.Count > 0 Then
             Dim pk(1) As DataColumn
             Dim compModelCodeColumn As DataColumn = compDataTable.Columns("ModelCodeID")
             compModelCodeColumn.ColumnName = "ModelCodeID"
