@@ -20,7 +20,7 @@ Partial Public Class ComponentData
         Dim sqlStr As String
         ' The true literal comes from GetBooleanValue, not a hard-coded value, so the same text is
         ' used against both database kinds.
-        sqlStr = "Select * From Properties,ComponentProperties where Properties.DisplayProperty = " & GetBooleanValue(bool) & " And ComponentProperties.ComponentTypeId  =" & ComponentTypeID & " order by DisplayName"
+        sqlStr = "Select * From Properties,ComponentProperties where Properties.PropertyID = ComponentProperties.PropertyID And Properties.DisplayProperty = " & GetBooleanValue(bool) & " And ComponentProperties.ComponentTypeId  =" & ComponentTypeID & " order by DisplayName"
         oDataTable = FillUsingAdapterAndReturnDataTable(sqlStr, "DisplayableProperties")
         Return oDataTable
 
@@ -51,6 +51,7 @@ Partial Public Class ComponentData
     Public Function GetCommonProperties(ByVal AppID As Integer) As DataTable
         Dim oDataTable, ReturnTable As DataTable
         ReturnTable = New DataTable
+        Dim isFirst As Boolean = True
         Dim sqlStr As String
         ' Only component types with HasSymbol True for this application are compared. Their
         ' property lists are intersected in ComponentTypeID order.
@@ -73,8 +74,9 @@ Partial Public Class ComponentData
             ' The first component type's property list seeds the running result. Each later type
             ' then trims it to the PropertyIDs both lists share. For example, type A with {1,2,3}
             ' followed by type B with {2,3,4} leaves {2,3}.
-            If ReturnTable.Rows.Count = 0 Then
+            If isFirst Then
                 ReturnTable = oDataTable
+                isFirst = False
             Else
                 Try
                     ' Walks backwards so that RemoveAt(i) only shifts rows that have already been
@@ -95,6 +97,7 @@ Partial Public Class ComponentData
             End If
 
         End While
+        dbReader.Close()
         Return ReturnTable
 
     End Function
@@ -210,7 +213,7 @@ Partial Public Class ComponentData
         Dim sqlStr As String
         Dim oDataTable As DataTable
         Dim bool As Boolean = True
-        sqlStr = "Select * From DesignProperties,ComponentProperties where DesignProperties.DisplayProperty = " & GetBooleanValue(bool) & " And ComponentProperties.ComponentTypeId  =" & ComponentTypeID & "order by DisplayName"
+        sqlStr = "Select * From DesignProperties,ComponentDesignProperties where DesignProperties.PropertyID = ComponentDesignProperties.PropertyID And DesignProperties.DisplayProperty = " & GetBooleanValue(bool) & " And ComponentDesignProperties.ComponentTypeId  =" & ComponentTypeID & " order by DisplayName"
         oDataTable = FillUsingAdapterAndReturnDataTable(sqlStr, "DisplayableDesignProperties")
         Return oDataTable
     End Function
@@ -909,6 +912,7 @@ Partial Public Class ComponentData
                     Next
                 End If
             End If
+            If colModelCodeID Is Nothing OrElse colModelCodeID.Count = 0 Then strSql = strSql & "NULL"
             strSql = strSql & ")"
         End If
 
@@ -979,6 +983,7 @@ Partial Public Class ComponentData
                     Next
                 End If
             End If
+            If colModelCodeID Is Nothing OrElse colModelCodeID.Count = 0 Then strSql = strSql & "NULL"
             strSql = strSql & ")"
         End If
 
