@@ -33,7 +33,7 @@ Partial Public Class ComponentData : Implements IDisposable
             End Using
             Return oTempTable
         Catch ex As OleDbException
-            Return oTempTable
+            Throw
         End Try
     End Function
 
@@ -431,6 +431,7 @@ Partial Public Class ComponentData : Implements IDisposable
 
         oProperty = New PropertySpec
         oTempDataTable = GetComponentModelProperties(componentType, ApplicationId)
+        If oTempDataTable Is Nothing Then Return oProperties
         For Each xRow As DataRow In oTempDataTable.Rows
             oProperty = New PropertySpec
             oProperty.InternalName = xRow("InternalName")
