@@ -462,7 +462,7 @@ Partial Public Class ComponentData
                 propTableInternalName = dtProp.Rows(0).Item("LinkedTableName").ToString
                 propInternalName = dtProp.Rows(0).Item("InternalFieldName").ToString
                 Dim tabInternalName As String = dtProp.Rows(0).Item("TableName").ToString
-                If (propTableInternalName Is Nothing) = False Then
+                If String.IsNullOrEmpty(propTableInternalName) = False Then
                     sSql = "Delete From " & propTableInternalName & " Where modelCodeID = " & modelCodeID
                     DeletePropertyLink = TransactedCommandExicuteNonQuery(sSql)
 
@@ -529,8 +529,8 @@ Partial Public Class ComponentData
 
         oPropertydata = GetLinkedComponentTypeIDsForModelProperty(propId)
 
+        Dim oTransaction As System.Data.OleDb.OleDbTransaction = Nothing
         Try
-            Dim oTransaction As System.Data.OleDb.OleDbTransaction
             Dim checkPropTableDeletation As Boolean
 
 
@@ -580,6 +580,14 @@ Partial Public Class ComponentData
                 Return False
             End If
         Catch ex As Exception
+            If oTransaction IsNot Nothing Then
+                Try
+                    oTransaction.Rollback()
+                Catch
+                End Try
+                oTransaction.Dispose()
+            End If
+            strMsg = ex.Message
             Return False
         End Try
 
