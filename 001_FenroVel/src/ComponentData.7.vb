@@ -218,6 +218,7 @@ Partial Public Class ComponentData
             oSQL = oSQL & "," & sTemp
         End If
 
+        bResult = True
         Return bResult
 
 
@@ -714,6 +715,7 @@ ExitFunction:
 
         Dim strSQL As String = "Update DesignProperties Set "
 
+        If displayName = String.Empty Then Return True
         If displayName <> String.Empty Then : strSQL += "DisplayName = '" & Replace(displayName, "'", "''") & "' " : End If
         strSQL += " Where InternalName = '" & Replace(internalName, "'", "''") & "'"
 
@@ -732,6 +734,7 @@ ExitFunction:
 
         Dim strSQL As String = "Update Properties Set "
 
+        If displayName = String.Empty Then Return True
         If displayName <> String.Empty Then : strSQL += "DisplayName = '" & Replace(displayName, "'", "''") & "' " : End If
         strSQL += " Where InternalName = '" & Replace(internalName, "'", "''") & "'"
 
