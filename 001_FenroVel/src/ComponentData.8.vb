@@ -284,7 +284,7 @@ Partial Public Class ComponentData
         DataTypeID = mvarHyDrawGenData.GetPropDataTypeID(DataType)
 
         Dim UnitID As Integer
-        UnitID = mvarHyDrawGenData.GetUnitID(String.Empty)
+        UnitID = UnitCategoryID
 
         If DataType = "Text" Then
             DataType = GetDataType("TEXT(50)")
@@ -376,6 +376,8 @@ Partial Public Class ComponentData
 
         If DataType = "Text" Then
             DataType = GetDataType("TEXT(50)")
+        ElseIf DataType = "Yes/No" Then
+            DataType = GetDataType("LOGICAL")
         End If
         sqlstr = "Update  Properties set TableName = '" & internalName & "' , LinkedTableName = 'Component" & internalName & "' Where InternalName = '" & internalName & "'"
         If CommandExicuteNonQuery(sqlstr, oTransaction) = True Then
@@ -427,7 +429,7 @@ Partial Public Class ComponentData
 
 
         Dim DataTypeID As Integer
-        DataTypeID = mvarHyDrawGenData.GetPropDataTypeID(oResManager.GetString("Text"))
+        DataTypeID = mvarHyDrawGenData.GetPropDataTypeID(DataType)
 
 
         sqlstr = "Insert Into DesignProperties(InternalName,DisplayName,PropertyDataType,UnitCategory,AllowEdit,DisplayProperty)"
@@ -550,7 +552,7 @@ Partial Public Class ComponentData
         Dim folderID As Integer
         folderID = GetDocsMainFolderID(mainFolderPath)
         Dim sqlstr As String
-        sqlstr = "Delete from FolderPath Where ID=" & folderID
+        sqlstr = "Delete from DocumentMainFolders Where FolderID=" & folderID
         Return GetBooleanValueUsingCommandExecuteScalar(sqlstr)
 
     End Function
