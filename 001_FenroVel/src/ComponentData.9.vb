@@ -28,6 +28,7 @@ Partial Public Class ComponentData : Implements IDisposable
                 Next
             End If
         End If
+        Return True
     End Function
     Public Sub SaveAccessory(ByVal Accesry As Accessory, ByVal Application As String, ByVal UnitType As EnumUnitType)
         Dim ApplicationID As Integer = mvarHyDrawGenData.GetApplicationID(Application)
@@ -110,8 +111,10 @@ Partial Public Class ComponentData : Implements IDisposable
             oledbtrans.Dispose()
             Return True
         Catch oleExcep As OleDbException
-            oledbtrans.Rollback()
-            oledbtrans.Dispose()
+            If oledbtrans IsNot Nothing Then
+                oledbtrans.Rollback()
+                oledbtrans.Dispose()
+            End If
             Return False
         End Try
     End Function
@@ -334,7 +337,11 @@ Partial Public Class ComponentData : Implements IDisposable
                 sQuery += " and manufacturer.Manufacturer IN ('" & Replace(manufacturers(0), "'", "''") & "'"
             End If
             For i As Integer = 1 To manufacturers.Length - 1
-                sQuery += ",'" & Replace(manufacturers(i), "'", "''") & "'"
+                If MComponent.UseSQLLibrary = True Then
+                    sQuery += ",N'" & Replace(manufacturers(i), "'", "''") & "'"
+                Else
+                    sQuery += ",'" & Replace(manufacturers(i), "'", "''") & "'"
+                End If
             Next
             sQuery += ")"
         End If
