@@ -283,7 +283,7 @@ Partial Public Class ComponentData
 
     Private Sub PopulateDataSheet(ByRef compDataTable As DataTable)
 
-        If (Not compDataTable Is Nothing And compDataTable.Rows.Count > 0) Then
+        If (Not compDataTable Is Nothing AndAlso compDataTable.Rows.Count > 0) Then
             compDataTable.Columns.Add("DataSheet", Type.GetType("System.String"))
             Dim ModelID(compDataTable.Rows.Count - 1) As Integer
             For nRow As Integer = 0 To compDataTable.Rows.Count - 1
@@ -291,7 +291,7 @@ Partial Public Class ComponentData
             Next
             Dim FilePath As String = String.Empty
             Dim oFileTable As DataTable = GetLinkDocs(ModelID)
-            If (Not oFileTable Is Nothing And oFileTable.Rows.Count > 0) Then
+            If (Not oFileTable Is Nothing AndAlso oFileTable.Rows.Count > 0) Then
                 For FileIdx As Integer = 0 To oFileTable.Rows.Count - 1
                     Dim modelCodeID As String = oFileTable.Rows(FileIdx)("ModelCodeID")
                     Dim nresult() As DataRow = compDataTable.Select("ModelCodeID='" + modelCodeID + "'")
@@ -311,7 +311,7 @@ Partial Public Class ComponentData
     Private Sub GetOptionalProperties(ByRef compDataTable As DataTable, ByVal compTypeId As Integer)
         If compTypeId = 0 Then Exit Sub
 
-        If Not compDataTable Is Nothing And compDataTable.Rows.Count > 0 Then
+        If Not compDataTable Is Nothing AndAlso compDataTable.Rows.Count > 0 Then
             Dim strSQL As String
             Dim pkColumn(1) As DataColumn
             Dim modelCodeIDColumn As DataColumn = compDataTable.Columns("ModelCodeID")
