@@ -102,10 +102,10 @@ Partial Public Class ConnectionLineData
             oledbtrans.Commit()
             Return True
         Catch ex As System.Data.OleDb.OleDbException
-            oledbtrans.Rollback()
+            If oledbtrans IsNot Nothing Then oledbtrans.Rollback()
             Return False
         Finally
-            oledbtrans.Dispose()
+            If oledbtrans IsNot Nothing Then oledbtrans.Dispose()
         End Try
     End Function
     ''' <summary>
