@@ -225,7 +225,7 @@ Partial Public Class ConnectionLineData
             DeleteDisplayPropertyInfo(propID)
 
             sSQLstring = "Delete From ConnectionDisplayProperties where PropertyID = " & propID
-            TransactedCommandExicuteNonQuery(sSQLstring)
+            Return TransactedCommandExicuteNonQuery(sSQLstring)
         End If
 
     End Function
@@ -358,7 +358,7 @@ Partial Public Class ConnectionLineData
                 ' decimal place becomes 50.8 before it is compared with the stored column.
                 ID = Math.Round(ID * conFactor, decPlace)
             End If
-            cmd = cmd & " and  PipesNTubes.ID >= " & ID
+            cmd = cmd & " and  PipesNTubes.ID >= " & ID.ToString(System.Globalization.CultureInfo.InvariantCulture)
         End If
 
         If pressure > 0 Then
@@ -368,7 +368,7 @@ Partial Public Class ConnectionLineData
                 Dim conFactor As Double = GetCurntUnitToDBUnitConFactor(mvarHyDrawGenData, decPlace, "RatedPressure", UnitType)
                 pressure = Math.Round(pressure * conFactor, decPlace)
             End If
-            cmd = cmd & " and  PipesNTubes.RatedPressure >= " & pressure
+            cmd = cmd & " and  PipesNTubes.RatedPressure >= " & pressure.ToString(System.Globalization.CultureInfo.InvariantCulture)
         End If
 
         ' Ordering by ID, then RatedPressure, puts first the smallest bore that meets both
@@ -406,12 +406,12 @@ Partial Public Class ConnectionLineData
 
         If ID > 0 Then
 
-            cmd = cmd & " and  PipesNTubes.ID >= " & ID
+            cmd = cmd & " and  PipesNTubes.ID >= " & ID.ToString(System.Globalization.CultureInfo.InvariantCulture)
         End If
 
         If pressure > 0 Then
 
-            cmd = cmd & " and  PipesNTubes.RatedPressure >= " & pressure
+            cmd = cmd & " and  PipesNTubes.RatedPressure >= " & pressure.ToString(System.Globalization.CultureInfo.InvariantCulture)
         End If
 
         cmd = cmd & " order by ID,RatedPressure"
