@@ -121,7 +121,7 @@ Partial Public Class ConnectionLineData
             InsertConnectionType = GetConnectionTypeID(connIntName)
 
         Else
-            InsertConnectionType = String.Empty
+            InsertConnectionType = 0
         End If
 
     End Function
@@ -407,7 +407,7 @@ Partial Public Class ConnectionLineData
 
         strQuery = "Select PropertyID FROM LinkedPhysicalConnectionModelProperties"
         strQuery = strQuery + " where LineTypeID = "
-        strQuery = strQuery + "(Select LineTypeID From ConnectionLineType where LineType =" & AddQuotes(LineType) & ")"
+        strQuery = strQuery & LineTypeID
 
         Return FillUsingAdapterAndReturnDataTable(strQuery, "LinkedProperties")
 
@@ -546,7 +546,18 @@ Partial Public Class ConnectionLineData
 
         Dim MaterialID As String = GetPTMaterialID(Material)
         Dim LineTypeID As Integer = GetLineTypeID(LineType)
-        Dim strQuery As String = "Delete from PipesNTubes where LineTypeID=" & LineTypeID & " and MaterialID=" & MaterialID & " and RatedPressure =" & FormatSqlValue(RatedPressure) & " and NominalSize =" & FormatSqlValue(NominalSize) & ""
+        Dim strQuery As String = String.Empty
+        If System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator = "," And UseSQLLibrary Then
+            RatedPressure = RatedPressure.Replace(".", "")
+            RatedPressure = RatedPressure.Replace(",", ".")
+            strQuery = "Delete from PipesNTubes where LineTypeID=" & LineTypeID & " and MaterialID=" & MaterialID & " and RatedPressure =" & FormatSqlValue(RatedPressure) & " and NominalSize =" & AddQuotes(NominalSize) & ""
+        ElseIf System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator = "," Then
+            strQuery = "Delete from PipesNTubes where LineTypeID=" & LineTypeID & " and MaterialID=" & MaterialID & " and RatedPressure ='" & Replace(RatedPressure, "'", "''") & "' and NominalSize =" & AddQuotes(NominalSize) & ""
+        ElseIf System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator = "." And RatedPressure.Contains(",") Then
+            strQuery = "Delete from PipesNTubes where LineTypeID=" & LineTypeID & " and MaterialID=" & MaterialID & " and RatedPressure ='" & Replace(RatedPressure, "'", "''") & "' and NominalSize =" & AddQuotes(NominalSize) & ""
+        Else
+            strQuery = "Delete from PipesNTubes where LineTypeID=" & LineTypeID & " and MaterialID=" & MaterialID & " and RatedPressure =" & FormatSqlValue(RatedPressure) & " and NominalSize =" & AddQuotes(NominalSize) & ""
+        End If
         Return TransactedCommandExicuteNonQuery(strQuery)
 
     End Function
