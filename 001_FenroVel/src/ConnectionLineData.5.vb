@@ -348,8 +348,11 @@ Partial Public Class ConnectionLineData
                 ' next statement is.
                 sQuery = "CREATE TABLE TableName" & PropInternalName & "(LineID " & GetDataType("Number") & "," & PropInternalName & " " & GetDataType("DOUBLE") & ")"
                 TransactedCommandExicuteNonQuery(sQuery)
-                ' Here the value goes to SqlNumericLiteral without the decimal-separator handling
-                ' used in the other branches.
+                ' A comma-decimal value is rewritten into invariant form, as in the other branches.
+                If Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator = "," And (UseSQLLibrary) Then 'To solve the number format issue
+                    PropValue = PropValue.Replace(".", "")
+                    PropValue = PropValue.Replace(",", ".")
+                End If
                 sQuery = "Insert into TableName" & PropInternalName & "(LineID," & PropInternalName & ") " & "values(" & LineID & "," & SqlNumericLiteral(PropValue) & ")"
             ElseIf IsYesNoProperty(PropInternalName) = True Then
                 If oResManager.GetString("Yes") = PropValue.Trim Then
