@@ -65,22 +65,22 @@ Partial Public Class ConnectionLineData
         Dim SQLComm As String
         Dim i As Integer
 
-        SQLComm = "Select InternalName,UnitCategory,DisplayName From ConnectionProperty where"
+        SQLComm = "Select InternalName,UnitCategory,DisplayName From ConnectionProperty"
 
         If (InternalName.Length = 1) Then
             If (InternalName(0).Trim() <> String.Empty) Then
                 If (UseSQLLibrary) Then
-                    SQLComm = SQLComm & " InternalName = " & "N'" & Replace(InternalName(0), "'", "''") & "'"
+                    SQLComm = SQLComm & " where InternalName = " & "N'" & Replace(InternalName(0), "'", "''") & "'"
                 Else
-                    SQLComm = SQLComm & " InternalName=" & "'" & Replace(InternalName(0), "'", "''") & "'"
+                    SQLComm = SQLComm & " where InternalName=" & "'" & Replace(InternalName(0), "'", "''") & "'"
                 End If
 
             End If
         ElseIf (InternalName.Length > 1) Then
             If UseSQLLibrary Then
-                SQLComm = SQLComm & " InternalName IN (" & "N'" & Replace(InternalName(0), "'", "''") & "'"
+                SQLComm = SQLComm & " where InternalName IN (" & "N'" & Replace(InternalName(0), "'", "''") & "'"
             Else
-                SQLComm = SQLComm & " InternalName IN (" & "'" & Replace(InternalName(0), "'", "''") & "'"
+                SQLComm = SQLComm & " where InternalName IN (" & "'" & Replace(InternalName(0), "'", "''") & "'"
             End If
 
             For i = 1 To InternalName.Length - 1
@@ -136,7 +136,7 @@ Partial Public Class ConnectionLineData
                 End If
 
                 For i = 1 To oProperties.Length - 1
-                    If oProperties(i) <> "RatedPressure" Or oProperties(i) <> "NominalSize" Then
+                    If oProperties(i) <> "RatedPressure" AndAlso oProperties(i) <> "NominalSize" Then
                         TableName = "TableName" & oProperties(i)
                         If CheckIfTableExists("TableName" & oProperties(i)) = True Then
                             SQLColumns = SQLColumns & "," & TableName & "." & oProperties(i)
@@ -210,7 +210,7 @@ Partial Public Class ConnectionLineData
             End If
 
             For i = 1 To oProperties.Length - 1
-                If oProperties(i) <> "RatedPressure" Or oProperties(i) <> "NominalSize" Then
+                If oProperties(i) <> "RatedPressure" AndAlso oProperties(i) <> "NominalSize" Then
                     TableName = "TableName" & oProperties(i)
                     If CheckIfTableExists("TableName" & oProperties(i)) = True Then
                         SQLColumns = SQLColumns & "," & TableName & "." & oProperties(i)
@@ -253,6 +253,7 @@ Partial Public Class ConnectionLineData
             Next
         End If
 
+        If PropIDs = String.Empty Then PropIDs = "NULL"
         Dim SqlQuery As String = "Select * from ConnectionDisplayPropertyInfo where DisplayPropID In (" & PropIDs & ")" & " and isDesignProperty <> 0"
         Dim desprop As DataTable = FillUsingAdapterAndReturnDataTable(SqlQuery, "isDesignProperty")
         If desprop.Rows.Count > 0 Then
