@@ -177,7 +177,11 @@ Partial Public Class ConnectionLineData
             End If
             Exit Sub
         Catch ex As Exception
-            ' Any other open failure exits with no message and the same unopened state.
+            ' Any other open failure is shown once, as in ComponentData, and leaves the connection unopened.
+            If ConnErrorMsgShown = False Then
+                ConnErrorMsgShown = True
+                MsgBox(oResManager.GetString("FollowingErrorOccurredWhileCreatingDatabaseConnection") & Environment.NewLine & ex.Message, MsgBoxStyle.OkOnly, "HyDraw Data Manager")
+            End If
             Exit Sub
         End Try
         ' Created only after the connection opened, with the same folder and utility settings.
@@ -288,7 +292,7 @@ Partial Public Class ConnectionLineData
         Return GetStringValueUsingCommandExecuteScalar(SQLCmd)
     End Function
     ''' <summary>
-    ''' 0 means no matching type, or the lookup failed.
+    ''' 0 means no matching type.
     ''' </summary>
     Public Function GetConnectionTypeID(ByVal InternalName As String) As Integer
         Dim SQLCmd As String = "Select ConnectionTypeId From ConnectionType Where InternalName = " & AddQuotes(InternalName)
@@ -355,7 +359,7 @@ Partial Public Class ConnectionLineData
     Function GetDesignPropertyUnits(ByVal InternalName As String, ByVal UnitType As EnumUnitType) As String
 
         Dim unitCategoryId As Integer = GetDesignPropertyUnitCategoryID(InternalName)
-        ' 0 means no unit category, an unknown name or a failed lookup. It returns early without
+        ' 0 means no unit category or an unknown name. It returns early without
         ' touching mvarHyDrawGenData.
         If unitCategoryId = 0 Then
             Return String.Empty
@@ -433,7 +437,7 @@ Partial Public Class ConnectionLineData
         Return GetBooleanValueUsingCommandExecuteScalar(SQLCmd)
     End Function
     ''' <summary>
-    ''' A failed count reads as 0, so an error reports the property as absent.
+    ''' A failed count raises its error rather than reporting the property as absent.
     ''' </summary>
     Function isPropertyExists(ByVal displayName As String) As Boolean
         Dim SQLCmd As String = "Select Count(*) From ConnectionProperty Where DisplayName = '" & Replace(displayName, "'", "''") & "'"
@@ -490,8 +494,8 @@ Partial Public Class ConnectionLineData
     End Function
     ''' <summary>
     ''' Convert.ToInt32 turns Nothing into 0 and throws on DBNull, which is caught here. A missing
-    ''' row, a NULL aggregate and a failed query therefore all give 0, and callers cannot tell "not
-    ''' found" apart from a stored 0.
+    ''' row and a NULL aggregate therefore both give 0, and callers cannot tell "not
+    ''' found" apart from a stored 0. A failed query raises its error.
     ''' </summary>
     Private Function GetIntegerValueUsingCommandExecuteScalar(ByVal sqlCommandText As String) As Integer
         Dim Result As Object = GetValueUsingCommandExecuteScalar(sqlCommandText)
@@ -504,7 +508,7 @@ Partial Public Class ConnectionLineData
         Return IntValue
     End Function
     ''' <summary>
-    ''' DBNull.ToString() is an empty string, so a NULL column, a missing row and a failed query all
+    ''' DBNull.ToString() is an empty string, so a NULL column and a missing row both
     ''' come back as String.Empty.
     ''' </summary>
     Private Function GetStringValueUsingCommandExecuteScalar(ByVal sqlCommandText As String) As String
@@ -527,8 +531,8 @@ Partial Public Class ConnectionLineData
         Return IsMandatory
     End Function
     ''' <summary>
-    ''' Any exception, including a bad statement or a closed connection, returns Nothing, the same
-    ''' result as a query that found no row.
+    ''' Any exception, including a bad statement or a closed connection, is passed on to the
+    ''' caller; a query that found no row returns Nothing.
     ''' </summary>
     Private Function GetValueUsingCommandExecuteScalar(ByVal sqlCommandText As String) As Object
 
@@ -539,7 +543,7 @@ Partial Public Class ConnectionLineData
             Dim Result As Object = cmdget.ExecuteScalar()
             Return Result
         Catch ex As Exception
-            Return Nothing
+            Throw
         Finally
             cmdget = Nothing
         End Try
