@@ -252,6 +252,10 @@ Public Class FDefineUnit
             Dim defaultImpUnit = oHydrawData.GetUnitID(CmbImperial.Text)
             Dim defaultMetUnit = oHydrawData.GetUnitID(CmbMetric.Text)
             bReturn = oHydrawData.InsertUnitCategory(TxtCategoryName.Text, TxtCategoryName.Text, defaultImpUnit, defaultMetUnit, True)
+            If Not bReturn Then
+                MsgBox(resManager.GetString("ErrorOccurredWhileAddingTheData"), , Me.Text)
+                Exit Sub
+            End If
         End If
         ' LinkedUnit looks up the category by the new name, so it must run after
         ' InsertUnitCategory. It links every unit listed in CmbImperial to the new category.
