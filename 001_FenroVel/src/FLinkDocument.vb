@@ -139,6 +139,7 @@ Public Class FLinkDocument
         fAddDocuments.SetResourceManager(resManager)
         Dim objDoc As fAddDocuments = New fAddDocuments()
         objDoc.ShowDialog()
+        objDoc.Dispose()
         ' The data object is rebuilt and both lists reloaded whatever the add dialog returned.
         If Not CompDataObject Is Nothing Then
             CompDataObject.Dispose()
