@@ -63,7 +63,7 @@ Partial Public Class ComponentData
             Next
 
         Catch Ex As Exception
-
+            Throw
         End Try
     End Sub
     Private Sub AddNewRowsForMultipleComponentGroupType(ByVal componentGroups As Collection, ByVal row As DataRow)
@@ -74,16 +74,16 @@ Partial Public Class ComponentData
             Select Case subItem
                 Case "H"
                     If isFirstCodeUsed = True Then
-                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES('" & row("GroupInternalName") & "H','" & row("GroupDisplayName") & "'," & GetBooleanValue(CBool(True)) & "," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'H')"
+                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES('" & row("GroupInternalName").ToString().Replace("'", "''") & "H','" & row("GroupDisplayName").ToString().Replace("'", "''") & "'," & GetBooleanValue(CBool(True)) & "," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'H')"
                         TransactedCommandExicuteNonQuery(osql)
 
-                        osql = "SELECT ID FROM ComponentTypeGroup WHERE GroupInternalName ='" & row("GroupInternalName") & "H'"
+                        osql = "SELECT ID FROM ComponentTypeGroup WHERE GroupInternalName ='" & row("GroupInternalName").ToString().Replace("'", "''") & "H'"
                         HiD = CType(GetValueUsingCommandExecuteScalar(osql), Integer)
 
                         osql = "UPDATE ComponentTypes SET ComponentTypeGroupID=" & CStr(HiD) & " WHERE ComponentTypeGroupID=" & row("ID") & " AND ApplicationID= 1"
                         TransactedCommandExicuteNonQuery(osql)
                     Else
-                        osql = "UPDATE ComponentTypeGroup Set MediumCode='H', " & "IsPneumatic=" & GetBooleanValue(CBool(False)) & ", IsElectrical=" & GetBooleanValue(CBool(False)) & " WHERE GroupInternalName='" & row("GroupInternalName") & "'"
+                        osql = "UPDATE ComponentTypeGroup Set MediumCode='H', " & "IsPneumatic=" & GetBooleanValue(CBool(False)) & ", IsElectrical=" & GetBooleanValue(CBool(False)) & " WHERE GroupInternalName='" & row("GroupInternalName").ToString().Replace("'", "''") & "'"
                         TransactedCommandExicuteNonQuery(osql)
                         isFirstCodeUsed = True
 
@@ -93,16 +93,16 @@ Partial Public Class ComponentData
 
 
                     If isFirstCodeUsed = True Then
-                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES('" & row("GroupInternalName") & "P','" & row("GroupDisplayName") & "'," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(True)) & "," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'P')"
+                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES('" & row("GroupInternalName").ToString().Replace("'", "''") & "P','" & row("GroupDisplayName").ToString().Replace("'", "''") & "'," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(True)) & "," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'P')"
                         TransactedCommandExicuteNonQuery(osql)
 
-                        osql = "SELECT ID FROM ComponentTypeGroup WHERE GroupInternalName ='" & row("GroupInternalName") & "P'"
+                        osql = "SELECT ID FROM ComponentTypeGroup WHERE GroupInternalName ='" & row("GroupInternalName").ToString().Replace("'", "''") & "P'"
                         HiD = CType(GetValueUsingCommandExecuteScalar(osql), Integer)
 
                         osql = "UPDATE ComponentTypes SET ComponentTypeGroupID=" & CStr(HiD) & " WHERE ComponentTypeGroupID=" & row("ID") & " AND ApplicationID= 2"
                         TransactedCommandExicuteNonQuery(osql)
                     Else
-                        osql = "UPDATE ComponentTypeGroup Set MediumCode='P', " & "IsHydraulic=" & GetBooleanValue(CBool(False)) & ", IsElectrical=" & GetBooleanValue(CBool(False)) & " WHERE GroupInternalName='" & row("GroupInternalName") & "'"
+                        osql = "UPDATE ComponentTypeGroup Set MediumCode='P', " & "IsHydraulic=" & GetBooleanValue(CBool(False)) & ", IsElectrical=" & GetBooleanValue(CBool(False)) & " WHERE GroupInternalName='" & row("GroupInternalName").ToString().Replace("'", "''") & "'"
                         TransactedCommandExicuteNonQuery(osql)
                         isFirstCodeUsed = True
 
@@ -113,16 +113,16 @@ Partial Public Class ComponentData
 
 
                     If isFirstCodeUsed = True Then
-                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES('" & row("GroupInternalName") & "E','" & row("GroupDisplayName") & "'," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(True)) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'E')"
+                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES('" & row("GroupInternalName").ToString().Replace("'", "''") & "E','" & row("GroupDisplayName").ToString().Replace("'", "''") & "'," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(True)) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'E')"
                         TransactedCommandExicuteNonQuery(osql)
 
-                        osql = "SELECT ID FROM ComponentTypeGroup WHERE GroupInternalName ='" & row("GroupInternalName") & "E'"
+                        osql = "SELECT ID FROM ComponentTypeGroup WHERE GroupInternalName ='" & row("GroupInternalName").ToString().Replace("'", "''") & "E'"
                         HiD = CType(GetValueUsingCommandExecuteScalar(osql), Integer)
 
                         osql = "UPDATE ComponentTypes SET ComponentTypeGroupID=" & CStr(HiD) & " WHERE ComponentTypeGroupID=" & row("ID") & " AND ApplicationID= 3"
                         TransactedCommandExicuteNonQuery(osql)
                     Else
-                        osql = "UPDATE ComponentTypeGroup Set MediumCode='e', " & "IsHydraulic=" & GetBooleanValue(CBool(False)) & ", IsPneumatic=" & GetBooleanValue(CBool(False)) & " WHERE GroupInternalName='" & row("GroupInternalName") & "'"
+                        osql = "UPDATE ComponentTypeGroup Set MediumCode='e', " & "IsHydraulic=" & GetBooleanValue(CBool(False)) & ", IsPneumatic=" & GetBooleanValue(CBool(False)) & " WHERE GroupInternalName='" & row("GroupInternalName").ToString().Replace("'", "''") & "'"
                         TransactedCommandExicuteNonQuery(osql)
                         isFirstCodeUsed = True
                     End If
@@ -224,14 +224,22 @@ Partial Public Class ComponentData
             Return FillUsingAdapterAndReturnDataTableImport(osql, "ModelProperties", Path)
 
         Catch ex As Exception
+            Throw
         End Try
         Return Nothing
     End Function
 
     Private Function FillUsingAdapterAndReturnDataTableImport(ByVal sqlselectCommand As String, ByVal TableName As String, ByVal Path As String) As DataTable
         Dim connStr As String = "Provider=Microsoft.ACE.OLEDB.16.0;OLE DB Services = -4;Data Source=" & Path
-        oConn = New OleDbConnection(connStr)
-        oConn.Open()
+        If oConn Is Nothing OrElse oConn.ConnectionString <> connStr Then
+            If oConn IsNot Nothing Then
+                oConn.Dispose()
+            End If
+            oConn = New OleDbConnection(connStr)
+        End If
+        If oConn.State = ConnectionState.Closed Then
+            oConn.Open()
+        End If
         Dim tempTable As New DataTable(TableName)
         Try
             Using odataAdapter = New OleDbDataAdapter(sqlselectCommand, oConn)
@@ -239,6 +247,7 @@ Partial Public Class ComponentData
             End Using
             Return tempTable
         Catch OleEx As OleDbException
+            Throw
         Finally
         End Try
         Return tempTable
