@@ -752,7 +752,7 @@ Public Class LibrariesData
                 If UseSQLLibrary Then
                     strCommandText = "Insert into Last_Update_Info  (Item_Name, Update_Date) values('Server_Time','" & GetDate(updateDate) & "')"
                 Else
-                    strCommandText = "Insert into Last_Update_Info  (Item_Name, Update_Date) values('Server_Time','" & updateDate.ToString(ofmt) & "')"
+                    strCommandText = "Insert into Last_Update_Info  (Item_Name, Update_Date) values('Server_Time',#" + updateDate.ToString(ofmt) + "#)"
                 End If
                 ocomm = New OleDbCommand(strCommandText, oConn)
                 ocomm.ExecuteNonQuery()
@@ -1090,11 +1090,11 @@ Public Class LibrariesData
             oldbtrans.Commit()
             Return True
         Catch OleDbEx As OleDbException
-            oldbtrans.Rollback()
+            If oldbtrans IsNot Nothing Then oldbtrans.Rollback()
             MsgBox(OleDbEx.Message)
             Return False
         Finally
-            oldbtrans.Dispose()
+            If oldbtrans IsNot Nothing Then oldbtrans.Dispose()
         End Try
     End Function
 
@@ -1117,11 +1117,11 @@ Public Class LibrariesData
             oldbtrans.Commit()
             Return True
         Catch OleDbEx As OleDbException
-            oldbtrans.Rollback()
+            If oldbtrans IsNot Nothing Then oldbtrans.Rollback()
             MsgBox(OleDbEx.Message)
             Return False
         Finally
-            oldbtrans.Dispose()
+            If oldbtrans IsNot Nothing Then oldbtrans.Dispose()
         End Try
     End Function
 
@@ -1971,6 +1971,7 @@ Public Class LibrariesData
     ''' </summary>
     Public Sub UpdatePageDataNewImport(ByVal DrawingName As String, ByVal NodeID As Integer, ByVal Path As String, ByVal IsStackable As Boolean, ByVal ComponentTypeID As Integer, ByVal ApplicationID As Integer, ByVal DateCreated As Date, ByVal DateModified As Date, ByVal VESTModified As Date, ByVal ModifiedBy As String, ByVal StrPath As String)
         Dim connstring As String = "Provider=Microsoft.ACE.OLEDB.12.0;" & "Data Source=" & StrPath & ""
+        CloseConnection()
         oConn = New OleDbConnection(connstring)
         oConn.Open()
         Dim sqlCommandText As String
@@ -1988,6 +1989,7 @@ Public Class LibrariesData
                                           ByVal ComponentTypeId As Integer, ByVal IsStackable As Boolean, ByVal dateCreated As Date, ByVal dateModified As Date, ByVal SortOrder As Integer, ByVal VESTModified As Date, ByVal ModifiedBy As String, ByVal StrPath As String) As Boolean
 
         Dim connstring As String = "Provider=Microsoft.ACE.OLEDB.12.0;" & "Data Source=" & StrPath & ""
+        CloseConnection()
         oConn = New OleDbConnection(connstring)
         oConn.Open()
         Dim oInsert As String = "Insert Into GN_PAGEDATA (DrawingName, NodeID, Path, ComponentTypeID, ApplicationID, isStackable,DateCreated,DateModified, DisplayOrder,VESTModified,ModifiedBy) Values("
@@ -2246,10 +2248,13 @@ Public Class LibrariesData
         strCommandText += ")"
 
         Dim Dtable As New DataTable
-        Using ocommllocal As OleDbDataAdapter = New OleDbDataAdapter(strCommandText, oconnlocal)
-            ocommllocal.Fill(Dtable)
-        End Using
-        oconnlocal.Close()
+        Try
+            Using ocommllocal As OleDbDataAdapter = New OleDbDataAdapter(strCommandText, oconnlocal)
+                ocommllocal.Fill(Dtable)
+            End Using
+        Finally
+            oconnlocal.Close()
+        End Try
         Return Dtable
     End Function
 
@@ -2259,6 +2264,7 @@ Public Class LibrariesData
     ''' </summary>
     Public Function AddMenuItemImport(ByVal ParentNodeID As Integer, ByVal NodeName As String, ByVal IsStackable As Boolean, ByVal SortOrder As Integer, ByVal FolderID As String, ByVal Path As String) As Boolean
         Dim connstring As String = "Provider=Microsoft.ACE.OLEDB.12.0;" & "Data Source=" & Path & ""
+        CloseConnection()
         oConn = New OleDbConnection(connstring)
         oConn.Open()
         ChangeFolderIDDataType()
@@ -2289,6 +2295,7 @@ Public Class LibrariesData
     Private Function FillUsingAdapterAndReturnDataTableForImportLibrary(ByVal sqlselectCommand As String, ByVal TableName As String, ByVal Path As String) As DataTable
         Dim dtabl As New DataTable(TableName)
         Dim connstring As String = "Provider=Microsoft.ACE.OLEDB.12.0;" & "Data Source=" & Path & ""
+        CloseConnection()
         oConn = New OleDbConnection(connstring)
         oConn.Open()
 
@@ -2299,6 +2306,7 @@ Public Class LibrariesData
             oConn.Close()
             Return dtabl
         Catch oleDbEx As OleDbException
+            oConn.Close()
             Return New DataTable
         End Try
     End Function
