@@ -81,6 +81,7 @@ Public Class ManagePropertyList
         If oLeaveSelected Then
             oLeaveSelected = False
             oIsPopulating = True
+            lsbProperties.SetSelected(oSelIndex, True)
             Exit Sub
         End If
 
@@ -209,10 +210,11 @@ Public Class ManagePropertyList
                 oIsPopulating = True
                 ' The old item is removed by oSelIndex, because the list selection may already
                 ' point at another item.
+                Dim pSelItem As Object = lsbProperties.SelectedItem
                 lsbProperties.Items.RemoveAt(oSelIndex)
                 lsbProperties.Items.Add(lSelceName)
                 Me.ClearSelection()
-                If oSave Then lsbProperties.SetSelected(pSelIndex, True)
+                If oSave AndAlso pSelItem IsNot Nothing Then lsbProperties.SelectedIndex = lsbProperties.Items.IndexOf(pSelItem)
                 oSave = False
             End If
             oLeaveSelected = False
