@@ -115,8 +115,8 @@ Partial Public Class MigrateDatabase
                     End If
 
                     ' Recorded only after the grid is filled. If anything in the Try block throws,
-                    ' the error is discarded and the key is not recorded, so the next visit runs
-                    ' this fill again.
+                    ' the error is shown, the partial rows are cleared and the key is not recorded,
+                    ' so the next visit runs this fill again.
                     oPanalPopulated.Add("Panel7", "Panel7")
                 Else
 
@@ -126,7 +126,8 @@ Partial Public Class MigrateDatabase
                     BtnPneuAccessoryNext_Click(sender, e)
                 End If
             Catch ex As Exception
-
+                DGVPneuAccessory.Rows.Clear()
+                MessageBox.Show(ex.Message)
             End Try
 
             ' The tables are released once read. The grid holds only the strings taken from them.
@@ -225,7 +226,8 @@ Partial Public Class MigrateDatabase
                     BtnElectricalCompNext_Click(sender, e)
                 End If
             Catch ex As Exception
-
+                DGVElectricalComp.Rows.Clear()
+                MessageBox.Show(ex.Message)
             End Try
             datCompType.Dispose()
             datCompType = Nothing
@@ -326,7 +328,8 @@ Partial Public Class MigrateDatabase
                     BtnElectricalANext_Click(sender, e)
                 End If
             Catch ex As Exception
-
+                DGVElectricalAccessory.Rows.Clear()
+                MessageBox.Show(ex.Message)
             End Try
 
             datCompType.Dispose()
