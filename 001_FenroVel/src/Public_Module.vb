@@ -33,11 +33,10 @@ Public Module Public_Module
     Public Function RunExecuteScalar(ByVal query As String, ByVal oConn As OleDbConnection) As Boolean
         Try
             Dim command As New OleDbCommand(query, oConn)
-            ' A missing row or a query error yields False, so callers cannot tell a failed query
-            ' from a false result.
+            ' A missing row yields False; a query error is passed on to the caller.
             RunExecuteScalar = CBool(command.ExecuteScalar())
         Catch ex As Exception
-            Return False
+            Throw
         Finally
             'Dispose and close the connection object
             oConn.Close()
