@@ -60,8 +60,9 @@ Public Class SelectDesignProperty
 
     Private Sub butAddnewModelProp_Click(ByVal sender As Object, ByVal e As EventArgs) Handles butAddnewModelProp.Click
         ComponentDesignProperties.SetResourceManager(resManager)
-        Dim DesignPropFrm As New ComponentDesignProperties(True, False)
-        DesignPropFrm.ShowDialog()
+        Using DesignPropFrm As New ComponentDesignProperties(True, False)
+            DesignPropFrm.ShowDialog()
+        End Using
         PopulateLsit()
     End Sub
 
