@@ -57,7 +57,9 @@ Public Class SelectModelProperty
     End Sub
     Private Sub butAddnewModelProp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butAddnewModelProp.Click
         ComponentModelProperties.SetResourceManager(resManager)
-        Call New ComponentModelProperties(True, False, True).ShowDialog()
+        Using dlgModelProperties As New ComponentModelProperties(True, False, True)
+            dlgModelProperties.ShowDialog()
+        End Using
         ' Rebuilding takes the ticks from the incoming collection again, so new properties appear
         ' but ticks changed in this dialog are not kept.
         Me.populateList()
