@@ -94,6 +94,7 @@ Friend Class fEditFolder
 
     Private Sub butUpdate_Click(sender As Object, e As EventArgs) Handles butUpdate.Click
         Dim ci As New CultureInfo("en-US")
+        If lsFolders.SelectedItem Is Nothing Then Exit Sub
         ' The upper-case compare uses a fixed culture, so differences only in case or surrounding
         ' spaces count as no change and nothing is saved.
         If lsFolders.SelectedItem.ToString.ToUpper(ci) = txtFolderName.Text.Trim.ToUpper(ci) Then
