@@ -402,7 +402,7 @@ Partial Class fManageConnectionLines
         'butExport
         '
         Me.butExport.Anchor = System.Windows.Forms.AnchorStyles.Bottom
-        Me.butExport.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.butExport.DialogResult = System.Windows.Forms.DialogResult.None
         Me.butExport.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.butExport.Location = New System.Drawing.Point(284, 384)
         Me.butExport.Name = "butExport"
