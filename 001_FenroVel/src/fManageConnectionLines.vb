@@ -261,6 +261,7 @@ Public Class fManageConnectionLines
         For Each row As DataRow In oDatatable.Rows
             cmbType.Items.Add(row(mvarLineType.Trim))
         Next
+        oDataGenerator.Dispose()
     End Sub
 
     ''' <summary>
@@ -708,6 +709,7 @@ Public Class fManageConnectionLines
             If oSelectFromMultipleList.ShowDialog = DialogResult.OK Then
                 e.PropertyChanged.Value = oSelectFromMultipleList.SelectedItem
             End If
+            oSelectFromMultipleList.Dispose()
             ' Reloaded whether or not OK was pressed, keeping the current filter text.
             populateMaterials(True)
         End If
