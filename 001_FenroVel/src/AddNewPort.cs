@@ -282,6 +282,7 @@ namespace FenroVel
                 {
                     e.PropertyChanged.Value = objSelectCavity.SelectedItem;
                 }
+                objSelectCavity.Dispose();
             }
         }
 
