@@ -54,8 +54,7 @@ namespace FenroVel
 
         /// <summary>
         /// Fills a table named ModelProperties from the query. A null or empty query returns null.
-        /// Exceptions from the fill are caught and dropped, so a failed fill returns the empty
-        /// table.
+        /// Exceptions from the fill are passed on to the caller.
         /// </summary>
         public DataTable ReadExcel(string sqlReadExcel)
         {
@@ -73,13 +72,14 @@ namespace FenroVel
                         }
                         catch (Exception ex)
                         {
-
+                            throw;
                         }
                     }
                 }
             }
             catch (Exception ex)
             {
+                throw;
             }
             return oDataTable;
         }
@@ -87,7 +87,7 @@ namespace FenroVel
 
         /// <summary>
         /// Any exception while building or opening the connection is caught here, so the caller
-        /// only sees a failure through what ReadExcel returns.
+        /// only sees a failure when ReadExcel is called.
         /// </summary>
         public ERPInterface(string ERPPath)
         {
