@@ -266,11 +266,12 @@ public partial class ManagePropertyList : Form
             oIsPopulating = true;
             // Removes by oSelIndex, the item loaded into the editor, because the list selection
             // may already point at the newly chosen item.
+            object pSelItem = lsbProperties.SelectedItem;
             lsbProperties.Items.RemoveAt(oSelIndex);
             lsbProperties.Items.Add(strNewName);
             ClearSelection();
-            if (oSave == true)
-                lsbProperties.SetSelected(iCurrentIndex, true);
+            if (oSave == true && pSelItem != null)
+                lsbProperties.SelectedIndex = lsbProperties.Items.IndexOf(pSelItem);
             oSave = false;
         }
 
