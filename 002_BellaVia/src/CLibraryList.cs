@@ -73,10 +73,16 @@ namespace BellaVia
             // The data object is built from the default values held in args, args1 and args2, then
             // disposed as soon as the table has been read.
             FenroVel.HyDrawGenData oGenData = new FenroVel.HyDrawGenData(Conversions.ToString(args[0]), args1[0], Conversions.ToShort(args2[0]));
-            if (oGenData.oConn.State == ConnectionState.Closed) { return; }
+            try
+            {
+                if (oGenData.oConn.State == ConnectionState.Closed) { return; }
 
-            oTable = oGenData.GetLibraryDetailsWithSubSystem();
-            oGenData.Dispose();
+                oTable = oGenData.GetLibraryDetailsWithSubSystem();
+            }
+            finally
+            {
+                oGenData.Dispose();
+            }
             oGenData = null;
             if (oTable == null) { return; }
 
