@@ -336,7 +336,11 @@ namespace BellaVia
             var oLibrariesData = new FenroVel.LibrariesData(strDBPath);
             // A connection state of 0 (Closed) returns without showing any message.
             if (oLibrariesData.oConn.State == 0)
+            {
+                oLibrariesData.Dispose();
+                this.DialogResult = System.Windows.Forms.DialogResult.None;
                 return;
+            }
 
             string strTesT = string.Empty;
 
@@ -359,6 +363,7 @@ namespace BellaVia
             else
             {
                 MessageBox.Show(strTesT, this.Text);
+                this.DialogResult = System.Windows.Forms.DialogResult.None;
                 oLibrariesData.Dispose();
                 oLibrariesData = null;
                 return;
