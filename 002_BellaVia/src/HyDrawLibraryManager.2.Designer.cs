@@ -28,6 +28,7 @@ public partial class HyDrawLibraryManager : Form
     {
         var fform = new FAbout();
         fform.ShowDialog();
+        fform.Dispose();
         fform = null;
     }
 
