@@ -93,8 +93,14 @@ namespace BellaVia
                 }
             }
 
-            dtbConStrg = oLibGrpData.GetMenuData();
-            oLibGrpData.Dispose();
+            try
+            {
+                dtbConStrg = oLibGrpData.GetMenuData();
+            }
+            finally
+            {
+                oLibGrpData.Dispose();
+            }
             oLibGrpData = null;
 
             // These are DataTable.Select filter expressions over the menu table's ParentID column.
@@ -138,14 +144,15 @@ namespace BellaVia
                     // get child nodes
                     if (drRoot.GetUpperBound(0) >= 0)
                     {
-                        // A row that throws ends this loop. Nodes linked so far are kept, and the
-                        // roots are still added below.
-                        try
+                        // A row that throws is skipped and the loop goes on. Nodes linked so far
+                        // are kept, and the roots are still added below.
                         {
                             int num3 = 0;
                             int num4 = drRoot.GetUpperBound(0);
                             while (num3 <= num4)
                             {
+                                try
+                                {
                                 string key = Conversions.ToString(drRoot[num3]["NodeID"]);
                                 // The node may already exist as a placeholder, created when an
                                 // earlier row named it as a parent. In that case only its text is
@@ -193,11 +200,12 @@ namespace BellaVia
                                     dicNodeInfo.Add(key, ParentNode);
                                 }
                                 ParentNode.Nodes.Add(NewNode);
+                                }
+                                catch (Exception)
+                                {
+                                }
                                 num3++;
                             }
-                        }
-                        catch (Exception)
-                        {
                         }
                     }
 
@@ -580,13 +588,13 @@ namespace BellaVia
 
 
         /// <summary>
-        /// Accepts any Unicode letter, digit or whitespace, the listed punctuation including '/',
+        /// Accepts any Unicode letter, digit or whitespace, the listed punctuation,
         /// and character code 8. Anything else, such as '\\', ':' or '?', is rejected.
         /// </summary>
         public static bool IsValidCharaterForFolderName(char kChar)
         {
 
-            if (!(Char.IsLetterOrDigit(kChar) || Char.IsWhiteSpace(kChar) || kChar == '-' || kChar == '.' || kChar == '_' || kChar == (char)8 || kChar == '&' || kChar == '(' || kChar == ')' || kChar == '[' || kChar == ']' || kChar == '{' || kChar == '}' || kChar == '/'))
+            if (!(Char.IsLetterOrDigit(kChar) || Char.IsWhiteSpace(kChar) || kChar == '-' || kChar == '.' || kChar == '_' || kChar == (char)8 || kChar == '&' || kChar == '(' || kChar == ')' || kChar == '[' || kChar == ']' || kChar == '{' || kChar == '}'))
             {
                 return false;
             }
@@ -609,13 +617,14 @@ namespace BellaVia
             ImageList imgTmp = new ImageList();
             System.Drawing.Image myImage;
             // The new empty ImageList is attached before the empty-list check. An empty list
-            // therefore leaves the old items in place with no images behind them.
+            // therefore clears the old items before returning.
             ListViewExplorer.LargeImageList = imgTmp;
 
             try
             {
                 if (oCSymbolList.Count == 0)
                 {
+                    ListViewExplorer.Items.Clear();
                     return;
                 }
 
@@ -652,12 +661,21 @@ namespace BellaVia
 
                         var fsImage = new FileStream(strImagePath, FileMode.Open, FileAccess.Read);
 
-                        System.Drawing.Image mainImage = System.Drawing.Image.FromStream(fsImage);
-                        // RemoveWhiteSpaceFromImage copies the image into a new Bitmap, so the
-                        // stream can be closed after this call.
-                        System.Drawing.Image noWhiteSpaceImage = RemoveWhiteSpaceFromImage(mainImage);
-                        fsImage.Close();
-                        fsImage.Dispose();
+                        System.Drawing.Image noWhiteSpaceImage;
+                        try
+                        {
+                            using (System.Drawing.Image mainImage = System.Drawing.Image.FromStream(fsImage))
+                            {
+                                // RemoveWhiteSpaceFromImage copies the image into a new Bitmap, so the
+                                // stream can be closed after this call.
+                                noWhiteSpaceImage = RemoveWhiteSpaceFromImage(mainImage);
+                            }
+                        }
+                        finally
+                        {
+                            fsImage.Close();
+                            fsImage.Dispose();
+                        }
 
                         iImageWidth = noWhiteSpaceImage.Width;
                         iImageHeight = noWhiteSpaceImage.Height;
@@ -666,6 +684,7 @@ namespace BellaVia
                         // 0.
                         oCSymbolList.set_ImageWidth(iCounter, noWhiteSpaceImage.Width);
                         oCSymbolList.set_ImageHeight(iCounter, noWhiteSpaceImage.Height);
+                        noWhiteSpaceImage.Dispose();
 
                         // Each tile side is the largest trimmed side seen, capped at 256. For
                         // example, images of 40x300 and 120x90 give a 120x256 tile.
@@ -717,10 +736,19 @@ namespace BellaVia
 
                         var fsImage = new FileStream(strImagePath, FileMode.Open, FileAccess.Read);
 
-                        System.Drawing.Image mainImage = System.Drawing.Image.FromStream(fsImage);
-                        System.Drawing.Image noWhiteSpaceImage = RemoveWhiteSpaceFromImage(mainImage);
-                        fsImage.Close();
-                        fsImage.Dispose();
+                        System.Drawing.Image noWhiteSpaceImage;
+                        try
+                        {
+                            using (System.Drawing.Image mainImage = System.Drawing.Image.FromStream(fsImage))
+                            {
+                                noWhiteSpaceImage = RemoveWhiteSpaceFromImage(mainImage);
+                            }
+                        }
+                        finally
+                        {
+                            fsImage.Close();
+                            fsImage.Dispose();
+                        }
 
                         // An image that fits is drawn at its own size at the top-left. A larger
                         // one is scaled to fit the tile while keeping its aspect.
@@ -752,8 +780,8 @@ namespace BellaVia
                         thumbnailGraph.Dispose();
 
                         var _lvItem = new ListViewItem("", iCounter);
-                        // Items with a missing file always get the path as their tag, whatever
-                        // StorDrawingNameInTag says.
+                        // Items with a missing file get their tag by the same
+                        // StorDrawingNameInTag rule.
                         if (!StorDrawingNameInTag)
                             _lvItem.Tag = strImagePath;
                         else
@@ -772,10 +800,14 @@ namespace BellaVia
                         var myImageGraph = System.Drawing.Graphics.FromImage(myImageBitmap);
 
                         myImageGraph.DrawImage(myImage, new System.Drawing.Point(0, 0));
+                        myImageGraph.Dispose();
                         imgTmp.Images.Add(myImageBitmap);
 
                         var _lvItem = new ListViewItem("", iCounter);
-                        _lvItem.Tag = strImagePath;
+                        if (!StorDrawingNameInTag)
+                            _lvItem.Tag = strImagePath;
+                        else
+                            _lvItem.Tag = strDrawingName;
                         ListViewExplorer.Items.Add(_lvItem);
                     }
 
@@ -822,7 +854,9 @@ namespace BellaVia
                 // minus those. For the 10x10 example this is (1, 2, 7, 5), covering columns 1..7
                 // and rows 2..6. An all-white image gives a zero-size rectangle.
                 var cropRect = new System.Drawing.Rectangle(iLeftCrop, iBottomCrop, iRightCrop - iLeftCrop, iTopCrop - iBottomCrop);
-                return orgBitmap.Clone(cropRect, orgBitmap.PixelFormat);
+                System.Drawing.Bitmap croppedBitmap = orgBitmap.Clone(cropRect, orgBitmap.PixelFormat);
+                orgBitmap.Dispose();
+                return croppedBitmap;
             }
             catch (Exception)
             {
