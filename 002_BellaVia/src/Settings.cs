@@ -124,6 +124,7 @@ namespace BellaVia
                     FenroVel.MigrateDatabase oMgDatabase = new FenroVel.MigrateDatabase(TextCompDataPath.Text.Trim());
                     if (oMgDatabase.ShowDialog() != System.Windows.Forms.DialogResult.OK)
                     {
+                        objComp.Dispose();
                         return;
                     }
                 }
@@ -133,6 +134,7 @@ namespace BellaVia
                 {
                     FenroVel.FUpdateData objfrmDataUpdate = new FenroVel.FUpdateData(string.Empty);
                     objfrmDataUpdate.ShowDialog();
+                    objfrmDataUpdate.Dispose();
                     objfrmDataUpdate = null;
                 }
                 objComp.Dispose();
@@ -141,8 +143,7 @@ namespace BellaVia
                 try
                 {
                     FenroVel.HyDrawGenData HydrawGenData = new FenroVel.HyDrawGenData(string.Empty);
-                    if (HydrawGenData.oConn.State == ConnectionState.Closed) { return; }
-                    HydrawGenData.UpdateConnectionLineAsperISO(TextCompDataPath.Text.Trim());
+                    if (HydrawGenData.oConn.State != ConnectionState.Closed) { HydrawGenData.UpdateConnectionLineAsperISO(TextCompDataPath.Text.Trim()); }
 
                     HydrawGenData.Dispose();
                     HydrawGenData = null;
@@ -279,8 +280,8 @@ namespace BellaVia
             if (CurrentUnitType != CurrentUnit)
             {
                 FenroVel.SubSystemsData objSubSystem = new FenroVel.SubSystemsData(string.Empty, string.Empty, null, 1);
-                if (objSubSystem.oConn.State == System.Data.ConnectionState.Closed) { return; }
-                if (mvarHydGenData.oConn.State == System.Data.ConnectionState.Closed) { return; }
+                if (objSubSystem.oConn.State == System.Data.ConnectionState.Closed) { objSubSystem.Dispose(); return; }
+                if (mvarHydGenData.oConn.State == System.Data.ConnectionState.Closed) { objSubSystem.Dispose(); return; }
 
                 UpdateConnectionLines(CurrentUnit);
 
@@ -376,6 +377,7 @@ namespace BellaVia
             FenroVel.FDefineUnit.SetResourceManager(resManager);
             FenroVel.FDefineUnit ofDefineUnit = new FenroVel.FDefineUnit(sFilter);
             ofDefineUnit.ShowDialog();
+            ofDefineUnit.Dispose();
             PopulateUnits();
         }
 
@@ -492,7 +494,7 @@ namespace BellaVia
                 }
                 catch (Exception Ex)
                 {
-
+                    MessageBox.Show(Ex.Message, this.Text);
                 }
 
                 // Load settings for the MS Access Database
@@ -504,7 +506,7 @@ namespace BellaVia
             }
             catch (Exception Ex)
             {
-               
+                MessageBox.Show(Ex.Message, this.Text);
             }
         }
 
@@ -769,7 +771,7 @@ namespace BellaVia
 
             SQLServerName = TextServerName.Text.Trim();
             SQLUserName = TextUserName.Text.Trim();
-            SQLPassword = TextPassword.Text.Trim();
+            SQLPassword = TextPassword.Text;
             SQLDataBase = TextDataBaseName.Text.Trim();
 
             var builder = new System.Data.OleDb.OleDbConnectionStringBuilder();
@@ -1052,7 +1054,7 @@ namespace BellaVia
         #region Events for Language
         private void tabSettings_Click(object sender, EventArgs e)
         {
-            if (MExplorer.oUtility.Language == "it-IT")
+            if (RadIT.Checked || (!RadEN.Checked && MExplorer.oUtility.Language == "it-IT"))
             {
                 RadIT.Checked = true;
             }
@@ -1060,7 +1062,7 @@ namespace BellaVia
             {
                 RadEN.Checked = true;
             }
-            LanguageChanged = RadEN.Checked;
+            LanguageChanged = MExplorer.oUtility.Language != "it-IT";
             string oCaption = Text;
             resManager.UpdateFromResourceFile(Controls, ref oCaption);
             this.Text = oCaption;
