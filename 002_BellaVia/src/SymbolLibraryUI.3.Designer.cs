@@ -89,7 +89,7 @@ namespace BellaVia
                             displayOrder = maxDisplayOrder + 1;
                             newIndexValue = listViewItemsMaxIndex + 1;
                         }
-                        else
+                        else if (newIndexValue != -1)
                         {
                             foundRows = dtSymbolsList.Select("DrawingName = '" + Path.GetFileNameWithoutExtension(ListViewHyDwExplorer.Items[newIndexValue].Tag.ToString()).Replace("'", "''") + "'");
 
@@ -178,13 +178,19 @@ namespace BellaVia
                     int lastPastedItemIndex = firstPastedItemIndex - 1 + copiedSymbolsGif.Count;
                     ListViewHyDwExplorer.MultiSelect = true;
                     ListViewHyDwExplorer.BeginUpdate();
-                    for (int i = firstPastedItemIndex, loopTo = lastPastedItemIndex; i <= loopTo; i++)
+                    try
                     {
-                        ListViewHyDwExplorer.Items[i].Selected = true;
+                        for (int i = firstPastedItemIndex, loopTo = lastPastedItemIndex; i <= loopTo; i++)
+                        {
+                            ListViewHyDwExplorer.Items[i].Selected = true;
+                        }
+                        ListViewHyDwExplorer.Items[lastPastedItemIndex].EnsureVisible();
+                        ListViewHyDwExplorer.Items[lastPastedItemIndex].Focused = true;
                     }
-                    ListViewHyDwExplorer.Items[lastPastedItemIndex].EnsureVisible();
-                    ListViewHyDwExplorer.Items[lastPastedItemIndex].Focused = true;
-                    ListViewHyDwExplorer.EndUpdate();
+                    finally
+                    {
+                        ListViewHyDwExplorer.EndUpdate();
+                    }
                 }
             }
             catch (Exception ex)
@@ -207,6 +213,7 @@ namespace BellaVia
             {
                 var rect = new Rectangle(left, bottom, right - left, top - bottom);
                 var actualPart = bitmap.Clone(rect, bitmap.PixelFormat);
+                bitmap.Dispose();
                 return actualPart;
             }
             catch (Exception ex)
