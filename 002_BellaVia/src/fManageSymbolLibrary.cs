@@ -338,7 +338,7 @@ namespace BellaVia
 
         /// <summary>
         /// The storage is removed first and the library record last, using the selected list item
-        /// as the name. The storage step is skipped when the text box is blank. An exception skips
+        /// as the name. The storage step is skipped when that name is blank. An exception skips
         /// the record delete, is shown as a message and is swallowed, so the caller still
         /// refreshes.
         /// </summary>
@@ -349,7 +349,7 @@ namespace BellaVia
                 string LibraryName;
                 LibraryName = ListLibraries.Text;
 
-                if (!string.IsNullOrEmpty(TextBoxLibraryName.Text.Trim()))
+                if (!string.IsNullOrEmpty(LibraryName.Trim()))
                 {
                     if (oUtil == null)
                         oUtil = new CUtility();
