@@ -46,7 +46,8 @@ public partial class ImportfromExcel : Form
                     {
                         CurrencyManager currencyManager = (CurrencyManager)BindingContext[dgvModelList.DataSource];
                         currencyManager.SuspendBinding();
-
+                        try
+                        {
                         for (int d = 0, loopTo1 = dgvModelList.Rows.Count - 1; d <= loopTo1; d++)
                         {
                             dynamic tag = ((dynamic)dgvModelList.Rows[d].Cells[0].Value).Tag;
@@ -56,8 +57,11 @@ public partial class ImportfromExcel : Form
                                 
                             }
                         }
-
+                        }
+                        finally
+                        {
                         currencyManager.ResumeBinding();
+                        }
                         currencyManager = null;
                     }
 
