@@ -221,7 +221,7 @@ namespace VelraLor
             BtnSelection.Tag = 1;
             try
             {
-                if (!(strArrayColumnHeaders == null) | strArrayColumnHeaders.Length != 0)
+                if (!(strArrayColumnHeaders == null) && strArrayColumnHeaders.Length != 0)
                 {
                     ChkListBoxSelectColumn.Items.Clear();
                     bool isSelectAll = true;
@@ -667,7 +667,7 @@ namespace VelraLor
                 string hoseCondValue;
 
                 // If either required column is absent, FirstOrDefault returns null and the Index
-                // access throws. The catch at the end then abandons the row without calling
+                // access throws. The catch at the end then marks the row as not created through
                 // UpdateRowStatus.
                 var pressureColumn = System.Linq.Enumerable.FirstOrDefault(System.Linq.Enumerable.Cast<DataGridViewColumn>(dgvModelList.Columns), (DataGridViewColumn c) => c.HeaderText == resManager.GetString("Pressure"));
                 var hoseColumn = System.Linq.Enumerable.FirstOrDefault(System.Linq.Enumerable.Cast<DataGridViewColumn>(dgvModelList.Columns), (DataGridViewColumn c) => c.HeaderText == resManager.GetString("NominalSize"));
@@ -719,6 +719,8 @@ namespace VelraLor
             }
             catch (Exception ex)
             {
+                NotImported.Add(ex.Message, null, null, null);
+                UpdateRowStatus(rowIndex, false);
             }
         }
     }
