@@ -81,6 +81,8 @@ namespace VelraLor
                     // afterwards. Showing rows needs no such step.
                     var bm = (CurrencyManager)BindingContext[dgvModelList.DataSource];
                     bm.SuspendBinding();
+                    try
+                    {
                     for (int Row = 0, loopTo1 = dgvModelList.Rows.Count - 1; Row <= loopTo1; Row++)
                     {
                         if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(((dynamic)dgvModelList.Rows[Row].Cells[0].Value).Tag, "green", false)))
@@ -88,7 +90,11 @@ namespace VelraLor
                             dgvModelList.Rows[Row].Visible = false;
                         }
                     }
+                    }
+                    finally
+                    {
                     bm.ResumeBinding();
+                    }
                     bm = null;
                 }
             }
@@ -237,7 +243,7 @@ namespace VelraLor
         private void ChkListBoxSelectColumn_ItemCheck(object sender, ItemCheckEventArgs e)
         {
             // Next is enabled only while at least one column is checked.
-            if ((ChkListBoxSelectColumn.CheckedItems.Count > 0))
+            if ((ChkListBoxSelectColumn.CheckedItems.Count + (e.NewValue == CheckState.Checked ? 1 : 0) - (e.CurrentValue == CheckState.Checked ? 1 : 0) > 0))
             {
                 BtnPanelSelectColumnNext.Enabled = true;
             }
@@ -254,20 +260,23 @@ namespace VelraLor
         /// </summary>
         private void BackgroundWorker1_DoWork(object sender, DoWorkEventArgs e)
         {
-            TimeSpan dt = DateTime.Now.TimeOfDay;
-            while (!Logviewd)
+            DateTime dt = DateTime.UtcNow;
+            while (!System.Threading.Volatile.Read(ref Logviewd))
             {
-                if ((DateTime.Now.TimeOfDay.TotalSeconds - dt.TotalSeconds > 0.8d))
+                if (((DateTime.UtcNow - dt).TotalSeconds > 0.8d))
                 {
-                    if ((BtnErrorLog.BackColor == SystemColors.Highlight))
+                    BtnErrorLog.BeginInvoke((MethodInvoker)delegate
                     {
-                        BtnErrorLog.BackColor = BackColor;
-                    }
-                    else
-                    {
-                        BtnErrorLog.BackColor = SystemColors.Highlight;
-                    }
-                    dt = DateTime.Now.TimeOfDay;
+                        if ((BtnErrorLog.BackColor == SystemColors.Highlight))
+                        {
+                            BtnErrorLog.BackColor = BackColor;
+                        }
+                        else
+                        {
+                            BtnErrorLog.BackColor = SystemColors.Highlight;
+                        }
+                    });
+                    dt = DateTime.UtcNow;
                 }
             }
         }
