@@ -399,6 +399,7 @@ namespace VelraLor
                 }
 
             }
+            ofrm.Dispose();
             ofrm = null;
 
         }
@@ -454,6 +455,7 @@ namespace VelraLor
                     }
                     finally
                     {
+                        frm.Dispose();
                         frm = null;
                     }
                 }
@@ -494,6 +496,7 @@ namespace VelraLor
                         }
                     }
                 }
+                ofrm.Dispose();
                 ofrm = null;
             }
         }
