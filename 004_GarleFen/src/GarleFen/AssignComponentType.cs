@@ -74,6 +74,7 @@ namespace GarleFen
 				dgvComponentTypes.SelectedRows[0].Cells[1].Value = compForSymbol.SelectedItem;
 			}
 
+			compForSymbol.Dispose();
 			compForSymbol = null;
 
 			// Re-checks every row after each pick. OK stays disabled while any row still has an
