@@ -34,10 +34,13 @@ namespace GarleFen
         {
             try
             {
-                System.IO.FileStream objFileStream = new System.IO.FileStream(FilePath, System.IO.FileMode.Open, System.IO.FileAccess.Read);
-                byte[] bImageBytes = new byte[(int)(objFileStream.Length - 1 + 1)];
-                objFileStream.Read(bImageBytes, 0, (int)objFileStream.Length);
-                objFileStream.Close();
+                byte[] bImageBytes;
+                using (System.IO.FileStream objFileStream = new System.IO.FileStream(FilePath, System.IO.FileMode.Open, System.IO.FileAccess.Read))
+                {
+                    bImageBytes = new byte[(int)(objFileStream.Length - 1 + 1)];
+                    objFileStream.Read(bImageBytes, 0, (int)objFileStream.Length);
+                    objFileStream.Close();
+                }
                 System.Windows.Forms.Application.DoEvents();
                 System.Windows.Forms.Application.DoEvents();
                 System.Windows.Forms.Application.DoEvents();
