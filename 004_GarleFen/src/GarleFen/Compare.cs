@@ -193,22 +193,35 @@ namespace GarleFen
             byte[] bytes = oCollection[Indx].Image;
             MemoryStream ms = new MemoryStream(bytes);
             Image oimage = Image.FromStream(ms);
+            Image oldImage = PictureBox1.Image;
             PictureBox1.Image = oimage;
+            if (oldImage != null)
+            {
+                oldImage.Dispose();
+            }
             ImageData struc = oCollection[Indx];
             // Example: library root L, Path P and DrawingName D give L\P\Pgif\D.gif, so the Path
             // value names both the folder and its gif subfolder.
             imagepath = strSymbolLibraryPath + "\\" + struc.Path + "\\" + struc.Path + "gif\\" + struc.DrawingName +
                         ".gif";
-            // When no GIF exists, PictureBox2 is left unchanged and keeps whatever it showed
-            // before.
+            // When no GIF exists, PictureBox2 is left empty.
+            Image oldLocalImage = PictureBox2.Image;
+            PictureBox2.Image = null;
+            if (oldLocalImage != null)
+            {
+                oldLocalImage.Dispose();
+            }
+
             if (System.IO.File.Exists(imagepath))
             {
-                FileStream objFileStream = new FileStream(imagepath, FileMode.Open, FileAccess.Read);
-                // Length - 1 + 1 is just Length, so the whole file is read into the buffer in one
-                // Read call.
-                byte[] bImageBytes = new byte[(int)(objFileStream.Length - 1 + 1)];
-                objFileStream.Read(bImageBytes, 0, (int)objFileStream.Length);
-                objFileStream.Close();
+                byte[] bImageBytes;
+                using (FileStream objFileStream = new FileStream(imagepath, FileMode.Open, FileAccess.Read))
+                {
+                    // Length - 1 + 1 is just Length, so the whole file is read into the buffer in one
+                    // Read call.
+                    bImageBytes = new byte[(int)(objFileStream.Length - 1 + 1)];
+                    objFileStream.Read(bImageBytes, 0, (int)objFileStream.Length);
+                }
                 MemoryStream ms1 = new MemoryStream(bImageBytes);
                 Image simage = Image.FromStream(ms1);
                 PictureBox2.Image = simage;
@@ -243,16 +256,21 @@ namespace GarleFen
                         Object LibraryList;
                         StrMsg = ((dynamic)resManager).GetString("IfYouReplaceSymbolsThatYouModifiedThenYouWillPermanentlyLoseYourModificationsAreYouSureYouWantToReplaceTheSymbols");
                         StrMsg = Conversions.ToString(StrMsg);
-                        LibraryList = MsgBoxStyle.YesNo | MsgBoxStyle.DefaultButton3;
+                        LibraryList = MsgBoxStyle.YesNo | MsgBoxStyle.DefaultButton2;
                         Object _predefinedDialogResult = Interaction.MsgBox(StrMsg, (MsgBoxStyle)Conversions.ToInteger(LibraryList), PublicModule.DialogCaption);
                         if (Operators.ConditionalCompareObjectEqual(_predefinedDialogResult, MsgBoxResult.Yes, false))
                         {
+                            drnames.Add(oCollection[SelCount].DrawingName);
+                            GetDrawingNameForPictureboxSymbol(drnames);
+                            if (PublicModule.ExceptionOccurred)
+                            {
+                                return;
+                            }
+
                             EnableRep++;
                             // RepCount is set to 1 after any replacement, not incremented.
                             PublicModule.RepCount = 1;
                             CollForRemoveFromListViewImages.Add(oCollection[SelCount].DrawingName);
-                            drnames.Add(oCollection[SelCount].DrawingName);
-                            GetDrawingNameForPictureboxSymbol(drnames);
                             Image ObjectStatusImage = Resources.tick;
                             Image ObjectStatusMediumImage = Resources.tick_medium;
                             Image ObjectStatusSmallImage = Resources.tick_small;
@@ -280,7 +298,10 @@ namespace GarleFen
                                 oGraphics.DrawImage(ObjectStatusImage, -1, PictureBox1.Image.Height - 30);
                             }
 
+                            oGraphics.Dispose();
+                            Image oldImage = PictureBox1.Image;
                             PictureBox1.Image = oBitmap;
+                            oldImage.Dispose();
                             // The marked bitmap is converted back to bytes and stored in the
                             // entry, so returning to this symbol redraws it with the tick.
                             ImageConverter converter = new ImageConverter();
@@ -298,11 +319,16 @@ namespace GarleFen
                     {
                         // Unmodified symbols go through the same replacement steps as the
                         // confirmed branch, without a prompt.
+                        drnames.Add(oCollection[SelCount].DrawingName);
+                        GetDrawingNameForPictureboxSymbol(drnames);
+                        if (PublicModule.ExceptionOccurred)
+                        {
+                            return;
+                        }
+
                         EnableRep++;
                         PublicModule.RepCount = 1;
                         CollForRemoveFromListViewImages.Add(oCollection[SelCount].DrawingName);
-                        drnames.Add(oCollection[SelCount].DrawingName);
-                        GetDrawingNameForPictureboxSymbol(drnames);
 
                         Image ObjectStatusImage = Resources.tick;
                         Image ObjectStatusMediumImage = Resources.tick_medium;
@@ -324,7 +350,10 @@ namespace GarleFen
                             oGraphics.DrawImage(ObjectStatusImage, -1, PictureBox1.Image.Height - 30);
                         }
 
+                        oGraphics.Dispose();
+                        Image oldImage = PictureBox1.Image;
                         PictureBox1.Image = oBitmap;
+                        oldImage.Dispose();
                         ImageConverter converter = new ImageConverter();
                         byte[] bytes1 = (byte[])converter.ConvertTo(PictureBox1.Image, typeof(byte[]));
                         oCollection[SelCount].Image = bytes1;
@@ -356,8 +385,9 @@ namespace GarleFen
             // The shared PublicModule collection is reset so it holds only this symbol's fetched
             // data.
             PublicModule.VisioDataCollection = new BindingList<VisioFilesData>();
-            // When the client fails to open, nothing is fetched or saved and only CloseClient runs
-            // below.
+            // When the client fails to open, nothing is fetched or saved, ExceptionOccurred is set
+            // and only CloseClient runs below.
+            PublicModule.ExceptionOccurred = false;
             if (oPublicFunction.OpenClient(ref PublicModule.ExceptionOccurred, ref PublicModule.ServiceEx))
             {
                 try
@@ -370,13 +400,17 @@ namespace GarleFen
                 }
                 catch (Exception ex)
                 {
+                    PublicModule.ExceptionOccurred = true;
+                    oPublicFunction.CloseClient();
+                    oPublicFunction = null;
+                    return;
                 }
 
                 PublicModule.VisioDataCollection.Add(oDAcollection[0]);
                 // Clone copies the table's columns but none of its rows, so the update table ends
                 // up holding only the selected symbol's row.
                 PublicModule.PageDataTableWithUpdates = PublicModule.ModifiedSymbolDT.Clone();
-                DataRow[] dr = PublicModule.ModifiedSymbolDT.Select("DrawingName='" + DrgNamesColl[0] + "'");
+                DataRow[] dr = PublicModule.ModifiedSymbolDT.Select("DrawingName='" + DrgNamesColl[0].Replace("'", "''") + "'");
                 // Takes the first row matched by the filter. An empty result throws here.
                 DataRow edr = (DataRow)dr.GetValue(0);
                 PublicModule.PageDataTableWithUpdates.Rows.Add(edr.ItemArray);
@@ -389,6 +423,10 @@ namespace GarleFen
                     oPublicFunction = null;
                     return;
                 }
+            }
+            else
+            {
+                PublicModule.ExceptionOccurred = true;
             }
 
             if (PublicModule.ExceptionOccurred)
@@ -466,6 +504,7 @@ namespace GarleFen
                                     oLinklabelDetails.EnterValues();
                                     oLinklabelDetails.Location = MousePosition;
                                     oLinklabelDetails.ShowDialog();
+                                    oLinklabelDetails.Dispose();
                                     oLinklabelDetails = null;
                                 }
                                 else
@@ -475,11 +514,14 @@ namespace GarleFen
                                     oLinklabelDetails.EnterValues();
                                     oLinklabelDetails.Location = MousePosition;
                                     oLinklabelDetails.ShowDialog();
+                                    oLinklabelDetails.Dispose();
                                     oLinklabelDetails = null;
                                 }
 
                                 // Returning after the dialog means the Dispose calls at the end
                                 // run only when no matching entry is found.
+                                oComponentData.Dispose();
+                                oLibraryData.Dispose();
                                 return;
                             }
                         }
@@ -510,7 +552,10 @@ namespace GarleFen
                             oLinklabelDetails.EnterValues();
                             oLinklabelDetails.Location = MousePosition;
                             oLinklabelDetails.ShowDialog();
+                            oLinklabelDetails.Dispose();
                             oLinklabelDetails = null;
+                            oComponentData.Dispose();
+                            oLibraryData.Dispose();
                             return;
                         }
                     }
@@ -542,7 +587,7 @@ namespace GarleFen
                     if (ImageDataCollection[i].IsUserModify)
                     {
                         dr = PublicModule.ServerDataTable.Select("DrawingName='" +
-                                                                 ImageDataCollection[i].DrawingName + "'");
+                                                                 ImageDataCollection[i].DrawingName.Replace("'", "''") + "'");
                         // An empty Select result throws here, because GetValue(0) needs at least
                         // one row.
                         edr = (DataRow)dr.GetValue(0);
@@ -570,12 +615,13 @@ namespace GarleFen
                         oLinklabelDetails.EnterValues();
                         oLinklabelDetails.Location = MousePosition;
                         oLinklabelDetails.ShowDialog();
+                        oLinklabelDetails.Dispose();
                         oLinklabelDetails = null;
                     }
                     else
                     {
                         dr = PublicModule.ServerDataTable.Select("DrawingName='" +
-                                                                 ImageDataCollection[i].DrawingName + "'");
+                                                                 ImageDataCollection[i].DrawingName.Replace("'", "''") + "'");
                         edr = (DataRow)dr.GetValue(0);
                         System.DateTime datembreoverdesc = Conversions.ToDate(edr["DateModified"]);
                         System.DateTime datecreo = Conversions.ToDate(edr["VESTModified"]);
@@ -599,6 +645,7 @@ namespace GarleFen
                         oLinklabelDetails.EnterValues();
                         oLinklabelDetails.Location = MousePosition;
                         oLinklabelDetails.ShowDialog();
+                        oLinklabelDetails.Dispose();
                         oLinklabelDetails = null;
                     }
 
