@@ -14,6 +14,8 @@ public class MyX509Validator : X509CertificateValidator
             throw new ArgumentNullException("certificate");
         }
 
+        X509CertificateValidator.ChainTrust.Validate(certificate);
+
         // Validate the certificate based on the expected subject name
         if (certificate.SubjectName.Name != "CN=JalnoVikOnlineServiceCertificate")
         {
