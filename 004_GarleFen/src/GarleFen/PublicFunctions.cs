@@ -234,7 +234,11 @@ namespace GarleFen
 				}
 				finally
 				{
-					if (client1.State == System.ServiceModel.CommunicationState.Faulted | client1.State == System.ServiceModel.CommunicationState.Opened)
+					if (client1.State == System.ServiceModel.CommunicationState.Faulted)
+					{
+						client1.Abort();
+					}
+					else if (client1.State == System.ServiceModel.CommunicationState.Opened)
 					{
 						client1.Close();
 					}
