@@ -161,7 +161,13 @@ namespace GarleFen
                         {
                             try
                             {
-                                dataRowArray1 = PublicModule.ModifiedSymbolDT.Select($"NodeId = {RuntimeHelpers.GetObjectValue(nodeTags[num])}");
+                                try
+                                {
+                                    dataRowArray1 = PublicModule.ModifiedSymbolDT.Select($"NodeId = {RuntimeHelpers.GetObjectValue(nodeTags[num])}");
+                                }
+                                catch (InvalidExpressionException)
+                                {
+                                }
                                 // Rows are matched by comparing NodeId and the tag as strings, so
                                 // a numeric NodeId of 12 matches a tag of "12" whatever the column
                                 // type; a DBNull NodeId becomes an empty string and matches only
@@ -278,21 +284,22 @@ namespace GarleFen
                                 {
                                     if (imageData.IsNewSymbols == IsNewFlag)
                                     {
-                                        // Dictionary.Add throws on a repeated drawing name; the
-                                        // outer catch then skips the rest of this pass and the
-                                        // whole drawing pass, so no thumbnails are listed.
+                                        // A repeated drawing name keeps the first record and the
+                                        // later one is skipped.
+                                        if (PublicModule.NewImageList.ContainsKey(drawingName))
+                                            continue;
                                         PublicModule.NewImageList.Add(drawingName, imageData);
                                         try
                                         {
                                             byte[] image = imageData.Image;
-                                            var memoryStream = new MemoryStream(image);
-                                            var image1 = Image.FromStream(memoryStream);
+                                            using var memoryStream = new MemoryStream(image);
+                                            using var image1 = Image.FromStream(memoryStream);
                                             // A cell is the image plus 10 pixels of width and 50
                                             // of height, each capped at 200; a 120 by 170 image
                                             // gives 130 by 220, then 130 by 200 after the cap.
                                             num1 = image1.Width + 10;
                                             num2 = image1.Height + 50;
-                                            var bitmap = RemoveWhiteSpaceFromImage(image1);
+                                            using var bitmap = RemoveWhiteSpaceFromImage(image1);
                                             if (num1 > 200)
                                                 num1 = 200;
                                             if (num2 > 200)
@@ -332,6 +339,8 @@ namespace GarleFen
                                     // Filter symbols based on the IsNewFlag
                                     if (imageData.IsNewSymbols == IsNewFlag)
                                     {
+                                        if (PublicModule.ModifiedImageList.ContainsKey(drawingName))
+                                            continue;
                                         PublicModule.ModifiedImageList.Add(drawingName, imageData);
                                         // User-modified records are also collected in
                                         // UserModifiedImageList and userModifiedImgColl; their
@@ -343,11 +352,11 @@ namespace GarleFen
                                             try
                                             {
                                                 byte[] image = imageData.Image;
-                                                var memoryStream = new MemoryStream(image);
-                                                var image1 = Image.FromStream(memoryStream);
+                                                using var memoryStream = new MemoryStream(image);
+                                                using var image1 = Image.FromStream(memoryStream);
                                                 num1 = image1.Width + 10;
                                                 num2 = image1.Height + 50;
-                                                var bitmap = RemoveWhiteSpaceFromImage(image1);
+                                                using var bitmap = RemoveWhiteSpaceFromImage(image1);
                                                 if (num1 > 200)
                                                     num1 = 200;
                                                 if (num2 > 200)
@@ -368,11 +377,11 @@ namespace GarleFen
                                             try
                                             {
                                                 byte[] image = imageData.Image;
-                                                var memoryStream = new MemoryStream(image);
-                                                var image1 = Image.FromStream(memoryStream);
+                                                using var memoryStream = new MemoryStream(image);
+                                                using var image1 = Image.FromStream(memoryStream);
                                                 num1 = image1.Width + 10;
                                                 num2 = image1.Height + 50;
-                                                var bitmap = RemoveWhiteSpaceFromImage(image1);
+                                                using var bitmap = RemoveWhiteSpaceFromImage(image1);
                                                 if (num1 > 200)
                                                     num1 = 200;
                                                 if (num2 > 200)
@@ -413,7 +422,7 @@ namespace GarleFen
                                     // at the top-left, so a smaller image leaves the rest of the
                                     // cell transparent.
                                     var editbitmap = new Bitmap(num3, num4);
-                                    var graphics = Graphics.FromImage(editbitmap);
+                                    using var graphics = Graphics.FromImage(editbitmap);
                                     // An image that fits the cell is drawn at its own size; & is a
                                     // non-short-circuit AND here, which gives the same result as
                                     // && for these two comparisons.
@@ -469,7 +478,7 @@ namespace GarleFen
                                         var image1 = Image.FromStream(memoryStream);
                                         var image2 = My.Resources.Resources.edit;
                                         var editbitmap = new Bitmap(num3, num4);
-                                        var graphics = Graphics.FromImage(editbitmap);
+                                        using var graphics = Graphics.FromImage(editbitmap);
                                         if (image1.Width <= num3 & image1.Height <= num4)
                                         {
                                             graphics.DrawImage(image1, 0, 0);
@@ -506,7 +515,7 @@ namespace GarleFen
                                         var memoryStream = new MemoryStream(image);
                                         var image1 = Image.FromStream(memoryStream);
                                         var editbitmap = new Bitmap(num3, num4);
-                                        var graphics = Graphics.FromImage(editbitmap);
+                                        using var graphics = Graphics.FromImage(editbitmap);
                                         if (image1.Width <= num3 & image1.Height <= num4)
                                         {
                                             graphics.DrawImage(image1, 0, 0);
@@ -578,7 +587,7 @@ namespace GarleFen
         /// </summary>
         private Bitmap RemoveWhiteSpaceFromImage(Image myImage)
         {
-            var bmpImage = new Bitmap((System.Drawing.Image)myImage);
+            using var bmpImage = new Bitmap((System.Drawing.Image)myImage);
             var num1 = GetNonWhitePixel(bmpImage, 1);
             var num2 = GetNonWhitePixel(bmpImage, 2);
             var num3 = GetNonWhitePixel(bmpImage, 3);
@@ -776,7 +785,7 @@ namespace GarleFen
                         if (PublicModule.SelectedFolderImageDataCol[i].IsUserModify)
                         {
                             string prompt = resManager.GetString("IfYouReplaceSymbolsThatYouModifiedThenYouWillPermanentlyLoseYourModificationsAreYouSureYouWantToReplaceTheSymbols");
-                            object buttons = MsgBoxStyle.YesNo | MsgBoxStyle.DefaultButton3;
+                            object buttons = MsgBoxStyle.YesNo | MsgBoxStyle.DefaultButton2;
                             object obj = Interaction.MsgBox(prompt, (MsgBoxStyle)Conversions.ToInteger(buttons), PublicModule.DialogCaption);
                             List<string> list = new List<string>();
                             // The MsgBox result comes back as an object, so it is compared with
