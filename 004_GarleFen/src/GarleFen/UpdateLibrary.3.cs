@@ -29,6 +29,8 @@ namespace GarleFen
 		private void ReplaceDoWork(List<string> DrgNamesColl)
 		{
 			PublicFunctions PublicFunctionsObj = new PublicFunctions();
+            try
+            {
 
             if (PublicFunctionsObj.OpenClient(ref PublicModule.ExceptionOccurred, ref PublicModule.ServiceEx))
             {
@@ -48,6 +50,8 @@ namespace GarleFen
                 }
                 catch (Exception ex)
                 {
+                    GetException(PublicModule.ServiceEx ?? ex);
+                    return;
                 }
 
                 // Takes only the first returned file entry. An empty result makes this index throw
@@ -83,8 +87,12 @@ namespace GarleFen
                     }
                 }
             }
+            }
+            finally
+            {
             PublicFunctionsObj.CloseClient();
             PublicFunctionsObj = null;
+            }
         }
 
         /// <summary>
@@ -110,7 +118,7 @@ namespace GarleFen
 			if (bModifiedSymbol)
 			{
 				string UserModified = resManager.GetString("IfYouReplaceSymbolsThatYouModifiedThenYouWillPermanentlyLoseYourModificationsAreYouSureYouWantToReplaceTheSymbols");
-				object StyleModified = MsgBoxStyle.YesNo | MsgBoxStyle.DefaultButton3;
+				object StyleModified = MsgBoxStyle.YesNo | MsgBoxStyle.DefaultButton2;
                 object Rs = Interaction.MsgBox(UserModified, (MsgBoxStyle)Conversions.ToInteger(StyleModified), PublicModule.DialogCaption);
 				List<string> DrgNamesColl = new List<string>();
 				// Compares the boxed MsgBox result with Yes using binary comparison; any other
@@ -240,6 +248,8 @@ namespace GarleFen
 				}
 				catch (Exception ex)
 				{
+					PublicModule.ExceptionOccurred = true;
+					PublicModule.ServiceEx = ex;
 				}
 			}
 		}
@@ -280,6 +290,8 @@ namespace GarleFen
 				}
 				catch (Exception ex)
 				{
+					PublicModule.ExceptionOccurred = true;
+					PublicModule.ServiceEx = ex;
 				}
 			}
 		}
@@ -573,10 +585,11 @@ namespace GarleFen
 				csw.Write(imgOrVisio, 0, imgOrVisio.Length);
 				csw.Close();
 
-                System.IO.Stream f;
-                f = new System.IO.FileStream(filePath, System.IO.FileMode.Create);
+                using (System.IO.Stream f = new System.IO.FileStream(filePath, System.IO.FileMode.Create))
+                {
 				f.Write(imgOrVisio, 0, imgOrVisio.GetLength(0));
 				f.Close();
+                }
 
                 // Pumps the message loop so the form keeps repainting between file writes.
                 Application.DoEvents();
