@@ -40,6 +40,7 @@ namespace GarleFen
                 rect.X -= 4;
                 var back = new System.Drawing.SolidBrush(Color.LightSkyBlue);
                 e.Graphics.FillRectangle(back, rect);
+                back.Dispose();
                 rect.X += 4;
             }
 
@@ -66,6 +67,7 @@ namespace GarleFen
                     var gp = System.Drawing.Graphics.FromImage(plusMinusImg);
                     var hdc = gp.GetHdc();
                     gp.ReleaseHdc();
+                    gp.Dispose();
                     e.Graphics.DrawImage(plusMinusImg, point);
 
                     var pt0 = new System.Drawing.Point(rect.Location.X - 23, (rect.Location.Y + 2));
@@ -82,6 +84,7 @@ namespace GarleFen
                     gp = System.Drawing.Graphics.FromImage(imgfolder);
                     hdc = gp.GetHdc();
                     gp.ReleaseHdc();
+                    gp.Dispose();
                     e.Graphics.DrawImage(imgfolder, pt0);
                     // Nodes without their own font fall back to the tree's font.
                     var fnt = e.Node.NodeFont;
@@ -138,6 +141,7 @@ namespace GarleFen
                 rect.X -= 4;
                 var back = new System.Drawing.SolidBrush(Color.LightSkyBlue);
                 e.Graphics.FillRectangle(back, rect);
+                back.Dispose();
                 rect.X += 4;
             }
 
@@ -159,6 +163,7 @@ namespace GarleFen
                     var gp = System.Drawing.Graphics.FromImage(plusMinusImg);
                     var hdc = gp.GetHdc();
                     gp.ReleaseHdc();
+                    gp.Dispose();
                     e.Graphics.DrawImage(plusMinusImg, point);
 
                     var pt0 = new System.Drawing.Point(rect.Location.X - 23, (rect.Location.Y + 2));
@@ -175,6 +180,7 @@ namespace GarleFen
                     gp = System.Drawing.Graphics.FromImage(imgfolder);
                     hdc = gp.GetHdc();
                     gp.ReleaseHdc();
+                    gp.Dispose();
                     e.Graphics.DrawImage(imgfolder, pt0);
                     var fnt = e.Node.NodeFont;
                     if (fnt is null)
