@@ -202,13 +202,11 @@ namespace GarleFen
                     if (!ImageDataItem.IsUpdated)
                         pendingCount++;
                 }
-                // Asks only when more than one item is pending and not every item is pending, and
-                // the message shows pendingCount minus 1. With 10 items and 4 pending it reports
-                // 3; with 10 of 10 pending, or only 1 pending, the form closes without asking. The
-                // non-short-circuit & evaluates both sides.
-                if (pendingCount > 1 & !(pendingCount == PublicModule.ImageDataCollection.Count))
+                // Asks whenever at least one item is pending, and the message shows pendingCount.
+                // With 10 items and 4 pending it reports 4.
+                if (pendingCount > 0)
                 {
-                    string message = resManager.GetString("ThereAre") + " " + (pendingCount - 1).ToString() + " " + resManager.GetString("UpdatesRemainingYouMayLoseTheseUpdatesIfYouCloseTheProgram");
+                    string message = resManager.GetString("ThereAre") + " " + pendingCount.ToString() + " " + resManager.GetString("UpdatesRemainingYouMayLoseTheseUpdatesIfYouCloseTheProgram");
                     message = message + Environment.NewLine + resManager.GetString("AreYouSureYouWantToCloseTheProgram");
                     // Answering No cancels the close and returns before the static instance is
                     // disposed, so the form stays open and myInstance is kept.
@@ -311,9 +309,10 @@ namespace GarleFen
         {
             // WMI query over Win32_PhysicalMedia. Only the first object returned is kept, and the
             // loop stops right after it.
-            var searcher = new ManagementObjectSearcher("SELECT * FROM Win32_PhysicalMedia");
+            using var searcher = new ManagementObjectSearcher("SELECT * FROM Win32_PhysicalMedia");
+            using ManagementObjectCollection results = searcher.Get();
             ManagementObject firstMedia = null;
-            foreach (ManagementObject media in searcher.Get())
+            foreach (ManagementObject media in results)
             {
                 firstMedia = media;
                 break;
