@@ -73,6 +73,10 @@ namespace HyDrawSystem
 
 			// Handlers are subscribed before storing, so the grid's edits of the new item reach
 			// this collection's events.
+			Accessory oldItem = (Accessory)this.List[index];
+			oldItem.MdoelDataValueChanged -= this.HandleModelDataValueChanged;
+			oldItem.MdoelDataEditValueInvoked -= this.HandleModelDataEditValueInvoked;
+			oldItem.ItemIDChanged -= this.HandleItemIDChanged;
 			value.MdoelDataValueChanged += this.HandleModelDataValueChanged;
 			value.MdoelDataEditValueInvoked += this.HandleModelDataEditValueInvoked;
 			value.ItemIDChanged += this.HandleItemIDChanged;
@@ -84,6 +88,10 @@ namespace HyDrawSystem
             // The index is the first position where IsGreaterInPosition(nameID, existing NameID)
             // is false, the same search Add uses to choose an insertion point.
             var index = this.GetIndexByNameID(nameID);
+            if (index >= this.List.Count || ((Accessory)this.List[index]).NameID.ToString() != nameID)
+            {
+                throw new ArgumentOutOfRangeException(nameof(nameID), "NameID was not found.");
+            }
             return (Accessory)this.List[index];
         }
 
@@ -99,6 +107,14 @@ namespace HyDrawSystem
             }
 
             var index = this.GetIndexByNameID(nameID);
+            if (index >= this.List.Count || ((Accessory)this.List[index]).NameID.ToString() != nameID)
+            {
+                throw new ArgumentOutOfRangeException(nameof(nameID), "NameID was not found.");
+            }
+            var oldItem = (Accessory)this.List[index];
+            oldItem.MdoelDataValueChanged -= this.HandleModelDataValueChanged;
+            oldItem.MdoelDataEditValueInvoked -= this.HandleModelDataEditValueInvoked;
+            oldItem.ItemIDChanged -= this.HandleItemIDChanged;
             value.MdoelDataValueChanged += this.HandleModelDataValueChanged;
             value.MdoelDataEditValueInvoked += this.HandleModelDataEditValueInvoked;
             value.ItemIDChanged += this.HandleItemIDChanged;
