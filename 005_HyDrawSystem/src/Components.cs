@@ -88,6 +88,24 @@ namespace HyDrawSystem
 			List.Insert(GetIndex(ItemID), Item);
 		}
 
+		private void RemoveHandlers(HyDrawSystem.Component Item)
+		{
+			if (Item == null)
+			{
+				return;
+			}
+			Item.BalloonTypeChanged -= new HyDrawSystem.Component.BalloonTypeChangedEventHandler(HandleBalloonTypeChanged);
+			Item.SymbolTypeChanged -= new HyDrawSystem.Component.SymbolTypeChangedEventHandler(HandleSymbolTypeChanged);
+			Item.DesignDataValeChanged -= new HyDrawSystem.Component.DesignDataValeChangedEventHandler(HandleDesignDataValeChanged);
+			Item.DisplayStateChanged -= new HyDrawSystem.Component.DisplayStateChangedEventHandler(HandleDisplayStateChanged);
+			Item.ItemIDChanged -= new HyDrawSystem.Component.ItemIDChangedEventHandler(HandleItemIDChanged);
+			Item.AssemblyIDChanged -= new HyDrawSystem.Component.AssemblyIDChangedEventHandler(HandleAssemblyIDChanged);
+			Item.ModelDataValeChanged -= new HyDrawSystem.Component.ModelDataValeChangedEventHandler(HandleModelDataValueChanged);
+			Item.ModelDataEditValeInvoked -= new HyDrawSystem.Component.ModelDataEditValeInvokedEventHandler(HandleModelDataEditValueInvoked);
+			Item.AccesryModelDataChanged -= new HyDrawSystem.Component.AccesryModelDataChangedEventHandler(HandleAccessoriesMdoelDataValueChanged);
+			Item.AccesryItemIDChanged -= new HyDrawSystem.Component.AccesryItemIDChangedEventHandler(HandleAccessoriesItemIDChanged);
+		}
+
 		/// <summary>
 		/// Returns the index of the first element for which IsGreaterInPosition_Component(ItemID,
 		/// existing ID) is false, or Count if there is none, so Add appends. Example: with three
@@ -144,6 +162,7 @@ namespace HyDrawSystem
 		/// </summary>
 		public void Item(int index, HyDrawSystem.Component value)
 		{
+			RemoveHandlers(List[index] as HyDrawSystem.Component);
 			value.BalloonTypeChanged += new HyDrawSystem.Component.BalloonTypeChangedEventHandler(HandleBalloonTypeChanged);
 			value.SymbolTypeChanged += new HyDrawSystem.Component.SymbolTypeChangedEventHandler(HandleSymbolTypeChanged);
 			value.DesignDataValeChanged += new HyDrawSystem.Component.DesignDataValeChangedEventHandler(HandleDesignDataValeChanged);
@@ -192,6 +211,7 @@ namespace HyDrawSystem
 					{
 						// Only the first match is removed. The break is needed because the
 						// enumerator of List becomes invalid once the list is changed.
+						RemoveHandlers(item as HyDrawSystem.Component);
 						List.Remove(item);
 						break;
 					}
