@@ -124,8 +124,8 @@ namespace HyDrawSystem
             // Starts empty and receives only the entries added below, in this order, so none of
             // the class's reflected public properties reach the grid.
             PropertyDescriptorCollection pdt = new PropertyDescriptorCollection(null);
-            Attribute[] my_attributeses = new Attribute[] { new EditorAttribute(typeof(BlockEditorButtons).AssemblyQualifiedName, typeof(System.Drawing.Design.UITypeEditor)) };
-            my_attributeses[0] = new TypeConverterAttribute(typeof(SymbolConverter));
+            Attribute[] my_attributeses = new Attribute[] { new EditorAttribute(typeof(BlockEditorButtons).AssemblyQualifiedName, typeof(System.Drawing.Design.UITypeEditor)), null };
+            my_attributeses[1] = new TypeConverterAttribute(typeof(SymbolConverter));
 
             // A property cannot be passed by ref, so the value is copied to a local, handed to the
             // descriptor and written back; if the descriptor assigns a new object through the ref
