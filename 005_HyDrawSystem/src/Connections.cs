@@ -61,6 +61,8 @@ namespace HyDrawSystem {
 				value.ModelDataValeChanged += new Connection.ModelDataValeChangedEventHandler(HandleModelDataValueChanged);
 				value.AccesryModelDataChanged += new Connection.AccesryModelDataChangedEventHandler(HandleAccessoriesMdoelDataValueChanged);
 				value.AccesryItemIDChanged += new Connection.AccesryItemIDChangedEventHandler(HandleAccessoriesItemIDChanged);
+				value.PhysicalConnectionChanged += new Connection.PhysicalConnectionChangedEventHandler(HandlePhysicalConnectionChanged);
+				DetachHandlers((Connection)base.List[index]);
 				base.List[index] = value;
 			}
 		}
@@ -87,6 +89,7 @@ namespace HyDrawSystem {
 		public void RemoveItembyNameID(string SymbolNameID) {
 			foreach (dynamic item in base.List) {
 				if (((dynamic)Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(item.Symbol.ShapeID, SymbolNameID, false)))) {
+					DetachHandlers((Connection)item);
 					base.List.Remove((object)item);
 					// Leaving the loop right after the removal is required, because the enumerator
 					// of base.List throws InvalidOperationException if enumeration continues after
@@ -94,6 +97,18 @@ namespace HyDrawSystem {
 					return;
 				}
 			}
+		}
+
+		private void DetachHandlers(Connection oConn) {
+			oConn.BalloonTypeChanged -= new Connection.BalloonTypeChangedEventHandler(HandleBalloonTypeChanged);
+			oConn.SymbolTypeChanged -= new Connection.SymbolTypeChangedEventHandler(HandleSymbolTypeChanged);
+			oConn.DesignDataValeChanged -= new Connection.DesignDataValeChangedEventHandler(HandleDesignDataValeChanged);
+			oConn.DisplayStateChanged -= new Connection.DisplayStateChangedEventHandler(HandleDisplayStateChanged);
+			oConn.ItemIDChanged -= new Connection.ItemIDChangedEventHandler(HandleItemIDChanged);
+			oConn.ModelDataValeChanged -= new Connection.ModelDataValeChangedEventHandler(HandleModelDataValueChanged);
+			oConn.AccesryModelDataChanged -= new Connection.AccesryModelDataChangedEventHandler(HandleAccessoriesMdoelDataValueChanged);
+			oConn.AccesryItemIDChanged -= new Connection.AccesryItemIDChangedEventHandler(HandleAccessoriesItemIDChanged);
+			oConn.PhysicalConnectionChanged -= new Connection.PhysicalConnectionChangedEventHandler(HandlePhysicalConnectionChanged);
 		}
 
 		/// <summary>
@@ -170,7 +185,7 @@ ObjectPropertyChangedEventArgs e);
 		}
 
 		/// <summary>
-		/// Only Add attaches this handler to a connection.
+		/// Add and the indexer setter attach this handler to a connection.
 		/// </summary>
 		private void HandlePhysicalConnectionChanged(object sender, PropertyValueChangedEventArgs e)
 		{
