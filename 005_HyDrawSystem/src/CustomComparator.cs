@@ -21,6 +21,8 @@ public class CustomComparator : IComparer
         // An empty first string sorts after a non-empty second one.
         if (s1.Length == 0 && s2.Length != 0)
             return 1; // always Ascending order...
+        if (s2.Length == 0 && s1.Length != 0)
+            return -1;
 
         int l1 = s1.Length;
         int l2 = s2.Length;
@@ -63,9 +65,9 @@ public class CustomComparator : IComparer
             // string.CompareTo, which follows the current culture.
             if (char.IsDigit(chArrAlpha1[0]) && char.IsDigit(chArrAlpha2[0]))
             {
-                var i1 = int.Parse(str1);
-                var i2 = int.Parse(str2);
-                num = i1.CompareTo(i2);         //numerical comparison...
+                var i1 = new string(chArrAlpha1, 0, k1).TrimStart('0');
+                var i2 = new string(chArrAlpha2, 0, k2).TrimStart('0');
+                num = i1.Length != i2.Length ? i1.Length.CompareTo(i2.Length) : string.CompareOrdinal(i1, i2);         //numerical comparison...
             }
             else
                 num = str1.CompareTo(str2);    //alphabetical comparison
