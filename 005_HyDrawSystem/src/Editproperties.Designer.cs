@@ -688,7 +688,7 @@ namespace HyDrawSystem
         {
             get
             {
-                return Conversions.ToBoolean(Conversions.ToInteger(System.Drawing.FontStyle.Bold));
+                return lblCatagory.Font.Bold;
             }
 
             set
@@ -1067,7 +1067,7 @@ namespace HyDrawSystem
 
         private void SaveButton_Click(object sender, System.EventArgs e)
         {
-            SaveButtonClick?.Invoke(this, e, propgrid.SelectedGridItem.Value);
+            SaveButtonClick?.Invoke(this, e, propgrid.SelectedGridItem?.Value);
         }
 
         public void SetPropertyGridColumnWidth(int width)
@@ -1107,7 +1107,7 @@ namespace HyDrawSystem
 
         private void DeleteButton_Click(object sender, System.EventArgs e)
         {
-            DeleteButtonClick?.Invoke(this, e, propgrid.SelectedGridItem.Value);
+            DeleteButtonClick?.Invoke(this, e, propgrid.SelectedGridItem?.Value);
         }
 
         private void ChkIncludePartList_CheckedChanged(object sender, System.EventArgs e)
@@ -1142,22 +1142,22 @@ namespace HyDrawSystem
 
         private void BtnConfCartridge_Click(object sender, System.EventArgs e)
         {
-            ConfigureCartridge?.Invoke(this, e, propgrid.SelectedGridItem.Value);
+            ConfigureCartridge?.Invoke(this, e, propgrid.SelectedGridItem?.Value);
         }
 
         private void BtncmpCardInfo_Click(object sender, System.EventArgs e)
         {
-            CompleteCartridgeInfo?.Invoke(this, e, propgrid.SelectedGridItem.Value);
+            CompleteCartridgeInfo?.Invoke(this, e, propgrid.SelectedGridItem?.Value);
         }
 
         private void BtnLineSize_Click(object sender, System.EventArgs e)
         {
-            ConnectionLineSize?.Invoke(this, e, propgrid.SelectedGridItem.Value);
+            ConnectionLineSize?.Invoke(this, e, propgrid.SelectedGridItem?.Value);
         }
 
         private void BtnEditData_Click(object sender, System.EventArgs e)
         {
-            EditPortConnectionData?.Invoke(this, e, propgrid.SelectedGridItem.Value);
+            EditPortConnectionData?.Invoke(this, e, propgrid.SelectedGridItem?.Value);
         }
 
         private void BtnDocument_Click(object sender, System.EventArgs e)
@@ -1219,12 +1219,12 @@ namespace HyDrawSystem
 
         private void BtnSortDown_Click(object sender, System.EventArgs e)
         {
-            BtnSortDownClick?.Invoke(this, e, propgrid.SelectedGridItem.Value);
+            BtnSortDownClick?.Invoke(this, e, propgrid.SelectedGridItem?.Value);
         }
 
         private void BtnSortUp_Click(object sender, System.EventArgs e)
         {
-            BtnSortUpClick?.Invoke(this, e, propgrid.SelectedGridItem.Value);
+            BtnSortUpClick?.Invoke(this, e, propgrid.SelectedGridItem?.Value);
         }
         internal System.Windows.Forms.SplitContainer PropSplContainer;
         internal System.Windows.Forms.Button ExColButton;
