@@ -114,6 +114,12 @@ namespace HyDrawSystem
                 value.AccesryModelDataChanged += new ComponentBase.AccesryModelDataChangedEventHandler(HandleAccessoriesMdoelDataValueChanged);
                 value.AccesryItemIDChanged += new ComponentBase.AccesryItemIDChangedEventHandler(HandleAccessoriesItemIDChanged);
                 value.AssemblyIDChanged += new ComponentBase.AssemblyIDChangedEventHandler(HandleAssemblyIDChanged);
+                // The item being replaced stops forwarding its changes to this collection.
+                Envelope oldItem = (Envelope)List[index];
+                if (oldItem != null && !ReferenceEquals(oldItem, value))
+                {
+                    DetachItemEvents(oldItem);
+                }
                 // The assignment goes through CollectionBase's List, which replaces the object at
                 // that index in the inner list.
                 List[index] = (object)value;
@@ -154,6 +160,7 @@ namespace HyDrawSystem
                 if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(((dynamic)Item).Symbol.ShapeID, SymbolNameID, false)))
                 {
                     // إن وجدنا مطابقة للاسم نقوم بحذف عنصر من المجموعة
+                    DetachItemEvents((Envelope)Item);
                     List.Remove(Item);
                     // Leaving the loop right after List.Remove matters, because continuing to
                     // enumerate a list that has just changed makes the enumerator throw; it also
@@ -161,6 +168,22 @@ namespace HyDrawSystem
                     break;
                 }
             }
+        }
+
+        /// <summary>
+        /// Removes the nine subscriptions that Add and the indexer attach to an item.
+        /// </summary>
+        private void DetachItemEvents(Envelope Item)
+        {
+            Item.BalloonTypeChanged -= new ComponentBase.BalloonTypeChangedEventHandler(HandleBalloonTypeChanged);
+            Item.SymbolTypeChanged -= new ComponentBase.SymbolTypeChangedEventHandler(HandleSymbolTypeChanged);
+            Item.DesignDataValeChanged -= new ComponentBase.DesignDataValeChangedEventHandler(HandleDesignDataValeChanged);
+            Item.DisplayStateChanged -= new ComponentBase.DisplayStateChangedEventHandler(HandleDisplayStateChanged);
+            Item.ItemIDChanged -= new ComponentBase.ItemIDChangedEventHandler(HandleItemIDChanged);
+            Item.AssemblyIDChanged -= new ComponentBase.AssemblyIDChangedEventHandler(HandleAssemblyIDChanged);
+            Item.ModelDataValeChanged -= new ComponentBase.ModelDataValeChangedEventHandler(HandleModelDataValueChanged);
+            Item.AccesryModelDataChanged -= new ComponentBase.AccesryModelDataChangedEventHandler(HandleAccessoriesMdoelDataValueChanged);
+            Item.AccesryItemIDChanged -= new ComponentBase.AccesryItemIDChangedEventHandler(HandleAccessoriesItemIDChanged);
         }
         #endregion
 
