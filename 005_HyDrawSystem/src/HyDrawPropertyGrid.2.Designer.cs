@@ -156,7 +156,7 @@ namespace HyDrawSystem
 						PropAccessoriesGrid.SelectedObject = varSelectedPort.Accessories;
 						PropLinkedCADFiles.FetchButton.Enabled = true;
 						PropLinkedDocument.FetchButton.Enabled = true;
-						if (Conversions.ToBoolean(Operators.ConditionalCompareObjectGreaterEqual(varSelectedPort.Accessories.Count, 0, false)))
+						if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(varSelectedPort.Accessories.Count, 0, false)))
 						{
 							PropAccessoriesGrid.DeleteButton.Enabled = false;
 							PropAccessoriesGrid.SaveButton.Enabled = false;
@@ -353,7 +353,7 @@ namespace HyDrawSystem
 						PropModelDataGrid.FetchButtonVisible = false;
 						PropModelDataGrid.SelectedObject = varSelectedEnvelope.ModelData;
 						PropAccessoriesGrid.SelectedObject = varSelectedEnvelope.Accessories;
-						if (Conversions.ToBoolean(Operators.ConditionalCompareObjectGreaterEqual(varSelectedEnvelope.Accessories.Count, 0, false)))
+						if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(varSelectedEnvelope.Accessories.Count, 0, false)))
 						{
 							PropAccessoriesGrid.DeleteButton.Enabled = false;
 							PropAccessoriesGrid.SaveButton.Enabled = false;
@@ -421,7 +421,7 @@ namespace HyDrawSystem
 						PropSysAccessoriesGrid.Caption = resManager.GetString("Accessories");
 						PropSysAccessoriesGrid.SelectedObject = varSelectedHYDSystem.Accessories;
 
-						if (Conversions.ToBoolean(Operators.ConditionalCompareObjectGreaterEqual(varSelectedHYDSystem.Accessories.Count, 0, false)))
+						if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(varSelectedHYDSystem.Accessories.Count, 0, false)))
 						{
 							PropSysAccessoriesGrid.DeleteButton.Enabled = false;
 							PropSysAccessoriesGrid.SaveButton.Enabled = false;
