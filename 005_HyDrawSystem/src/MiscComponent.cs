@@ -148,9 +148,9 @@ namespace HyDrawSystem
             // Supplies the localized caption used for the model-data entry below.
             ResManager rm = new ResManager();
             {
-                Attribute[] symbolAttributes = new Attribute[1];
+                Attribute[] symbolAttributes = new Attribute[2];
                 symbolAttributes[0] = new EditorAttribute(typeof(BlockEditorButtons).AssemblyQualifiedName, typeof(System.Drawing.Design.UITypeEditor));
-                symbolAttributes[0] = new TypeConverterAttribute(typeof(SymbolConverter));
+                symbolAttributes[1] = new TypeConverterAttribute(typeof(SymbolConverter));
                 // The symbol is copied to a local, passed by ref to the descriptor and written
                 // back, so if the descriptor constructor swaps in another instance the component
                 // keeps that instance; the same pattern repeats for every group below.
