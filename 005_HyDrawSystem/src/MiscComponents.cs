@@ -135,6 +135,7 @@ namespace HyDrawSystem
                     value.ModelDataValeChanged += HandleModelDataValueChanged;
                     value.AccesryModelDataChanged += HandleAccessoriesMdoelDataValueChanged;
                     value.AccesryItemIDChanged += HandleAccessoriesItemIDChanged;
+                    DetachItem(List[index] as MiscComponent);
                     List[index] = value; 
 				}
 			}
@@ -170,6 +171,7 @@ namespace HyDrawSystem
                 {
                     if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(((dynamic)item).Symbol.ShapeID, SymbolNameID, false)))
                     {
+                        DetachItem(item as MiscComponent);
                         List.Remove(item);
                         // Leaving the loop right after Remove is required, because continuing to
                         // enumerate a list that was just modified would make the enumerator throw.
@@ -177,6 +179,20 @@ namespace HyDrawSystem
                     }
                 }
 			}
+            private void DetachItem(MiscComponent Item)
+            {
+                if (Item == null)
+                    return;
+                Item.BalloonTypeChanged -= HandleBalloonTypeChanged;
+                Item.SymbolTypeChanged -= HandleSymbolTypeChanged;
+                Item.DesignDataValeChanged -= HandleDesignDataValeChanged;
+                Item.DisplayStateChanged -= HandleDisplayStateChanged;
+                Item.ItemIDChanged -= HandleItemIDChanged;
+                Item.FerruleIDChanged -= HandleFerruleIDChanged;
+                Item.ModelDataValeChanged -= HandleModelDataValueChanged;
+                Item.AccesryModelDataChanged -= HandleAccessoriesMdoelDataValueChanged;
+                Item.AccesryItemIDChanged -= HandleAccessoriesItemIDChanged;
+            }
             /// <summary>
             /// 符号类型更改函数
             /// </summary>
