@@ -55,6 +55,9 @@ namespace HyDrawSystem
 			set
 			{
 				value.PropertyValueChanged += HandleValueChanged;
+				ModelData oldItem = (ModelData)List[index];
+				if (oldItem != null)
+					oldItem.PropertyValueChanged -= HandleValueChanged;
 				List[index] = value;
 			}
 		}
@@ -70,6 +73,11 @@ namespace HyDrawSystem
 
         public void RemoveAll()
 		{
+			foreach (ModelData oldItem in List)
+			{
+				if (oldItem != null)
+					oldItem.PropertyValueChanged -= HandleValueChanged;
+			}
 			List.Clear();
 		}
  
