@@ -17,7 +17,7 @@ internal class OrificeEditor : UITypeEditor
 
     public override object EditValue(ITypeDescriptorContext context, IServiceProvider provider, object value)
     {
-        if (context is not null & context.Instance is not null & provider is not null)
+        if (context is not null && context.Instance is not null && provider is not null)
         {
             service = (IWindowsFormsEditorService)provider.GetService(typeof(IWindowsFormsEditorService));
             if (service is not null)
@@ -32,7 +32,7 @@ internal class OrificeEditor : UITypeEditor
 
     public override UITypeEditorEditStyle GetEditStyle(ITypeDescriptorContext context)
     {
-        if (context is not null & context.Instance is not null)
+        if (context is not null && context.Instance is not null)
         {
             return UITypeEditorEditStyle.Modal;
         }
