@@ -113,6 +113,7 @@ namespace HyDrawSystem
                 value.AccesryModelDataChanged += HandleAccessoriesMdoelDataValueChanged;
                 value.AccesryItemIDChanged += HandleAccessoriesItemIDChanged;
                 // *** END
+                UnhookPort((Port)List[index]);
                 List[index] = value;
             }
         }
@@ -147,11 +148,24 @@ namespace HyDrawSystem
                     // Returning right after Remove matters: continuing the foreach after the list
                     // has changed would make the enumerator throw InvalidOperationException on its
                     // next step.
+                    UnhookPort(Item);
                     List.Remove(Item);
                     // 找到項目後離開收集區
                     return;
                 }
             }
+        }
+
+        private void UnhookPort(Port Item)
+        {
+            Item.BalloonTypeChanged -= HandleBalloonTypeChanged;
+            Item.SymbolTypeChanged -= HandleSymbolTypeChanged;
+            Item.DesignDataValeChanged -= HandleDesignDataValeChanged;
+            Item.DisplayStateChanged -= HandleDisplayStateChanged;
+            Item.ItemIDChanged -= HandleItemIDChanged;
+            Item.ModelDataValeChanged -= HandleModelDataValueChanged;
+            Item.AccesryModelDataChanged -= HandleAccessoriesMdoelDataValueChanged;
+            Item.AccesryItemIDChanged -= HandleAccessoriesItemIDChanged;
         }
 
         // 產生眼條時，記得宣告需要此自訂屬性的程式引用模組
