@@ -78,6 +78,9 @@ namespace HyDrawSystem
         {
             value.ValueChanged += new PropertySpec.ValueChangedEventHandler(HandleValueChanged);
             value.EditValueFromMasterListInvoked += new PropertySpec.EditValueFromMasterListInvokedEventHandler(HandleValueEditorInvoked);
+            PropertySpec old = (PropertySpec)List[index];
+            old.ValueChanged -= new PropertySpec.ValueChangedEventHandler(HandleValueChanged);
+            old.EditValueFromMasterListInvoked -= new PropertySpec.EditValueFromMasterListInvokedEventHandler(HandleValueEditorInvoked);
             List[index] = value;
         }
 
@@ -113,6 +116,8 @@ namespace HyDrawSystem
                 {
                     value.ValueChanged += new PropertySpec.ValueChangedEventHandler(HandleValueChanged);
                     value.EditValueFromMasterListInvoked += new PropertySpec.EditValueFromMasterListInvokedEventHandler(HandleValueEditorInvoked);
+                    ps.ValueChanged -= new PropertySpec.ValueChangedEventHandler(HandleValueChanged);
+                    ps.EditValueFromMasterListInvoked -= new PropertySpec.EditValueFromMasterListInvokedEventHandler(HandleValueEditorInvoked);
                     List[i] = value;
                 }
             }
@@ -180,6 +185,8 @@ namespace HyDrawSystem
                 PropertySpec ps = (PropertySpec)List[i];
                 if (ps.InternalName == InternalName)
                 {
+                    ps.ValueChanged -= new PropertySpec.ValueChangedEventHandler(HandleValueChanged);
+                    ps.EditValueFromMasterListInvoked -= new PropertySpec.EditValueFromMasterListInvokedEventHandler(HandleValueEditorInvoked);
                     List.Remove(List[i]);
                     return;
                 }
