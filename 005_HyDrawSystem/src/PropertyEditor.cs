@@ -92,6 +92,7 @@ public class PropertyEditor : Form {
         Cancel_Button.Click += Cancel_Button_Click;
         PropertyGrid = new PropertyGrid();
         OK_Button = new Button();
+        OK_Button.Click += OK_Button_Click;
         TableLayoutPanel1.SuspendLayout();
         SuspendLayout();
         TableLayoutPanel1.Anchor = AnchorStyles.Bottom | AnchorStyles.Right;
