@@ -110,6 +110,7 @@ namespace HyDrawSystem
                     if (Conversions.ToBoolean(tmpvar))
                     {
                         value.DisplayStateChanged += HandleDisplayStateChanged;
+                        ((DisplayPropertySpec)List[i]).DisplayStateChanged -= HandleDisplayStateChanged;
                         List[i] = value;
                     }
 
@@ -140,6 +141,9 @@ namespace HyDrawSystem
             set
             {
                 value.DisplayStateChanged += HandleDisplayStateChanged;
+                var oldSpec = (DisplayPropertySpec)List[index];
+                if (oldSpec != null)
+                    oldSpec.DisplayStateChanged -= HandleDisplayStateChanged;
                 List[index] = value;
             }
         }
