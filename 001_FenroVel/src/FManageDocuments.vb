@@ -54,6 +54,7 @@ Public Class FManageDocuments
         fAddDocuments.SetResourceManager(resManager)
         Dim oAddDocuments As New fAddDocuments()
         oAddDocuments.ShowDialog(Me)
+        oAddDocuments.Dispose()
         PopulateItems()
     End Sub
 
@@ -76,6 +77,7 @@ Public Class FManageDocuments
         fEditFolder.SetResourceManager(resManager)
         Dim oEditFolder As New fEditFolder()
         oEditFolder.ShowDialog(Me)
+        oEditFolder.Dispose()
         PopulateItems()
     End Sub
 End Class

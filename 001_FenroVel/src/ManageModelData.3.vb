@@ -192,7 +192,7 @@ Partial Public Class ManageModelData
                 EditModelPropertiesctl.PrepareGUIForNewModel(ApplicationName, CompType, mvarIsSubSystem, mvarModelWithSymbol)
                 LinkdedSymbols = Nothing
                 PanelLinkedSymbols.Enabled = False
-            ElseIf Not ModelCode Is Nothing And ModelCode.ToString <> String.Empty Then
+            ElseIf Not ModelCode Is Nothing AndAlso ModelCode.ToString <> String.Empty Then
                 ' Populate the Component Data
                 EditModelPropertiesctl.ShowModelProperties(ModelCode)
 
