@@ -247,7 +247,10 @@ namespace BellaVia
             // A connection state of 0 (Closed) stops the rename with no message and IsOKClicked
             // still false.
             if (GeneralData_Addin.oConn.State == 0)
+            {
+                GeneralData_Addin.Dispose();
                 return;
+            }
             // The code goes on only when isLibraryExist returns false for the new name. A true
             // result disposes the data object and returns after showing strReturnParentID as the
             // message.

@@ -323,6 +323,7 @@ namespace BellaVia
             {
                 FUpdateData _FUpdateData = new FUpdateData("");
                 _FUpdateData.ShowDialog();
+                _FUpdateData.Dispose();
                 _FUpdateData = null!;
             }
 
