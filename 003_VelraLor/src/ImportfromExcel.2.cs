@@ -461,6 +461,7 @@ namespace VelraLor
                 }
 
             }
+            fSelect.Dispose();
             fSelect = null;
         }
 
