@@ -384,9 +384,11 @@ namespace GarleFen
 				DeflateStream deflateStream = new DeflateStream(memoryStream, CompressionMode.Compress, leaveOpen: true);
 				deflateStream.Write(imgOrVisio, 0, imgOrVisio.Length);
 				deflateStream.Close();
-				Stream stream = new FileStream(filePath, FileMode.Create);
-				stream.Write(imgOrVisio, 0, imgOrVisio.GetLength(0));
-				stream.Close();
+				using (Stream stream = new FileStream(filePath, FileMode.Create))
+				{
+					stream.Write(imgOrVisio, 0, imgOrVisio.GetLength(0));
+					stream.Close();
+				}
 				Application.DoEvents();
 				Application.DoEvents();
 				Application.DoEvents();

@@ -35,7 +35,7 @@ namespace GarleFen
             lstComponentTypes.Size = new Size(276, 280);
             using (ComponentData compData = new ComponentData())
             {
-                // The list holds one empty slot past the last name (and is null when there is none).
+                // The list is null when there is none.
                 foreach (string type in compData.GetComponentTypeList(appType, false, false) ?? new string[0])
                     if (type != null)
                         lstComponentTypes.Items.Add(type);

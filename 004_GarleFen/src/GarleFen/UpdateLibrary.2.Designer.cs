@@ -21,7 +21,7 @@ public partial class UpdateLibrary : Form
             int count = CollDrgNames.Count;
             while (num <= count)
             {
-                DataRow[] array = PublicModule.PageDataTableWithUpdates.Select("DrawingName='" + CollDrgNames[num].ToString() + "'");
+                DataRow[] array = PublicModule.PageDataTableWithUpdates.Select("DrawingName='" + CollDrgNames[num].ToString().Replace("'", "''") + "'");
                 if (array.Length != 0)
                 {
                     DataRow dataRow = (DataRow)array.GetValue(0);
@@ -215,6 +215,7 @@ public partial class UpdateLibrary : Form
                 Compare.SetResourceManager(resManager);
                 Compare compare = new Compare(PublicModule.strSymbolLibraryPath, list, PublicModule.SelectedFolderImageDataCol, ComLibrary.Text);
                 compare.ShowDialog();
+                compare.Dispose();
                 list = null;
                 if (PublicModule.RepCount != 0)
                 {
@@ -306,6 +307,7 @@ public partial class UpdateLibrary : Form
     private void backgrndWorker_DoWork(object sender, DoWorkEventArgs e)
     {
         PublicModule.ServiceEx = null;
+        PublicModule.ExceptionOccurred = false;
         VestLocalization.ResManager localResManager = new VestLocalization.ResManager();
         switch (ModeForbackgrndWorker)
         {
@@ -405,7 +407,7 @@ public partial class UpdateLibrary : Form
                             Application.DoEvents();
                             PublicModule.ExceptionOccurred = false;
                             int num3 = 0;
-                            while (num3 < CollDrgNames.Count)
+                            while (num3 < CollDrgNames.Count && !PublicModule.ExceptionOccurred)
                             {
                                 object[] array4 = new object[999 + 1];
                                 DownloadImageCollection(CollDrgNames, ref array4, ref num3, localResManager, publicFunctions2);
@@ -434,7 +436,7 @@ public partial class UpdateLibrary : Form
                             Application.DoEvents();
                             PublicModule.ExceptionOccurred = false;
                             int num5 = 0;
-                            while (num5 < CollDrgNames.Count)
+                            while (num5 < CollDrgNames.Count && !PublicModule.ExceptionOccurred)
                             {
                                 object[] array6 = new object[999 + 1];
                                 DownloadImageCollection(CollDrgNames, ref array6, ref num5, localResManager, publicFunctions2);
@@ -468,7 +470,7 @@ public partial class UpdateLibrary : Form
                         {
                             Application.DoEvents();
                             int i = 0;
-                            while (i < DrawingNamesColl.Count)
+                            while (i < DrawingNamesColl.Count && !PublicModule.ExceptionOccurred)
                             {
                                 object[] array2 = new object[999 + 1];
                                 DownloadImageCollection(DrawingNamesColl, ref array2, ref i, localResManager, publicFunctions);
@@ -498,7 +500,7 @@ public partial class UpdateLibrary : Form
                         {
                             Application.DoEvents();
                             int j = 0;
-                            while (j < DrawingNamesColl.Count)
+                            while (j < DrawingNamesColl.Count && !PublicModule.ExceptionOccurred)
                             {
                                 object[] array8 = new object[999 + 1];
                                 DownloadImageCollection(DrawingNamesColl, ref array8, ref j, localResManager, publicFunctions4);
@@ -582,7 +584,7 @@ public partial class UpdateLibrary : Form
             {
                 if (Conversions.ToBoolean(DrNamesArray[num] != null))
                 {
-                    DataRow[] array = NewAndModifiedImagedataTable.Select(Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject("DrawingName='", DrNamesArray[num]), "'")));
+                    DataRow[] array = NewAndModifiedImagedataTable.Select(Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject("DrawingName='", Conversions.ToString(DrNamesArray[num]).Replace("'", "''")), "'")));
                     DataRow dataRow = (DataRow)array.GetValue(0);
                     PublicModule.PageDataTableWithUpdates.Rows.Add(dataRow.ItemArray);
                     num++;
@@ -600,7 +602,7 @@ public partial class UpdateLibrary : Form
             int num = TempTable.Rows.Count - 1;
             while (num >= 0)
             {
-                DataRow[] array = PublicModule.LocalPAGEDATA.Select(Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject("DrawingName='", TempTable.Rows[num]["DrawingName"]), "'")));
+                DataRow[] array = PublicModule.LocalPAGEDATA.Select(Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject("DrawingName='", TempTable.Rows[num]["DrawingName"].ToString().Replace("'", "''")), "'")));
                 DataRow dataRow = (DataRow)array.GetValue(0);
                 short num2;
                 try
@@ -631,7 +633,7 @@ public partial class UpdateLibrary : Form
 
         if (PublicModule.LocalPAGEDATA == null) return false;
 
-        DataRow[] rows = PublicModule.LocalPAGEDATA.Select("DrawingName='" + imageData.DrawingName + "'");
+        DataRow[] rows = PublicModule.LocalPAGEDATA.Select("DrawingName='" + imageData.DrawingName?.Replace("'", "''") + "'");
         if (rows == null || rows.Length == 0) return false;
 
         DataRow row = rows[0];

@@ -143,7 +143,7 @@ namespace GarleFen
                 // when it stops.
                 bChk = true;
                 // Only the first matching page row is used to find the drawing's menu node.
-                oPageRow = PublicModule.PageDataTableWithUpdates.Select("DrawingName='" + CollDrgNames[iDrgCollCounter].ToString() + "'");
+                oPageRow = PublicModule.PageDataTableWithUpdates.Select("DrawingName='" + CollDrgNames[iDrgCollCounter].ToString().Replace("'", "''") + "'");
                 if (oPageRow.Length != 0)
                 {
                     oParentMenuRow = (DataRow)oPageRow.GetValue(0);
@@ -318,7 +318,7 @@ namespace GarleFen
                     if (Conversions.ToBoolean(DrArray[iDrgCollCounter] is not null))
                     {
                         bChk = true;
-                        oPageRow = PublicModule.PageDataTableWithUpdates.Select("DrawingName='" + DrArray[iDrgCollCounter].ToString() + "'");
+                        oPageRow = PublicModule.PageDataTableWithUpdates.Select("DrawingName='" + DrArray[iDrgCollCounter].ToString().Replace("'", "''") + "'");
                         if (oPageRow.Length != 0)
                         {
                             oParentMenuRow = (DataRow)oPageRow.GetValue(0);
@@ -495,7 +495,7 @@ namespace GarleFen
                 {
                     if (Conversions.ToBoolean(DrArray[iDrgCollCounter] is not null))
                     {
-                        oPageRow = PublicModule.PageDataTableWithUpdates.Select("DrawingName='" + DrArray[iDrgCollCounter].ToString() + "'");
+                        oPageRow = PublicModule.PageDataTableWithUpdates.Select("DrawingName='" + DrArray[iDrgCollCounter].ToString().Replace("'", "''") + "'");
                         if (oPageRow.Length != 0)
                         {
                             oParentMenuRow = (DataRow)oPageRow.GetValue(0);
@@ -535,7 +535,7 @@ namespace GarleFen
                                 // break then ends the row loop.
                                 if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(DrArray[iDrgCollCounter].ToString(), oParentMenuRow["DrawingName"], false)))
                                 {
-                                    var _with2 = pageData.Select("DrawingName = '" + oParentMenuRow["DrawingName"].ToString() + "'");
+                                    var _with2 = pageData.Select("DrawingName = '" + oParentMenuRow["DrawingName"].ToString().Replace("'", "''") + "'");
                                     if (_with2.Length != 0)
                                     {
                                         // Every page record written here has ModifiedBy set to

@@ -705,7 +705,7 @@ namespace GarleFen
             {
                 CheckUserModifiedForSelectedFolder();
                 string Message = resManager.GetString("IfYouReplaceSymbolsThatYouModifiedThenYouWillPermanentlyLoseYourModifications");
-                object style = VB.MsgBoxStyle.YesNo | VB.MsgBoxStyle.DefaultButton3;
+                object style = VB.MsgBoxStyle.YesNo | VB.MsgBoxStyle.DefaultButton2;
                 object result = VB.Interaction.MsgBox(Message, (VB.MsgBoxStyle)Conversions.ToInteger(style), PublicModule.DialogCaption);
 
                 // With IncludeCount at zero, Yes refreshes the selected modified folder including
@@ -804,6 +804,7 @@ namespace GarleFen
                 Compare.SetResourceManager(resManager);
                 Compare compare = new Compare(PublicModule.strSymbolLibraryPath, compareSymbols, PublicModule.ImageDataCollection, ComLibrary.Text);
                 compare.ShowDialog();
+                compare.Dispose();
                 compareSymbols = null;
 
                 if (PublicModule.RepCount != 0)
@@ -889,6 +890,7 @@ namespace GarleFen
                                 linkdetails.EnterValues();
                                 linkdetails.Location = Control.MousePosition;
                                 linkdetails.ShowDialog();
+                                linkdetails.Dispose();
                                 linkdetails = null;
                             }
                             else
@@ -897,6 +899,7 @@ namespace GarleFen
                                 linkdetails.EnterValues();
                                 linkdetails.Location = Control.MousePosition;
                                 linkdetails.ShowDialog();
+                                linkdetails.Dispose();
                                 linkdetails = null;
                             }
                         }
@@ -914,6 +917,7 @@ namespace GarleFen
                             linkdetails.EnterValues();
                             linkdetails.Location = Control.MousePosition;
                             linkdetails.ShowDialog();
+                            linkdetails.Dispose();
                             linkdetails = null;
                         }
 
@@ -940,6 +944,7 @@ namespace GarleFen
                         newSymbolPrp.EnterValues();
                         newSymbolPrp.Location = Control.MousePosition;
                         newSymbolPrp.ShowDialog();
+                        newSymbolPrp.Dispose();
                         newSymbolPrp = null;
 
                     }
