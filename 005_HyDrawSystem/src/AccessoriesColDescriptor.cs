@@ -34,7 +34,7 @@ namespace HyDrawSystem
 
         public override bool CanResetValue(object component)
         {
-            return true;
+            return false;
         }
 
         public override Type ComponentType => propAccessories.GetType();

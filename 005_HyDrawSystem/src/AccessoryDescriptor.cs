@@ -46,7 +46,7 @@ namespace HyDrawSystem
 
         public override bool CanResetValue(object component)
         {
-            return true;
+            return false;
         }
 
         public override Type ComponentType

@@ -42,7 +42,7 @@ namespace HyDrawSystem
 
         public override bool CanResetValue(object component)
         {
-            return true;
+            return false;
         }
 
         public override Type ComponentType

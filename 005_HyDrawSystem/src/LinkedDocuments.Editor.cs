@@ -21,7 +21,7 @@ internal class LinkedDocEditor : UITypeEditor
 
     public override object EditValue(ITypeDescriptorContext context, IServiceProvider provider, object value)
     {
-        if (context is not null & context.Instance is not null & provider is not null)
+        if (context is not null && context.Instance is not null && provider is not null)
         {
             service = (IWindowsFormsEditorService)provider.GetService(typeof(IWindowsFormsEditorService));
             if (service is not null)

@@ -29,7 +29,7 @@ namespace HyDrawSystem
 
         public override bool CanResetValue(object component)
         {
-            return true;
+            return false;
         }
 
         public override Type ComponentType => PropOrifice.GetType();

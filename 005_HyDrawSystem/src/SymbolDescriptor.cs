@@ -45,7 +45,7 @@ namespace HyDrawSystem
 
         public override bool CanResetValue(object component)
         {
-            return true;
+            return false;
         }
 
         public override Type ComponentType
@@ -93,7 +93,7 @@ namespace HyDrawSystem
 
         /// <summary>
         /// ResetValue and SetValue are empty, so a reset or a new value set from the grid has no
-        /// effect, even though CanResetValue reports true.
+        /// effect; CanResetValue reports false.
         /// </summary>
         public override void ResetValue(object component)
         {
