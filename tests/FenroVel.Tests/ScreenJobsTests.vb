@@ -289,6 +289,7 @@ Public Class ScreenJobsTests
         Assert.Equal(1, Messages)
         Using data As New ComponentData(DataFolder)
             Assert.Equal({"seal.pdf " & Path.Combine("Valves", "Sub"), "valve.pdf Valves"}, data.GetDocuments(String.Empty, String.Empty).Select("", "FileName").Select(Function(row) row("FileName") & " " & row("FolderName")).ToArray)
+            Assert.Equal(root & "\" & Path.Combine("Valves", "Sub") & "\seal.pdf", data.GetDocPath(data.GetDocuments(String.Empty, "seal.pdf").Rows(0)("DocumentID"))(0))
         End Using
     End Sub
 

@@ -69,12 +69,12 @@ namespace HyDraw.Tests
                 port.Symbol.ItemID.Value = id;
                 system.Ports.Add(port);
             }
-            foreach (string id in new[] { "V10", "V9", "V2" })
+            foreach (string id in new[] { "V10", "V12345678901", "V9", "V2" })
                 system.Components.Add(NewComponent(id));
 
             Assert.Equal(new[] { "AB10", "AC9", "P2", "P9", "P10" },
                 Enumerable.Range(0, system.Ports.Count).Select(i => system.Ports[i].Symbol.ItemID.Value));
-            Assert.Equal(new[] { "V2", "V9", "V10" },
+            Assert.Equal(new[] { "V2", "V9", "V10", "V12345678901" },
                 Enumerable.Range(0, system.Components.Count).Select(i => system.Components.Item(i).Symbol.ItemID.Value));
         }
 
@@ -137,6 +137,12 @@ namespace HyDraw.Tests
                 var grids = panel.Controls.OfType<Editproperties>().ToList();
                 Assert.Contains(grids, g => g.SelectedObject == valve.ModelData && g.Visible);
                 Assert.Contains(grids, g => g.SelectedObject == valve.Accessories && g.Visible);
+
+                // A port's accessories can be deleted once it has one.
+                var port = new Port();
+                port.Accessories.Add(new Accessory());
+                panel.SelectedObject = port;
+                Assert.Contains(panel.Controls.OfType<Editproperties>(), g => g.SelectedObject == port.Accessories && g.DeleteButtonEnabled);
             }
         }
 

@@ -144,6 +144,19 @@ namespace HyDraw.Tests
                 "Family=Model Family/BaseModel", "Rated Pressure=Rated Pressure/RatedPressure" }, mapping);
         }
 
+        /// <summary>The column step's Next is enabled only while a column is ticked.</summary>
+        [Fact]
+        public void ColumnStepGoesOnOnlyWithAColumnTicked()
+        {
+            var columns = Get<CheckedListBox>("ChkListBoxSelectColumn");
+            var next = Get<Button>("BtnPanelSelectColumnNext");
+            for (int i = 0; i < columns.Items.Count; i++)
+                columns.SetItemChecked(i, false);
+            Assert.False(next.Enabled);
+            columns.SetItemChecked(0, true);
+            Assert.True(next.Enabled);
+        }
+
         [Fact]
         public void RowWithoutModelCodeIsLeftOutAndLogged()
         {

@@ -141,9 +141,19 @@ namespace HyDraw.Tests
             });
             Assert.Equal(Path.Combine(other, "Data"), new CUtility().DataPath);
 
-            bool opened = false;
-            ClickDialog<BellaVia.Settings>("tsbsettings", options => { opened = true; Press(options, "butCancel"); });
+            bool opened = false, italianKept = false;
+            ClickDialog<BellaVia.Settings>("tsbsettings", options =>
+            {
+                opened = true;
+                // Italian chosen, then a tab's header clicked: Italian stays chosen.
+                var italian = (RadioButton)options.Controls.Find("RadIT", true)[0];
+                italian.Checked = true;
+                typeof(Control).GetMethod("OnClick", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(options.Controls.Find("tabSettings", true)[0], new object[] { EventArgs.Empty });
+                italianKept = italian.Checked;
+                Press(options, "butCancel");
+            });
             Assert.True(opened);
+            Assert.True(italianKept);
         }
 
         /// <summary>Back from SQL Server to an Access library: a data class made without a folder opens the library that Options names.</summary>
