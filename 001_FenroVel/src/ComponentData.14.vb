@@ -548,7 +548,6 @@ Namespace FenroVel
             End Try
         End Function
 
-        ''CH119
         ''CAD DATA MIGRATION
         Public Function UpdatetoCAD2019(Optional ByVal oPath As String = "") As Boolean
             ' The MediumCode column is the migration marker. Once AddMediumCodeColumn has created
@@ -583,13 +582,13 @@ Namespace FenroVel
         End Function
 
         Public Sub UpdateComponentTypeGroupTableForHyDrawCAD2019()
-            'CH119 ADDING MEDIUM CODE COLUMN
+            'ADDING MEDIUM CODE COLUMN
             AddMediumCodeColumn()
             ' The column must be added before UpdateMediumCode writes to it.
             UpdateMediumCode()
         End Sub
 
-#Region "CH-119"
+#Region "Medium code column"
 
         Private Sub AddMediumCodeColumn()
             Try

@@ -83,7 +83,7 @@ namespace VelraLor
         private Microsoft.VisualBasic.Collection NewConnectionsAdded;
         private Microsoft.VisualBasic.Collection ConnectionsUpdated;
         private Microsoft.VisualBasic.Collection NotImported;
-        //Added code to support Connection link ticket #79177
+        // Set when the rows are imported as hose, pipe or tube connections.
         public bool IsConnection = false;
         private bool Logviewd = false;
 
