@@ -4,7 +4,7 @@ namespace BellaVia
 {
     public partial class HyDrawLibraryManager : Form
     {
-        // The controls InitializeComponent (HyDrawLibraryManager.5.Designer.cs) creates.
+        // The controls InitializeComponent (HyDrawLibraryManager.Layout.Designer.cs) creates.
         private System.ComponentModel.IContainer components;
         internal StatusStrip StatusStrip;
         internal ToolStripStatusLabel ToolStripStatusLabel;
