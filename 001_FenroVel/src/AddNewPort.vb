@@ -60,14 +60,14 @@ Public Class AddNewPort
 
             ElseIf objPropertySpec.InternalName = "Mounting" Then
                 objPropertySpec.ShowList = True
-                Dim lst(2) As String
-                lst(0) = "Threaded"
-                lst(1) = "Flange"
-                lst(2) = "Drill Hole"
+                Dim mountingTypes(2) As String
+                mountingTypes(0) = "Threaded"
+                mountingTypes(1) = "Flange"
+                mountingTypes(2) = "Drill Hole"
                 ' Mounting starts at the first list entry, so a new port has a mounting unless the
                 ' user clears it.
                 objPropertySpec.Value = "Threaded"
-                objPropertySpec.SelectionList = lst
+                objPropertySpec.SelectionList = mountingTypes
 
             ElseIf objPropertySpec.InternalName = "CavityName" Then
                 ' Marks this property for master-list editing; the handler at the bottom of the
@@ -92,11 +92,11 @@ Public Class AddNewPort
             If PropValueTable.Rows.Count > 0 Then
                 ' One entry per row, taken from the first column; an empty or missing table gives
                 ' Nothing rather than an empty array.
-                Dim objStr(PropValueTable.Rows.Count - 1) As String
+                Dim listItems(PropValueTable.Rows.Count - 1) As String
                 For i As Integer = 0 To PropValueTable.Rows.Count - 1
-                    objStr(i) = PropValueTable.Rows(i).Item(0)
+                    listItems(i) = PropValueTable.Rows(i).Item(0)
                 Next
-                Return objStr
+                Return listItems
             Else
                 Return Nothing
             End If
@@ -186,12 +186,12 @@ Public Class AddNewPort
     Private Sub mvarPortProperties_PropertyEditValueFromMasterListInvoked(ByVal sender As Object, ByVal e As HyDrawSystem.PropertyValueChangedEventArgs) Handles mvarPortProperties.PropertyEditValueFromMasterListInvoked
         If e.PropertyChanged.InternalName = "CavityName" Then
             SelectCavity.SetResourceManager(resManager)
-            Dim cavencl As New SelectCavity
-            If cavencl.ShowDialog = Windows.Forms.DialogResult.OK Then
+            Dim cavityDialog As New SelectCavity
+            If cavityDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
                 ' Cancelling the cavity picker leaves the previous value unchanged.
-                e.PropertyChanged.Value = cavencl.SelectedItem
+                e.PropertyChanged.Value = cavityDialog.SelectedItem
             End If
-            cavencl.Dispose()
+            cavityDialog.Dispose()
         End If
     End Sub
 End Class

@@ -329,7 +329,7 @@ Partial Public Class ComponentData : Implements IDisposable
             Dim PropName As String = oRow.Item("DisplayName")
             Dim PropDataType As Integer = oRow.Item("PropertyDataType")
             Dim ShowUnitDefault As Boolean = False
-            If PropDataType = 2 Then ShowUnitDefault = True
+            If PropDataType = genPropertydataType.Number Then ShowUnitDefault = True
             If AddDisplayProperty(PropName, PropInt) = True Then
                 Dim DisplayPropID As Integer = GetDisplayPropertyID(PropName)
                 If (AddDisplayPropertyInfo(DisplayPropID, PropID, True, String.Empty, String.Empty, ShowUnitDefault, 1) = True) Then
@@ -366,7 +366,7 @@ Partial Public Class ComponentData : Implements IDisposable
             Dim PropDataType As Integer = oRow.Item("PropertyDataType")
             Dim ShowUnitDefault As Boolean = False
             ' The data-type code 2 turns ShowUnit on by default. Every other code leaves it off.
-            If PropDataType = 2 Then ShowUnitDefault = True
+            If PropDataType = genPropertydataType.Number Then ShowUnitDefault = True
             If AddDisplayProperty(PropName, PropInt) = True Then
                 ' The new row's PropertyID is an autonumber, so it is read back by InternalName,
                 ' which is UNIQUE.

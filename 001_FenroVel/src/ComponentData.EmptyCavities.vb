@@ -32,11 +32,11 @@ Partial Public Class ComponentData
     Public Function AddEmptyCavityName(ByVal CavityName As String, ByVal CategoryID As Int16, ByVal SymbolName As String, ByVal DefinedBy As String) As Boolean
         Try
             ' A zero ID means the cavity name was not found, so nothing is inserted.
-            Dim PdID As Integer = Me.GetCavityID(CavityName, DefinedBy)
+            Dim cavityNameID As Integer = Me.GetCavityID(CavityName, DefinedBy)
             Dim strSQL As String
-            If PdID Then
+            If cavityNameID Then
                 ' The cavity name is stored as both Name and Description.
-                strSQL = "Insert Into InterfaceEmptyCavity" & "(Name, CategoryID, Description, CavityNameID, SymbolName)" & " Values('" & SqlText(CavityName) & "', " & CategoryID.ToString & ", '" & SqlText(CavityName) & "', " & PdID.ToString & ", '" & SqlText(SymbolName) & "')"
+                strSQL = "Insert Into InterfaceEmptyCavity" & "(Name, CategoryID, Description, CavityNameID, SymbolName)" & " Values('" & SqlText(CavityName) & "', " & CategoryID.ToString & ", '" & SqlText(CavityName) & "', " & cavityNameID.ToString & ", '" & SqlText(SymbolName) & "')"
                 Return TransactedCommandExicuteNonQuery(strSQL)
             Else
                 Return False
@@ -119,23 +119,23 @@ Partial Public Class ComponentData
     ''' passed through as typed. Any other operator is placed between the column and the quoted
     ''' value.
     ''' </summary>
-    Private Function ExpressionBuild(ByVal Prop As String, ByVal paramval As String, ByVal param As String) As String
+    Private Function ExpressionBuild(ByVal comparison As String, ByVal value As String, ByVal columnName As String) As String
 
-        If Prop = "=" Then
-            If Not paramval.Contains("%") Then
-                Return param & " LIKE '%" & SqlText(paramval.Trim) & "%'"
+        If comparison = "=" Then
+            If Not value.Contains("%") Then
+                Return columnName & " LIKE '%" & SqlText(value.Trim) & "%'"
             Else
-                If paramval.IndexOf("%") <> 0 And Not paramval.LastIndexOf("%") = paramval.Length - 1 And paramval.IndexOf("%") = paramval.LastIndexOf("%") Then
-                    Dim tmp() As String = paramval.Split("%".ToCharArray)
+                If value.IndexOf("%") <> 0 And Not value.LastIndexOf("%") = value.Length - 1 And value.IndexOf("%") = value.LastIndexOf("%") Then
+                    Dim valueParts() As String = value.Split("%".ToCharArray)
 
-                    Return param & " LIKE '" & SqlText(tmp(0).Trim) & "%' AND " & param & " LIKE '%" & SqlText(tmp(1).Trim) & "'"
+                    Return columnName & " LIKE '" & SqlText(valueParts(0).Trim) & "%' AND " & columnName & " LIKE '%" & SqlText(valueParts(1).Trim) & "'"
                 Else
-                    Return param & " LIKE '" & SqlText(paramval.Trim) & "'"
+                    Return columnName & " LIKE '" & SqlText(value.Trim) & "'"
                 End If
             End If
 
         Else
-            Return param & Prop & "'" & SqlText(paramval.Trim) & "'"
+            Return columnName & comparison & "'" & SqlText(value.Trim) & "'"
         End If
     End Function
 

@@ -652,8 +652,8 @@ Partial Public Class ComponentData
     End Function
 
     Public Function IsModelCodeExists(ByVal ModelCode As String) As Boolean
-        Dim moiID As Integer = getModelCodeIDbyModelCode(ModelCode)
-        If moiID > 0 Then
+        Dim modelCodeID As Integer = getModelCodeIDbyModelCode(ModelCode)
+        If modelCodeID > 0 Then
             Return True
         Else
             Return False
@@ -870,24 +870,24 @@ Partial Public Class ComponentData
         End Try
 
         If dt Is Nothing = False Then
-            Dim stat As Integer = 0
+            Dim firstIndex As Integer = 0
             Dim totalCount As Integer = dt.Rows.Count
             'To make dropdown list for property history not to exist 5 items
             'if the list has more than five items because dropdown list for property history not useful
             If totalCount > 5 Then
 
                 If Me.IsPRopertyHasMasterList(PropInternalName) = False Then
-                    stat = totalCount - 5
+                    firstIndex = totalCount - 5
                 End If
 
             End If
             If dt.Rows.Count > 0 Then
-                Dim oString(totalCount - (stat + 1)) As String
-                Dim imax As Integer
-                imax = 0
-                For i As Integer = stat To totalCount - 1
-                    oString(imax) = CStr(dt.Rows(i).Item(0))
-                    imax = imax + 1
+                Dim oString(totalCount - (firstIndex + 1)) As String
+                Dim itemIndex As Integer
+                itemIndex = 0
+                For i As Integer = firstIndex To totalCount - 1
+                    oString(itemIndex) = CStr(dt.Rows(i).Item(0))
+                    itemIndex = itemIndex + 1
                 Next
                 Return (oString)
             Else

@@ -105,7 +105,7 @@ Namespace FenroVel
             ' Manufacturer is an exact match. Model code, family and part number below are prefix
             ' matches: "AB" becomes Like 'AB%' and matches AB100.
             If manufacturer <> String.Empty Then
-                'To fix TR # 96935 6/19/2013
+                'Doubles each ' so the manufacturer stays inside the SQL quotes
                 manufacturer = manufacturer.Replace("'", "''")
                 sSQL = sSQL & " And manufacturer.Manufacturer='" & manufacturer & "'"
 
@@ -152,7 +152,7 @@ Namespace FenroVel
                 "(Select ComponentTypeID From ComponentTypes where HasSymbol =" & GetBooleanValue(ModelsWithSymbols) & " And IsSubSystems =" & GetBooleanValue(IsSubSystem) & ")"
             End If
             If manufacturer <> String.Empty Then
-                'To fix TR # 96935 6/19/2013
+                'Doubles each ' so the manufacturer stays inside the SQL quotes
                 manufacturer = manufacturer.Replace("'", "''")
                 sSQL = sSQL + " And manufacturer.Manufacturer='" & manufacturer & "'"
 
@@ -288,7 +288,7 @@ Namespace FenroVel
 
         Public Function GetModelDataForApp(ByVal compTypeId As Integer, ByVal modelCode As String _
          , ByVal UnitType As HyDrawSystem.Utilities.EnumUnitType, Optional ByVal IsAccessory As Boolean = False) As DataTable
-            'TFS Bug # 959 to replace ' in modelcode by ''
+            'Doubles each ' in modelcode so it can sit inside the SQL quotes
             modelCode = modelCode.Replace("'", "''")
             If modelCode.Trim = String.Empty Then
                 Return Nothing

@@ -538,7 +538,7 @@ Partial Public Class ComponentData : Implements IDisposable
     ''' kept.
     ''' </summary>
     Private Function IsMultipleModelFamily(ByRef otable As DataTable) As Boolean
-        Dim oTemp As DataTable = otable.Copy
+        Dim originalTable As DataTable = otable.Copy
         Dim oList As New List(Of String)
         Dim ModelFamily As String = String.Empty
         Dim Manufacturer As String = String.Empty
@@ -556,7 +556,7 @@ Partial Public Class ComponentData : Implements IDisposable
         If otable.Rows.Count = 1 Then
             ' otable is ByRef, so the caller gets the untouched copy back when only one key
             ' remains.
-            otable = oTemp
+            otable = originalTable
             Return False
         End If
         Return True
@@ -581,7 +581,7 @@ Partial Public Class ComponentData : Implements IDisposable
         InternalName = oPropertyAttributes.Rows(0)("InternalName").ToString
         InternalFieldName = oPropertyAttributes.Rows(0)("InternalFieldName").ToString
 
-        Dim str As String = " where ModelCodeID IN (" & modelCodeIds & ")"
+        Dim whereClause As String = " where ModelCodeID IN (" & modelCodeIds & ")"
 
         If oPropertyAttributes.Rows(0)("UseMasterList") = False Then
             sSqlQueryString = "Select ModelCodeID," & _

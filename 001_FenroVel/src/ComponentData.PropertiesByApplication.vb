@@ -22,10 +22,10 @@ Namespace FenroVel
         Public Function InsertModelProperty(ByVal internalName As String, ByVal Name As String, ByVal dataTypeID As Integer, ByVal unitID As Integer, ByVal tableName As String, ByVal linkTableName As String, ByVal CreateMasterValueTable As String) As DataTable
 
             Dim sqlCmd As String
-            Dim T_CadPlant As OleDbTransaction = Nothing
+            Dim transaction As OleDbTransaction = Nothing
 
             Try
-                T_CadPlant = oConn.BeginTransaction
+                transaction = oConn.BeginTransaction
             Catch ex As Exception
                 Return New DataTable
             End Try
@@ -42,18 +42,18 @@ Namespace FenroVel
                     sqlCmd = sqlCmd & " Values(" & AddQuotes(internalName) & "," & AddQuotes(Name) & "," & dataTypeID & "," & unitID & ", " & GetBooleanValue(True) & " , " & GetBooleanValue(False) & " , " & GetBooleanValue(False) & " ," & AddQuotes(internalName) & "," & AddQuotes(internalName) & "," & AddQuotes(tableName) & "," & AddQuotes(linkTableName) & "," & CreateMasterValueTable & ")"
                 End If
 
-                CommandExicuteNonQuery(sqlCmd, T_CadPlant)
+                CommandExicuteNonQuery(sqlCmd, transaction)
                 ' The insert becomes visible only on this commit; any exception before it rolls
                 ' back instead.
-                T_CadPlant.Commit()
+                transaction.Commit()
                 Return Nothing
             Catch ex As Exception
                 Dim dt As DataTable
                 dt = New DataTable
-                T_CadPlant.Rollback()
+                transaction.Rollback()
                 Return dt
             Finally
-                T_CadPlant.Dispose()
+                transaction.Dispose()
             End Try
 
         End Function
@@ -297,7 +297,7 @@ Namespace FenroVel
                     ' the category's default unit for unitType is added to the name: "Pressure"
                     ' with default unit "bar" becomes "Pressure {bar}". A blank unit leaves the
                     ' name unchanged.
-                    strDefaultUnit = CType(mvarHyDrawGenData.GetDefaultUnit(intUnitCategory, unitType), String)
+                    strDefaultUnit = mvarHyDrawGenData.GetDefaultUnit(intUnitCategory, unitType)
                     If strDefaultUnit.Trim = String.Empty Then
                         PropData.Name = DataTable1.Rows(i).Item("DisplayName")
                     Else
@@ -648,7 +648,7 @@ Namespace FenroVel
 
             Try
                 sqlCmd = "SELECT CategoryID FROM InterfaceEmptyCategory WHERE TypeID = (Select TypeID from InterfaceEmptyCavityType where InternalName = 'EmptyCavity' AND ApplicationID = " + ApplicationID.ToString + ") AND Category = '" + Replace(Category, "'", "''") + "'"
-                RetVal = CInt(GetIntegerValueUsingCommandExecuteScalar(sqlCmd))
+                RetVal = GetIntegerValueUsingCommandExecuteScalar(sqlCmd)
 
                 ' RetVal is an Integer but the result is Short; a CategoryID above 32767 makes the
                 ' narrowing here throw inside the Try, and 0 is returned.
@@ -667,14 +667,14 @@ Namespace FenroVel
             Try
                 sqlCmd = "Select TypeID from InterfaceEmptyCavityType where InternalName = 'EmptyCavity' AND ApplicationID = " + ApplicationID.ToString
 
-                RetVal = CInt(GetIntegerValueUsingCommandExecuteScalar(sqlCmd))
+                RetVal = GetIntegerValueUsingCommandExecuteScalar(sqlCmd)
 
                 ' Comparing an Integer with Nothing tests for 0, so a zero TypeID makes this
                 ' method insert the EmptyCavity type for the application and read the ID again; if
                 ' the insert fails, 0 is returned.
                 If RetVal = Nothing Then
                     If AddEmptyCavityType(ApplicationID) Then
-                        RetVal = CInt(GetIntegerValueUsingCommandExecuteScalar(sqlCmd))
+                        RetVal = GetIntegerValueUsingCommandExecuteScalar(sqlCmd)
                     End If
                 End If
 

@@ -16,11 +16,11 @@ Partial Public Class ComponentData
 
 
         Dim oDataTable As DataTable
-        Dim bool As Boolean = True
+        Dim isDisplayable As Boolean = True
         Dim sqlStr As String
         ' The true literal comes from GetBooleanValue, not a hard-coded value, so the same text is
         ' used against both database kinds.
-        sqlStr = "Select * From Properties,ComponentProperties where Properties.PropertyID = ComponentProperties.PropertyID And Properties.DisplayProperty = " & GetBooleanValue(bool) & " And ComponentProperties.ComponentTypeId  =" & ComponentTypeID & " order by DisplayName"
+        sqlStr = "Select * From Properties,ComponentProperties where Properties.PropertyID = ComponentProperties.PropertyID And Properties.DisplayProperty = " & GetBooleanValue(isDisplayable) & " And ComponentProperties.ComponentTypeId  =" & ComponentTypeID & " order by DisplayName"
         oDataTable = FillUsingAdapterAndReturnDataTable(sqlStr, "DisplayableProperties")
         Return oDataTable
 
@@ -34,11 +34,11 @@ Partial Public Class ComponentData
 
 
         Dim oDataTable As DataTable
-        Dim bool As Boolean = True
+        Dim isDisplayable As Boolean = True
         Dim sqlStr As String
         ' Unlike the overload above, this returns displayable properties with no component type
         ' filter.
-        sqlStr = "Select * From Properties where DisplayProperty = " & GetBooleanValue(bool) & " order by DisplayName"
+        sqlStr = "Select * From Properties where DisplayProperty = " & GetBooleanValue(isDisplayable) & " order by DisplayName"
         oDataTable = FillUsingAdapterAndReturnDataTable(sqlStr, "DisplayableProperties")
         Return oDataTable
 
@@ -212,8 +212,8 @@ Partial Public Class ComponentData
     Public Function GetDisplayableDesignProperties(ByVal ComponentTypeID As Integer) As DataTable
         Dim sqlStr As String
         Dim oDataTable As DataTable
-        Dim bool As Boolean = True
-        sqlStr = "Select * From DesignProperties,ComponentDesignProperties where DesignProperties.PropertyID = ComponentDesignProperties.PropertyID And DesignProperties.DisplayProperty = " & GetBooleanValue(bool) & " And ComponentDesignProperties.ComponentTypeId  =" & ComponentTypeID & " order by DisplayName"
+        Dim isDisplayable As Boolean = True
+        sqlStr = "Select * From DesignProperties,ComponentDesignProperties where DesignProperties.PropertyID = ComponentDesignProperties.PropertyID And DesignProperties.DisplayProperty = " & GetBooleanValue(isDisplayable) & " And ComponentDesignProperties.ComponentTypeId  =" & ComponentTypeID & " order by DisplayName"
         oDataTable = FillUsingAdapterAndReturnDataTable(sqlStr, "DisplayableDesignProperties")
         Return oDataTable
     End Function
@@ -226,10 +226,10 @@ Partial Public Class ComponentData
     Public Function GetDisplayableDesignProperties() As DataTable
         Dim sqlStr As String
         Dim oDataTable As DataTable
-        Dim bool As Boolean = True
+        Dim isDisplayable As Boolean = True
         ' Unlike the overload above, this takes no component type and returns every displayable
         ' design property.
-        sqlStr = "Select * From DesignProperties where DisplayProperty = " & GetBooleanValue(bool) & " order by DisplayName"
+        sqlStr = "Select * From DesignProperties where DisplayProperty = " & GetBooleanValue(isDisplayable) & " order by DisplayName"
         oDataTable = FillUsingAdapterAndReturnDataTable(sqlStr, "DisplayableDesignProperties")
         Return oDataTable
     End Function

@@ -343,11 +343,11 @@ Namespace FenroVel
                 ' Rows are copied from last to first, so rows A, B, C in dtnew come out as C, B, A
                 ' in dtnew1. Clone copies only the columns.
                 For i As Integer = dtnew.Rows.Count - 1 To 0 Step -1
-                    Dim obj(dtnew1.Columns.Count - 1) As Object
+                    Dim rowValues(dtnew1.Columns.Count - 1) As Object
                     For k As Integer = 0 To dtnew1.Columns.Count - 1 Step 1
-                        obj(k) = dtnew.Rows(i)(k)
+                        rowValues(k) = dtnew.Rows(i)(k)
                     Next
-                    dtnew1.Rows.Add(obj)
+                    dtnew1.Rows.Add(rowValues)
                 Next
 
                 ChangeTableValuesToCurntUnit(dtnew1, HyDrawSystem.Utilities.EnumUnitType.MetricSI)

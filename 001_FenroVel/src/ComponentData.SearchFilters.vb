@@ -22,12 +22,12 @@ Partial Public Class ComponentData
         Try
 
 
-            Dim param1 As String
+            Dim propertyName As String
             Dim param2 As String
             Dim param3 As String
             Dim ModelCodeIds As String = String.Empty
             Dim CompTypeArray(0) As Integer
-            Dim coll As New Collection
+            Dim distinctTypeIDs As New Collection
             Dim myException As Exception
 
             Try
@@ -40,12 +40,12 @@ Partial Public Class ComponentData
                         ModelCodeIds = ModelCodeIds & "," & tempTable.Rows(index).Item(0)
                     End If
 
-                    If coll.Contains(tempTable.Rows(index).Item("componenttypeid")) = False Then
-                        coll.Add(tempTable.Rows(index).Item("componenttypeid"), tempTable.Rows(index).Item("componenttypeid"))
+                    If distinctTypeIDs.Contains(tempTable.Rows(index).Item("componenttypeid")) = False Then
+                        distinctTypeIDs.Add(tempTable.Rows(index).Item("componenttypeid"), tempTable.Rows(index).Item("componenttypeid"))
                         ' The array grows only when a new type id is added to the collection. Its
                         ' slots therefore follow the collection, one per distinct type.
-                        ReDim Preserve CompTypeArray(coll.Count - 1)
-                        CompTypeArray(coll.Count - 1) = tempTable.Rows(index).Item("componenttypeid")
+                        ReDim Preserve CompTypeArray(distinctTypeIDs.Count - 1)
+                        CompTypeArray(distinctTypeIDs.Count - 1) = tempTable.Rows(index).Item("componenttypeid")
                     End If
                 Next index
             Catch ex As Exception
@@ -68,7 +68,7 @@ Partial Public Class ComponentData
                 ' The step of 3 walks the triples, and i / 3 is the index of the triple's operator
                 ' in PropCond. For example, i = 6 uses PropCond(2).
                 For i As Integer = 0 To SearchCriteria.Length - 1 Step 3
-                    param1 = SearchCriteria(i)
+                    propertyName = SearchCriteria(i)
                     param2 = SearchCriteria(i + 1)
                     param3 = SearchCriteria(i + 2)
                     Dim param2Buffer As Double = 0
@@ -80,8 +80,8 @@ Partial Public Class ComponentData
                         ' been visited.
                         For j As Integer = tempTable.Rows.Count - 1 To 0 Step -1
                             param2Buffer = 0
-                            If IsDBNull(tempTable.Rows(j).Item(param1)) = False Then
-                                Double.TryParse(tempTable.Rows(j).Item(param1).ToString, param2Buffer)
+                            If IsDBNull(tempTable.Rows(j).Item(propertyName)) = False Then
+                                Double.TryParse(tempTable.Rows(j).Item(propertyName).ToString, param2Buffer)
                             End If
                             ' param2 and param3 are strings, so VB converts them to Double here. A
                             ' non-numeric bound throws, and the outer handler catches it.
@@ -103,18 +103,18 @@ Partial Public Class ComponentData
                         Dim PropCopy As String
 
                         If param2 <> String.Empty Then
-                            DataTypeID = GetPropertyDataTypeID(param1)
+                            DataTypeID = GetPropertyDataTypeID(propertyName)
                             ' Any value other than yes, true, no or false is treated as YES.
                             If MComponent.IsYesNoDataType(DataTypeID) Then
                                 If param2.Trim.ToUpper = "YES" Or param2.Trim.ToUpper = "TRUE" Then
-                                    PropCopy = param1 + "='YES'"
+                                    PropCopy = propertyName + "='YES'"
 
                                 ElseIf param2.Trim.ToUpper = "NO" Or param2.Trim.ToUpper = "FALSE" Then
-                                    PropCopy = param1 + "='NO'"
+                                    PropCopy = propertyName + "='NO'"
 
                                 Else
 
-                                    PropCopy = param1 + "='YES'"
+                                    PropCopy = propertyName + "='YES'"
 
                                 End If
                             ElseIf IsNumericPropertyByDataType(DataTypeID) = 1 Then
@@ -122,9 +122,9 @@ Partial Public Class ComponentData
                                 ' For numeric properties "=" becomes a prefix match. "10" matches
                                 ' "10", "100" and "10.5".
                                 If PropCond(i / 3) = "=" Then
-                                    PropCopy = param1 + " LIKE '" + param2.Trim + "%'"
+                                    PropCopy = propertyName + " LIKE '" + param2.Trim + "%'"
                                 Else
-                                    PropCopy = param1 + PropCond(i / 3) + "'" & param2.Trim & "'"
+                                    PropCopy = propertyName + PropCond(i / 3) + "'" & param2.Trim & "'"
 
                                 End If
                             ElseIf IsPropertyCurencyType(DataTypeID) Then
@@ -132,18 +132,18 @@ Partial Public Class ComponentData
                                 Double.TryParse(param2.Trim, oCurrencyBuff)
                                 ' The column is compared as a Double. If param2 does not parse,
                                 ' the comparison value is 0.
-                                PropCopy = "Convert(" + param1 + ",System.Double)" + PropCond(i / 3) + " " + oCurrencyBuff.ToString
+                                PropCopy = "Convert(" + propertyName + ",System.Double)" + PropCond(i / 3) + " " + oCurrencyBuff.ToString
                             Else
 
-                                PropCopy = ExpressionBuild(PropCond(i / 3), param2, param1)
+                                PropCopy = ExpressionBuild(PropCond(i / 3), param2, propertyName)
                             End If
 
 
                             ' A missing column is added so that Select does not throw. Every cell
                             ' in it is null, so a filter on it usually matches nothing and clears
                             ' the table.
-                            If tempTable.Columns.Contains(param1) = False Then
-                                tempTable.Columns.Add(param1)
+                            If tempTable.Columns.Contains(propertyName) = False Then
+                                tempTable.Columns.Add(propertyName)
                             End If
                             ' Matching rows are copied into an empty clone, which then replaces
                             ' the table. If nothing matches, the table is emptied but keeps its
@@ -182,7 +182,7 @@ Partial Public Class ComponentData
     ''' </summary>
     Private Sub FilterSearchResults(ByRef oDataTable As DataTable, ByVal SearchCriteria() As String, ByVal PropCondtion() As String, Optional ByVal oPartNumber As String = "")
         oDataTable.PrimaryKey = Nothing
-        Dim param1 As String
+        Dim propertyName As String
         Dim param2 As String
         Dim param3 As String
         Dim Expression As String = String.Empty
@@ -218,7 +218,7 @@ Partial Public Class ComponentData
         End If
 
         For i As Integer = 0 To SearchCriteria.Length - 1 Step 3
-            param1 = SearchCriteria(i)
+            propertyName = SearchCriteria(i)
             param2 = SearchCriteria(i + 1)
             param3 = SearchCriteria(i + 2)
             ' The range branch runs whenever both values are non-null. If either one is blank
@@ -229,8 +229,8 @@ Partial Public Class ComponentData
                 If param2.Trim <> String.Empty And param3.Trim <> String.Empty Then
                     For j As Integer = oDataTable.Rows.Count - 1 To 0 Step -1
                         Buffer = 0
-                        If IsDBNull(oDataTable.Rows(j).Item(param1)) = False Then
-                            Double.TryParse(oDataTable.Rows(j).Item(param1).ToString, Buffer)
+                        If IsDBNull(oDataTable.Rows(j).Item(propertyName)) = False Then
+                            Double.TryParse(oDataTable.Rows(j).Item(propertyName).ToString, Buffer)
                         End If
                         ' VB converts the string bounds to Double here. Null or unparseable cell
                         ' values count as 0.
@@ -254,13 +254,13 @@ Partial Public Class ComponentData
                     ' so a numeric value must be a valid number in the expression syntax.
                     If PropCondtion(i / 3).Trim = "=" Then
                         'Property Value without number
-                        If IsNumericProperty(param1.Trim) = False Then
-                            Expression = param1 & " " & PropCondtion(i / 3).Trim() & " '" & param2.Trim & "'"
+                        If IsNumericProperty(propertyName.Trim) = False Then
+                            Expression = propertyName & " " & PropCondtion(i / 3).Trim() & " '" & param2.Trim & "'"
                         Else
-                            Expression = param1 & " " & PropCondtion(i / 3).Trim() & " " & param2.Trim & ""
+                            Expression = propertyName & " " & PropCondtion(i / 3).Trim() & " " & param2.Trim & ""
                         End If
                         ' If the column is absent, the triple leaves the table unchanged.
-                        If oDataTable.Columns.Contains(param1.Trim) Then
+                        If oDataTable.Columns.Contains(propertyName.Trim) Then
                             Dim rows() As DataRow = oDataTable.Select(Expression)
                             If rows.GetUpperBound(0) >= 0 Then
                                 Dim rt As DataTable = oDataTable.Clone()
@@ -288,10 +288,10 @@ Partial Public Class ComponentData
                         Double.TryParse(param2.Trim, parma2value)
 
                         For j As Integer = oDataTable.Rows.Count - 1 To 0 Step -1
-                            If oDataTable.Columns.Contains(param1) Then
+                            If oDataTable.Columns.Contains(propertyName) Then
 
-                                If IsDBNull(oDataTable.Rows(j).Item(param1)) = False Then
-                                    Double.TryParse(oDataTable.Rows(j).Item(param1).ToString, Buffer)
+                                If IsDBNull(oDataTable.Rows(j).Item(propertyName)) = False Then
+                                    Double.TryParse(oDataTable.Rows(j).Item(propertyName).ToString, Buffer)
                                 Else
                                     Buffer = 0
                                 End If

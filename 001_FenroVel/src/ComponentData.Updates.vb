@@ -24,22 +24,22 @@ Partial Public Class ComponentData
 
     Public Sub CleanRootFolders()
 
-        Dim aSubTable As DataTable
-        Dim aTable As DataTable
-        Dim aSubTableID As Integer
-        Dim aTableID As Integer
+        Dim subFolders As DataTable
+        Dim rootFolders As DataTable
+        Dim subFolderID As Integer
+        Dim rootFolderID As Integer
 
 
-        aSubTable = GetDocumentSubFolders()
+        subFolders = GetDocumentSubFolders()
 
-        If Not aSubTable Is Nothing Then
-            For j As Integer = 0 To aSubTable.Rows.Count - 1
+        If Not subFolders Is Nothing Then
+            For j As Integer = 0 To subFolders.Rows.Count - 1
 
-                aSubTableID = aSubTable.Rows(j).Item("SubFolderID")
+                subFolderID = subFolders.Rows(j).Item("SubFolderID")
 
-                If isDocumentSubFolderUsed(aSubTableID) = False Then
+                If isDocumentSubFolderUsed(subFolderID) = False Then
 
-                    DeleteDocsSubFolder(aSubTableID)
+                    DeleteDocsSubFolder(subFolderID)
 
                 End If
 
@@ -47,16 +47,16 @@ Partial Public Class ComponentData
 
         End If
 
-        aTable = GetDocumentRootFolders()
+        rootFolders = GetDocumentRootFolders()
 
-        If Not aTable Is Nothing Then
-            For i As Integer = 0 To aTable.Rows.Count - 1
+        If Not rootFolders Is Nothing Then
+            For i As Integer = 0 To rootFolders.Rows.Count - 1
 
-                aTableID = aTable.Rows(i).Item("FolderID")
+                rootFolderID = rootFolders.Rows(i).Item("FolderID")
 
-                If isDocumentRootFolderUsed(aTableID) = False Then
+                If isDocumentRootFolderUsed(rootFolderID) = False Then
 
-                    DeleteDocsRootFolder(aTableID)
+                    DeleteDocsRootFolder(rootFolderID)
 
                 End If
 
@@ -184,7 +184,7 @@ Partial Public Class ComponentData
     End Function
 
     Public Function UpdateMandatoryProperty(ByVal PropertyInternalName As String, ByVal modelCodeID As String, ByVal oValue As String, ByRef oSQL As String) As Boolean
-        Dim sTemp As String = ""
+        Dim assignment As String = ""
         Dim iID As Integer
 
         Dim bResult As Boolean
@@ -193,29 +193,29 @@ Partial Public Class ComponentData
 
         If PropertyInternalName.ToUpper = "MODELCODE" Then
             If UseSQLLibrary = True Then
-                sTemp = "ModelCode =N'" & oValue & "'"
+                assignment = "ModelCode =N'" & oValue & "'"
             Else
-                sTemp = "ModelCode ='" & oValue & "'"
+                assignment = "ModelCode ='" & oValue & "'"
             End If
 
         ElseIf PropertyInternalName.ToUpper = "MANUFACTURER" Then
 
             iID = GetMasterPropertyID("Manufacturer", "Manufacturer", Replace(oValue, "''", "'"))
-            sTemp = "ManufacturerID =" & iID
+            assignment = "ManufacturerID =" & iID
         Else
 
             If UseSQLLibrary = True Then
-                sTemp = PropertyInternalName & " =N'" & oValue & "'"
+                assignment = PropertyInternalName & " =N'" & oValue & "'"
             Else
-                sTemp = PropertyInternalName & " ='" & oValue & "'"
+                assignment = PropertyInternalName & " ='" & oValue & "'"
             End If
 
         End If
 
         If oSQL.Trim = "" Then
-            oSQL = oSQL & sTemp
+            oSQL = oSQL & assignment
         Else
-            oSQL = oSQL & "," & sTemp
+            oSQL = oSQL & "," & assignment
         End If
 
         bResult = True

@@ -305,27 +305,27 @@ Partial Public Class ConnectionLineData
     ''' and precision 1, a value of 2 becomes 1.0. A Nothing table is ignored.
     ''' </summary>
     Private Sub ChangeTableValuesToCurntUnit(ByRef oTempTable As DataTable, ByVal UnitType As HyDrawSystem.Utilities.EnumUnitType)
-        Dim Indx As Integer
-        Dim indx1 As Integer
+        Dim columnIndex As Integer
+        Dim rowIndex As Integer
         Dim oVal As Object
-        Dim pipeDiam As Double
+        Dim numericValue As Double
         Dim oColName As String
         Dim Precision As Integer
 
         If Not oTempTable Is Nothing Then
-            For indx = 0 To oTempTable.Columns.Count - 1
-                oColName = oTempTable.Columns(indx).ColumnName
+            For columnIndex = 0 To oTempTable.Columns.Count - 1
+                oColName = oTempTable.Columns(columnIndex).ColumnName
                 If IsNumericProperty(mvarHyDrawGenData, oColName) Then
                     Dim ConFact As Double
                     ' Precision is set by this call, so it always matches the current column's
                     ' destination unit.
                     ConFact = GetDBUnitToCurntUnitConFactor(mvarHyDrawGenData, Precision, oColName, UnitType)
                     If ConFact <> 1 Then
-                        For indx1 = 0 To oTempTable.Rows.Count - 1
-                            If oTempTable.Rows(indx1).Item(indx).ToString <> String.Empty Then
-                                oVal = oTempTable.Rows(indx1).Item(indx).ToString
-                                If Double.TryParse(oVal, pipeDiam) Then
-                                    oTempTable.Rows(indx1).Item(indx) = System.Math.Round(pipeDiam * ConFact, Precision)
+                        For rowIndex = 0 To oTempTable.Rows.Count - 1
+                            If oTempTable.Rows(rowIndex).Item(columnIndex).ToString <> String.Empty Then
+                                oVal = oTempTable.Rows(rowIndex).Item(columnIndex).ToString
+                                If Double.TryParse(oVal, numericValue) Then
+                                    oTempTable.Rows(rowIndex).Item(columnIndex) = System.Math.Round(numericValue * ConFact, Precision)
                                 End If
                             End If
                         Next

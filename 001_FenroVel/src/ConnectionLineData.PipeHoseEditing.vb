@@ -279,8 +279,8 @@ Partial Public Class ConnectionLineData
             ' The row count for this LineID decides the path. A count of zero leads to the insert
             ' branch.
             sQuery = "Select count(LineID) from " & "TableName" & PropInternalName & " where LineID=" & LineID
-            Dim bolVal As Boolean = GetBooleanValueUsingCommandExecuteScalar(sQuery)
-            If bolVal = True Then 'Property already filled. Need to update
+            Dim hasRow As Boolean = GetBooleanValueUsingCommandExecuteScalar(sQuery)
+            If hasRow = True Then 'Property already filled. Need to update
                 If IsNumericProperty(PropInternalName) = True Then
 
                     If Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator = "," And (UseSQLLibrary) Then 'To solve the number format issue

@@ -255,8 +255,8 @@ Partial Public Class ConnectionLineData
 
         If PropIDs = String.Empty Then PropIDs = "NULL"
         Dim SqlQuery As String = "Select * from ConnectionDisplayPropertyInfo where DisplayPropID In (" & PropIDs & ")" & " and isDesignProperty <> 0"
-        Dim desprop As DataTable = FillUsingAdapterAndReturnDataTable(SqlQuery, "isDesignProperty")
-        If desprop.Rows.Count > 0 Then
+        Dim designInfo As DataTable = FillUsingAdapterAndReturnDataTable(SqlQuery, "isDesignProperty")
+        If designInfo.Rows.Count > 0 Then
             chkIsDesign = True
         End If
 

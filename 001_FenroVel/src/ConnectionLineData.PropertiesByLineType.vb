@@ -452,9 +452,9 @@ Partial Public Class ConnectionLineData
     ''' open.
     ''' </summary>
     Public Function CheckIfTableExists(ByVal TableName As String) As Boolean
-        Dim array(3) As String
-        array(2) = TableName
-        Dim dt = oConn.GetSchema("Tables", array)
+        Dim restrictions(3) As String
+        restrictions(2) = TableName
+        Dim dt = oConn.GetSchema("Tables", restrictions)
 
         If dt.Rows.Count = 0 Then
             Return False

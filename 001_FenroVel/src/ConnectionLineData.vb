@@ -364,16 +364,14 @@ Partial Public Class ConnectionLineData
         If unitCategoryId = 0 Then
             Return String.Empty
         End If
-        Dim GetDefaultUnit As String = mvarHyDrawGenData.GetDefaultUnit(unitCategoryId, UnitType)
-        Return GetDefaultUnit
+        Return mvarHyDrawGenData.GetDefaultUnit(unitCategoryId, UnitType)
     End Function
     Public Function GetPropertyUnits(ByVal InternalName As String, ByVal UnitType As EnumUnitType) As String
         Dim UnitCategoryID As Integer = GetPropertyUnitCategoryID(InternalName)
         If UnitCategoryID = 0 Then
             Return String.Empty
         End If
-        Dim GetDefaultUnit As String = mvarHyDrawGenData.GetDefaultUnit(UnitCategoryID, UnitType)
-        Return GetDefaultUnit
+        Return mvarHyDrawGenData.GetDefaultUnit(UnitCategoryID, UnitType)
     End Function
     ''' <summary>
     ''' Max over an empty table is DBNull, which gives 0, so the first generated number is 1. The
@@ -522,13 +520,13 @@ Partial Public Class ConnectionLineData
     ''' </summary>
     Private Function GetBooleanValueUsingCommandExecuteScalar(ByVal sqlCommandText As String) As Boolean
         Dim Result As Object = GetValueUsingCommandExecuteScalar(sqlCommandText)
-        Dim IsMandatory As Boolean
+        Dim boolValue As Boolean
         Try
-            IsMandatory = Convert.ToBoolean(Result)
+            boolValue = Convert.ToBoolean(Result)
         Catch ex As Exception
-            IsMandatory = False
+            boolValue = False
         End Try
-        Return IsMandatory
+        Return boolValue
     End Function
     ''' <summary>
     ''' Any exception, including a bad statement or a closed connection, is passed on to the

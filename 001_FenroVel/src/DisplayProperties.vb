@@ -101,7 +101,7 @@ Public Class DisplayProperties
 
             ' Each linked row carries PropIndex 1 to 3, which picks its column group. Any other
             ' index is ignored.
-            oLinktoPropDataTable = CType(mvarDataObject.GetDisplayPropertyInfo(CType(DGVProperties.Rows(rowIndex), DataGridViewRow).Tag), DataTable)
+            oLinktoPropDataTable = CType(mvarDataObject.GetDisplayPropertyInfo(DGVProperties.Rows(rowIndex).Tag), DataTable)
             For Each oRow As DataRow In oLinktoPropDataTable.Rows
                 Dim isDesignProperty As Boolean = CType(oRow("isDesignProperty"), Boolean)
                 iPropID = CType(oRow("PropertyID"), Integer)
@@ -300,7 +300,7 @@ Public Class DisplayProperties
     ''' updated.
     ''' </summary>
     Private Sub UpdateDGVRows()
-        Dim iDispFormatId As Integer = CInt(DisplayPropertyControl.DispFormatId)
+        Dim iDispFormatId As Integer = DisplayPropertyControl.DispFormatId
         For i = 0 To DGVProperties.Rows.Count - 1
             If iDispFormatId = DGVProperties.Rows(i).Tag Then
 

@@ -36,14 +36,14 @@ Public Class EditComponentType
 
     Private Sub populateApplication()
 
-        Dim Application As DataTable
+        Dim applications As DataTable
 
         cmbApplication.Items.Clear()
 
-        Application = mvarHydGenData.GetApplications
+        applications = mvarHydGenData.GetApplications
 
-        For i As Integer = 0 To Application.Rows.Count - 1
-            cmbApplication.Items.Add(Application.Rows(i).Item(0))
+        For i As Integer = 0 To applications.Rows.Count - 1
+            cmbApplication.Items.Add(applications.Rows(i).Item(0))
         Next
 
         ' Setting the index raises SelectedIndexChanged, which fills the type list.
@@ -53,7 +53,7 @@ Public Class EditComponentType
     End Sub
 
     Private Sub populateComponentType()
-        Dim ComponentType As DataTable
+        Dim componentTypes As DataTable
 
         cmbComponentType.Items.Clear()
 
@@ -63,15 +63,15 @@ Public Class EditComponentType
         ' The subsystem type list is chosen by a case-sensitive "SubSystem" match in the database
         ' path, not by IsSubSystem, which only changes the title and label.
         If mvarLibDatabasePath.Contains("SubSystem") Then
-            ComponentType = mvarCompData.GetComponentTypesWithSymbol(mvarHydGenData.GetApplicationID(cmbApplication.Text), True)
+            componentTypes = mvarCompData.GetComponentTypesWithSymbol(mvarHydGenData.GetApplicationID(cmbApplication.Text), True)
         Else
-            ComponentType = mvarCompData.GetComponentTypesWithSymbol(mvarHydGenData.GetApplicationID(cmbApplication.Text), False)
+            componentTypes = mvarCompData.GetComponentTypesWithSymbol(mvarHydGenData.GetApplicationID(cmbApplication.Text), False)
         End If
 
-        If ComponentType IsNot Nothing Then
-            If ComponentType.Rows.Count > 0 Then
-                For i As Integer = 0 To ComponentType.Rows.Count - 1
-                    cmbComponentType.Items.Add(ComponentType.Rows(i).Item(1).ToString)
+        If componentTypes IsNot Nothing Then
+            If componentTypes.Rows.Count > 0 Then
+                For i As Integer = 0 To componentTypes.Rows.Count - 1
+                    cmbComponentType.Items.Add(componentTypes.Rows(i).Item(1).ToString)
                 Next
             End If
         End If

@@ -65,7 +65,7 @@ Public Class ExternalPortData
             prop.Datatype = CType(oData.Rows(Indx).Item("PropertyDataType"), PropertySpec.EnumDataType)
             prop.UnitCategory = oData.Rows(Indx).Item("UnitCategory")
             Dim strUnit As String = String.Empty
-            If CInt(prop.UnitCategory) <> 0 Then strUnit = mvarHyDrawGenData.GetDefaultUnit(CInt(prop.UnitCategory), UnitType)
+            If prop.UnitCategory <> 0 Then strUnit = mvarHyDrawGenData.GetDefaultUnit(prop.UnitCategory, UnitType)
             If strUnit.Trim <> String.Empty Then prop.Name = prop.Name & " {" & strUnit & "}"
             prop.Visible = False
             prop.SortKey = CInt(oData.Rows(Indx).Item("SortKey"))

@@ -69,21 +69,21 @@ Partial Public Class ComponentData
     Private Sub AddNewRowsForMultipleComponentGroupType(ByVal componentGroups As Collection, ByVal row As DataRow)
         Dim osql As String
         Dim isFirstCodeUsed As Boolean = False
-        Dim HiD As Integer
+        Dim newGroupID As Integer
         For Each subItem As String In componentGroups
             Select Case subItem
                 Case "H"
                     If isFirstCodeUsed = True Then
-                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES('" & row("GroupInternalName").ToString().Replace("'", "''") & "H','" & row("GroupDisplayName").ToString().Replace("'", "''") & "'," & GetBooleanValue(CBool(True)) & "," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'H')"
+                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES('" & row("GroupInternalName").ToString().Replace("'", "''") & "H','" & row("GroupDisplayName").ToString().Replace("'", "''") & "'," & GetBooleanValue(True) & "," & GetBooleanValue(False) & "," & GetBooleanValue(False) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'H')"
                         TransactedCommandExicuteNonQuery(osql)
 
                         osql = "SELECT ID FROM ComponentTypeGroup WHERE GroupInternalName ='" & row("GroupInternalName").ToString().Replace("'", "''") & "H'"
-                        HiD = CType(GetValueUsingCommandExecuteScalar(osql), Integer)
+                        newGroupID = CType(GetValueUsingCommandExecuteScalar(osql), Integer)
 
-                        osql = "UPDATE ComponentTypes SET ComponentTypeGroupID=" & CStr(HiD) & " WHERE ComponentTypeGroupID=" & row("ID") & " AND ApplicationID= 1"
+                        osql = "UPDATE ComponentTypes SET ComponentTypeGroupID=" & CStr(newGroupID) & " WHERE ComponentTypeGroupID=" & row("ID") & " AND ApplicationID= 1"
                         TransactedCommandExicuteNonQuery(osql)
                     Else
-                        osql = "UPDATE ComponentTypeGroup Set MediumCode='H', " & "IsPneumatic=" & GetBooleanValue(CBool(False)) & ", IsElectrical=" & GetBooleanValue(CBool(False)) & " WHERE GroupInternalName='" & row("GroupInternalName").ToString().Replace("'", "''") & "'"
+                        osql = "UPDATE ComponentTypeGroup Set MediumCode='H', " & "IsPneumatic=" & GetBooleanValue(False) & ", IsElectrical=" & GetBooleanValue(False) & " WHERE GroupInternalName='" & row("GroupInternalName").ToString().Replace("'", "''") & "'"
                         TransactedCommandExicuteNonQuery(osql)
                         isFirstCodeUsed = True
 
@@ -93,16 +93,16 @@ Partial Public Class ComponentData
 
 
                     If isFirstCodeUsed = True Then
-                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES('" & row("GroupInternalName").ToString().Replace("'", "''") & "P','" & row("GroupDisplayName").ToString().Replace("'", "''") & "'," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(True)) & "," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'P')"
+                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES('" & row("GroupInternalName").ToString().Replace("'", "''") & "P','" & row("GroupDisplayName").ToString().Replace("'", "''") & "'," & GetBooleanValue(False) & "," & GetBooleanValue(True) & "," & GetBooleanValue(False) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'P')"
                         TransactedCommandExicuteNonQuery(osql)
 
                         osql = "SELECT ID FROM ComponentTypeGroup WHERE GroupInternalName ='" & row("GroupInternalName").ToString().Replace("'", "''") & "P'"
-                        HiD = CType(GetValueUsingCommandExecuteScalar(osql), Integer)
+                        newGroupID = CType(GetValueUsingCommandExecuteScalar(osql), Integer)
 
-                        osql = "UPDATE ComponentTypes SET ComponentTypeGroupID=" & CStr(HiD) & " WHERE ComponentTypeGroupID=" & row("ID") & " AND ApplicationID= 2"
+                        osql = "UPDATE ComponentTypes SET ComponentTypeGroupID=" & CStr(newGroupID) & " WHERE ComponentTypeGroupID=" & row("ID") & " AND ApplicationID= 2"
                         TransactedCommandExicuteNonQuery(osql)
                     Else
-                        osql = "UPDATE ComponentTypeGroup Set MediumCode='P', " & "IsHydraulic=" & GetBooleanValue(CBool(False)) & ", IsElectrical=" & GetBooleanValue(CBool(False)) & " WHERE GroupInternalName='" & row("GroupInternalName").ToString().Replace("'", "''") & "'"
+                        osql = "UPDATE ComponentTypeGroup Set MediumCode='P', " & "IsHydraulic=" & GetBooleanValue(False) & ", IsElectrical=" & GetBooleanValue(False) & " WHERE GroupInternalName='" & row("GroupInternalName").ToString().Replace("'", "''") & "'"
                         TransactedCommandExicuteNonQuery(osql)
                         isFirstCodeUsed = True
 
@@ -113,16 +113,16 @@ Partial Public Class ComponentData
 
 
                     If isFirstCodeUsed = True Then
-                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES('" & row("GroupInternalName").ToString().Replace("'", "''") & "E','" & row("GroupDisplayName").ToString().Replace("'", "''") & "'," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(False)) & "," & GetBooleanValue(CBool(True)) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'E')"
+                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES('" & row("GroupInternalName").ToString().Replace("'", "''") & "E','" & row("GroupDisplayName").ToString().Replace("'", "''") & "'," & GetBooleanValue(False) & "," & GetBooleanValue(False) & "," & GetBooleanValue(True) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'E')"
                         TransactedCommandExicuteNonQuery(osql)
 
                         osql = "SELECT ID FROM ComponentTypeGroup WHERE GroupInternalName ='" & row("GroupInternalName").ToString().Replace("'", "''") & "E'"
-                        HiD = CType(GetValueUsingCommandExecuteScalar(osql), Integer)
+                        newGroupID = CType(GetValueUsingCommandExecuteScalar(osql), Integer)
 
-                        osql = "UPDATE ComponentTypes SET ComponentTypeGroupID=" & CStr(HiD) & " WHERE ComponentTypeGroupID=" & row("ID") & " AND ApplicationID= 3"
+                        osql = "UPDATE ComponentTypes SET ComponentTypeGroupID=" & CStr(newGroupID) & " WHERE ComponentTypeGroupID=" & row("ID") & " AND ApplicationID= 3"
                         TransactedCommandExicuteNonQuery(osql)
                     Else
-                        osql = "UPDATE ComponentTypeGroup Set MediumCode='e', " & "IsHydraulic=" & GetBooleanValue(CBool(False)) & ", IsPneumatic=" & GetBooleanValue(CBool(False)) & " WHERE GroupInternalName='" & row("GroupInternalName").ToString().Replace("'", "''") & "'"
+                        osql = "UPDATE ComponentTypeGroup Set MediumCode='e', " & "IsHydraulic=" & GetBooleanValue(False) & ", IsPneumatic=" & GetBooleanValue(False) & " WHERE GroupInternalName='" & row("GroupInternalName").ToString().Replace("'", "''") & "'"
                         TransactedCommandExicuteNonQuery(osql)
                         isFirstCodeUsed = True
                     End If
@@ -137,7 +137,7 @@ Partial Public Class ComponentData
         Try
             Dim MediumCode As String = String.Empty
             Dim sQl = "SELECT MediumCode FROM ComponentTypeGroup WHERE GroupInternalName ='" & componentGroup.Replace("'", "''") & "'"
-            MediumCode = CStr(GetValueUsingCommandExecuteScalar(CStr(sQl)))
+            MediumCode = CStr(GetValueUsingCommandExecuteScalar(sQl))
             If MediumCode Is Nothing Then
                 Return String.Empty
             End If

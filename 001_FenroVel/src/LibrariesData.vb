@@ -208,7 +208,7 @@ Public Class LibrariesData
         ' A DateTimeFormatInfo built with New is culture-independent. The default ToString pattern
         ' is then "MM/dd/yyyy HH:mm:ss" whatever the machine locale. Example: 5 March 2021
         ' 14:07:09 becomes "03/05/2021 14:07:09", which Access reads inside #...# as month/day.
-        Dim Format As New DateTimeFormatInfo
+        Dim dateFormat As New DateTimeFormatInfo
 
         If StartDate.Year <= Today.Year And StartDate.Year > 2008 Then
 
@@ -216,7 +216,7 @@ Public Class LibrariesData
             If UseSQLLibrary Then
                 sqlText += " DateModified >= '" & GetDate(StartDate) & "' and DateModified <= '" & GetDate(EndDate) & "'"
             Else
-                sqlText += " DateModified >= #" + StartDate.ToString(Format) + "# and DateModified <= #" + EndDate.ToString(Format) + "#"
+                sqlText += " DateModified >= #" + StartDate.ToString(dateFormat) + "# and DateModified <= #" + EndDate.ToString(dateFormat) + "#"
             End If
             ConditionFound = True
         End If
@@ -258,7 +258,7 @@ Public Class LibrariesData
 
         sqlText = "Select * from GN_PAGEDATA where "
         Dim ConditionFound As Boolean = False
-        Dim Format As New DateTimeFormatInfo
+        Dim dateFormat As New DateTimeFormatInfo
 
         If ComponentTypeID.Length > 1 Then
             Dim oComponentTypeIDs As String = ComponentTypeID(0)
@@ -282,12 +282,12 @@ Public Class LibrariesData
     ''' </summary>
     Public Function FetchModifiedSymbolsTable(ByVal LastModifiedDate As Date) As DataTable
 
-        Dim Format As New DateTimeFormatInfo
+        Dim dateFormat As New DateTimeFormatInfo
         Dim strSQL As String
         If UseSQLLibrary Then
             strSQL = "Select * from GN_PAGEDATA where DateModified > '" & GetDate(LastModifiedDate) & "' and DateCreated < '" & GetDate(LastModifiedDate) & "'"
         Else
-            strSQL = "Select * from GN_PAGEDATA where DateModified > #" + LastModifiedDate.ToString(Format) + "# and DateCreated < #" + LastModifiedDate.ToString(Format) + "#"
+            strSQL = "Select * from GN_PAGEDATA where DateModified > #" + LastModifiedDate.ToString(dateFormat) + "# and DateCreated < #" + LastModifiedDate.ToString(dateFormat) + "#"
         End If
         Return FillUsingAdapterAndReturnDataTable(strSQL, "PageDataMod")
 
@@ -297,12 +297,12 @@ Public Class LibrariesData
     ''' </summary>
     Public Function FetchOnlyModifiedSymbolsTable(ByVal LastModifiedDate As Date) As DataTable
 
-        Dim Format As New DateTimeFormatInfo
+        Dim dateFormat As New DateTimeFormatInfo
         Dim strSQL As String
         If UseSQLLibrary Then
             strSQL = "Select * from GN_PAGEDATA where DateModified > '" & GetDate(LastModifiedDate) & "'"
         Else
-            strSQL = "Select * from GN_PAGEDATA where DateModified > #" + LastModifiedDate.ToString(Format) + "#"
+            strSQL = "Select * from GN_PAGEDATA where DateModified > #" + LastModifiedDate.ToString(dateFormat) + "#"
         End If
         Return FillUsingAdapterAndReturnDataTable(strSQL, "PageDataMod")
 
@@ -313,12 +313,12 @@ Public Class LibrariesData
     ''' </summary>
     Public Function FetchNewSymbolsTable(ByVal CreatedDate As Date) As DataTable
 
-        Dim Format As New DateTimeFormatInfo
+        Dim dateFormat As New DateTimeFormatInfo
         Dim strSQL As String
         If UseSQLLibrary Then
             strSQL = "Select * from GN_PAGEDATA where DateCreated > '" & GetDate(CreatedDate) & "'"
         Else
-            strSQL = "Select * from GN_PAGEDATA where DateCreated > #" + CreatedDate.ToString(Format) + "#"
+            strSQL = "Select * from GN_PAGEDATA where DateCreated > #" + CreatedDate.ToString(dateFormat) + "#"
         End If
         Return FillUsingAdapterAndReturnDataTable(strSQL, "PageDataNew")
 
@@ -475,9 +475,9 @@ Public Class LibrariesData
         ' SQL Server needs the N prefix for a Unicode literal. Access does not accept it, so the
         ' statement is written twice.
         If UseSQLLibrary = True Then
-            sqlCommandText = "Insert into MenuData (NodeName,ParentID, IsStackable,SortOrder,FolderID) values(N" + AddQuotes(NodeName) + ", " + CType(ParentNodeID, String) + "," + CType(GetBooleanValue(IsStackable), String) + "," + CType(SortOrder, String) + ", '" + Replace(FolderID, "'", "''") + "')"
+            sqlCommandText = "Insert into MenuData (NodeName,ParentID, IsStackable,SortOrder,FolderID) values(N" + AddQuotes(NodeName) + ", " + CType(ParentNodeID, String) + "," + GetBooleanValue(IsStackable) + "," + CType(SortOrder, String) + ", '" + Replace(FolderID, "'", "''") + "')"
         Else
-            sqlCommandText = "Insert into MenuData (NodeName,ParentID, IsStackable,SortOrder,FolderID) values(" + AddQuotes(NodeName) + ", " + CType(ParentNodeID, String) + "," + CType(GetBooleanValue(IsStackable), String) + "," + CType(SortOrder, String) + ", '" + Replace(FolderID, "'", "''") + "')"
+            sqlCommandText = "Insert into MenuData (NodeName,ParentID, IsStackable,SortOrder,FolderID) values(" + AddQuotes(NodeName) + ", " + CType(ParentNodeID, String) + "," + GetBooleanValue(IsStackable) + "," + CType(SortOrder, String) + ", '" + Replace(FolderID, "'", "''") + "')"
         End If
 
         If TransactedCommandExicuteNonQuery(sqlCommandText) Then
@@ -535,7 +535,7 @@ Public Class LibrariesData
         ' the argument order below must follow the statement. The result is discarded.
         Dim strSQL As String = "Update MenuData set ParentID= ? where NodeID= ?"
 
-        Dim b As Boolean = TransactedCommandExicuteNonQuery(strSQL, NewParentID, NodeID)
+        Dim isUpdated As Boolean = TransactedCommandExicuteNonQuery(strSQL, NewParentID, NodeID)
 
     End Sub
 
@@ -555,7 +555,7 @@ Public Class LibrariesData
     Public Function AddNewSymbolData(ByVal DrawingName As String, ByVal NodeID As Integer, ByVal path As String, ByVal ApplicationID As Integer,
                                     ByVal ComponentTypeId As Integer, ByVal IsStackable As Boolean, ByVal dateCreated As Date, ByVal dateModified As Date, ByVal SortOrder As Integer) As Boolean
         Dim oInsert As String = "Insert Into GN_PAGEDATA (DrawingName, NodeID, Path, ComponentTypeID, ApplicationID, isStackable,DateCreated,DateModified, DisplayOrder) Values("
-        oInsert += AddQuotes(DrawingName) + "," + CType(NodeID, String) + "," + AddQuotes(path) + "," + CType(ComponentTypeId, String) + "," + CType(ApplicationID, String) + "," + CType(GetBooleanValue(IsStackable), String) + ",'" & GetDate(dateCreated) & "',' " & GetDate(dateModified) & " '," & SortOrder & ")"
+        oInsert += AddQuotes(DrawingName) + "," + CType(NodeID, String) + "," + AddQuotes(path) + "," + CType(ComponentTypeId, String) + "," + CType(ApplicationID, String) + "," + GetBooleanValue(IsStackable) + ",'" & GetDate(dateCreated) & "',' " & GetDate(dateModified) & " '," & SortOrder & ")"
         Return TransactedCommandExicuteNonQuery(oInsert)
     End Function
 
@@ -1204,7 +1204,7 @@ Public Class LibrariesData
 
         strCommandText += ", ApplicationID=" + CType(applicatinID, String)
 
-        strCommandText += ", IsStackable=" + CType(GetBooleanValue(IsStackable), String)
+        strCommandText += ", IsStackable=" + GetBooleanValue(IsStackable)
 
         strCommandText += ", DateModified='" & GetDate(Date.Now) & "'"
         strCommandText += " WHERE DrawingName =" + AddQuotes(SymbolName)
@@ -1337,7 +1337,7 @@ Public Class LibrariesData
         ' created and modified at the same moment. DisplayOrder is not set.
         Dim now As Date = Date.Now
         Dim oInsert As String = "Insert Into GN_PAGEDATA (DrawingName, NodeID, Path, ComponentTypeID, ApplicationID, isStackable,DateCreated,DateModified) Values("
-        oInsert += AddQuotes(DrawingName) + "," + CType(NodeID, String) + "," + AddQuotes(path) + "," + CType(CompTypeID, String) + "," + CType(applicatinID, String) + "," + CType(GetBooleanValue(IsStackable), String) + ",'" & GetDate(now) & "','" & GetDate(now) & "')"
+        oInsert += AddQuotes(DrawingName) + "," + CType(NodeID, String) + "," + AddQuotes(path) + "," + CType(CompTypeID, String) + "," + CType(applicatinID, String) + "," + GetBooleanValue(IsStackable) + ",'" & GetDate(now) & "','" & GetDate(now) & "')"
 
         Return TransactedCommandExicuteNonQuery(oInsert)
     End Function
@@ -1438,10 +1438,9 @@ Public Class LibrariesData
     ''' Nothing becomes 0 through Convert, and DBNull or a failed query also gives 0.
     ''' </summary>
     Private Function GetIntegerValueUsingCommandExecuteScalar(ByVal sqlCommandText As String) As Integer
-        Dim vari As Object = GetValueUsingCommandExecuteScalar(sqlCommandText)
+        Dim value As Object = GetValueUsingCommandExecuteScalar(sqlCommandText)
         Try
-            Dim i As Integer = Convert.ToInt32(vari)
-            Return i
+            Return Convert.ToInt32(value)
         Catch ex As Exception
             Return 0
         End Try
@@ -1451,11 +1450,11 @@ Public Class LibrariesData
     ''' DBNull.ToString is also empty, so NULL, a missing row and a failure all give String.Empty.
     ''' </summary>
     Private Function GetStringValueUsingCommandExecuteScalar(ByVal sqlCommandText As String) As String
-        Dim vari As Object = GetValueUsingCommandExecuteScalar(sqlCommandText)
-        If vari Is Nothing Then
+        Dim value As Object = GetValueUsingCommandExecuteScalar(sqlCommandText)
+        If value Is Nothing Then
             Return String.Empty
         Else
-            Return vari.ToString
+            Return value.ToString
         End If
 
     End Function
@@ -1463,10 +1462,9 @@ Public Class LibrariesData
     ''' Nothing converts to False, and DBNull throws and also gives False.
     ''' </summary>
     Private Function GetBooleanValueUsingCommandExecuteScalar(ByVal sqlCommandText As String) As Boolean
-        Dim vari As Object = GetValueUsingCommandExecuteScalar(sqlCommandText)
+        Dim value As Object = GetValueUsingCommandExecuteScalar(sqlCommandText)
         Try
-            Dim i As Boolean = Convert.ToBoolean(vari)
-            Return i
+            Return Convert.ToBoolean(value)
         Catch ex As Exception
             Return False
         End Try
@@ -1719,28 +1717,28 @@ Public Class LibrariesData
         ' A failed drop of MenuItems is silent here. Every failing step still shows the
         ' OleDbException message from TransactedCommandExicuteNonQuery.
         strCommandText = "ALTER table GN_PageData drop MenuItems "
-        Dim IR As Boolean = TransactedCommandExicuteNonQuery(strCommandText)
+        Dim isMenuItemsDropped As Boolean = TransactedCommandExicuteNonQuery(strCommandText)
         strCommandText = "ALTER table GN_PageData drop ComponentName "
-        Dim IRL As Boolean = TransactedCommandExicuteNonQuery(strCommandText)
-        If IRL = False Then
+        Dim isComponentNameDropped As Boolean = TransactedCommandExicuteNonQuery(strCommandText)
+        If isComponentNameDropped = False Then
             MsgBox(oResManager.GetString("FailedToDeleteComponentnameColumn"), MsgBoxStyle.OkOnly, strTitle)
         End If
 
         strCommandText = "ALTER table GN_PageData drop Description "
-        Dim Description As Boolean = TransactedCommandExicuteNonQuery(strCommandText)
-        If Description = False Then
+        Dim isDescriptionDropped As Boolean = TransactedCommandExicuteNonQuery(strCommandText)
+        If isDescriptionDropped = False Then
             MsgBox(oResManager.GetString("FailedToDeleteDescriptionColumn"), MsgBoxStyle.OkOnly, strTitle)
         End If
 
         strCommandText = "ALTER table GN_PageData ADD ComponentTypeID " + GetDataType("long") + " "
-        Dim ComponentType As Boolean = TransactedCommandExicuteNonQuery(strCommandText)
-        If ComponentType = False Then
+        Dim isComponentTypeIDAdded As Boolean = TransactedCommandExicuteNonQuery(strCommandText)
+        If isComponentTypeIDAdded = False Then
             MsgBox(oResManager.GetString("FailedToAddComponenttypeidColumn"), MsgBoxStyle.OkOnly, strTitle)
         End If
 
         strCommandText = "ALTER table GN_PageData ADD ApplicationID " + GetDataType("long") + " "
-        Dim ApplicationID As Boolean = TransactedCommandExicuteNonQuery(strCommandText)
-        If ApplicationID = False Then
+        Dim isApplicationIDAdded As Boolean = TransactedCommandExicuteNonQuery(strCommandText)
+        If isApplicationIDAdded = False Then
             MsgBox(oResManager.GetString("FailedToDeleteComponentnameColumn"), MsgBoxStyle.OkOnly, strTitle)
         End If
 
@@ -1751,11 +1749,11 @@ Public Class LibrariesData
 
         If Not dt Is Nothing Then
             If dt.Rows.Count > 0 Then
-                Dim dgd As HyDrawGenData = New HyDrawGenData("", Nothing)
+                Dim genData As HyDrawGenData = New HyDrawGenData("", Nothing)
                 Dim ocomp As ComponentData = New ComponentData("", Nothing)
 
                 For i As Integer = 0 To dt.Rows.Count - 1
-                    Dim ApplID As Integer = dgd.GetApplicationID(dt.Rows(i)("SymbolType").ToString)
+                    Dim ApplID As Integer = genData.GetApplicationID(dt.Rows(i)("SymbolType").ToString)
                     ' An application name that resolves to 0 is stored as application 1.
                     If ApplID = 0 Then
                         ApplID = 1
@@ -1763,8 +1761,8 @@ Public Class LibrariesData
                     Dim CompID As Integer = ocomp.GetCompTypeIDFromCompType(dt.Rows(i)("ComponentType"), ApplID)
                     UpdateOldComTypeAndSymbolType(dt.Rows(i)("DrawingName"), CompID, ApplID)
                 Next
-                dgd.Dispose()
-                dgd = Nothing
+                genData.Dispose()
+                genData = Nothing
                 ocomp.Dispose()
                 ocomp = Nothing
 
@@ -1774,15 +1772,15 @@ Public Class LibrariesData
         ' If this drop runs on a table that was already upgraded, it fails and shows both the
         ' provider message and this message.
         strCommandText = "ALTER table GN_PageData drop ComponentType "
-        Dim itype As Boolean = TransactedCommandExicuteNonQuery(strCommandText)
-        If itype = False Then
+        Dim isComponentTypeDropped As Boolean = TransactedCommandExicuteNonQuery(strCommandText)
+        If isComponentTypeDropped = False Then
             MsgBox(oResManager.GetString("FailedToDeleteComponenttypeColumn"), MsgBoxStyle.OkOnly, strTitle)
         End If
 
 
         strCommandText = "ALTER table GN_PageData drop SymbolType "
-        Dim stype As Boolean = TransactedCommandExicuteNonQuery(strCommandText)
-        If stype = False Then
+        Dim isSymbolTypeDropped As Boolean = TransactedCommandExicuteNonQuery(strCommandText)
+        If isSymbolTypeDropped = False Then
             MsgBox(oResManager.GetString("FailedToDeleteSymboltypeColumn"), MsgBoxStyle.OkOnly, strTitle)
         End If
 
@@ -1870,20 +1868,20 @@ Public Class LibrariesData
 
     Public Function GetManuDataWithComponentType(ByVal ComponentTypeId() As Integer) As DataTable
         Dim strCommandText As String = "Select distinct MenuData.NodeID,MenuData.NodeName,MenuData.ParentID,MenuData.SortOrder from MenuData,GN_PAGEDATA where MenuData.NodeID=GN_PAGEDATA.NodeID and"
-        Dim str As String = ""
+        Dim condition As String = ""
         ' An empty array leaves the statement ending in "and order by", and the call returns
         ' Nothing. Only folders that directly hold matching symbols are returned.
         If ComponentTypeId.Length = 1 Then
-            str += " GN_PAGEDATA.ComponentTypeID = " & CType(ComponentTypeId(0), String)
+            condition += " GN_PAGEDATA.ComponentTypeID = " & CType(ComponentTypeId(0), String)
         ElseIf ComponentTypeId.Length > 1 Then
-            str = " GN_PAGEDATA.ComponentTypeID IN (" & ComponentTypeId(0)
+            condition = " GN_PAGEDATA.ComponentTypeID IN (" & ComponentTypeId(0)
             For i As Integer = 1 To ComponentTypeId.Length - 1
-                str += "," & ComponentTypeId(i)
+                condition += "," & ComponentTypeId(i)
             Next
-            str += ")"
+            condition += ")"
         End If
-        If Not str = String.Empty Then
-            strCommandText += str
+        If Not condition = String.Empty Then
+            strCommandText += condition
 
         End If
         strCommandText += " order by MenuData.SortOrder"
@@ -1993,16 +1991,16 @@ Public Class LibrariesData
         oConn = New OleDbConnection(connstring)
         oConn.Open()
         Dim oInsert As String = "Insert Into GN_PAGEDATA (DrawingName, NodeID, Path, ComponentTypeID, ApplicationID, isStackable,DateCreated,DateModified, DisplayOrder,VESTModified,ModifiedBy) Values("
-        oInsert += AddQuotes(DrawingName) + "," + CType(NodeID, String) + "," + AddQuotes(path) + "," + CType(ComponentTypeId, String) + "," + CType(ApplicationID, String) + "," + CType(GetBooleanValue(IsStackable), String) + ",'" & GetDate(dateCreated) & "','" & GetDate(dateModified) & "'," & SortOrder & " , '" + GetDate(VESTModified) & "' , " & AddQuotes(ModifiedBy) & ")"
-        Dim ety As Boolean = TransactedCommandExicuteNonQuery(oInsert)
+        oInsert += AddQuotes(DrawingName) + "," + CType(NodeID, String) + "," + AddQuotes(path) + "," + CType(ComponentTypeId, String) + "," + CType(ApplicationID, String) + "," + GetBooleanValue(IsStackable) + ",'" & GetDate(dateCreated) & "','" & GetDate(dateModified) & "'," & SortOrder & " , '" + GetDate(VESTModified) & "' , " & AddQuotes(ModifiedBy) & ")"
+        Dim isInserted As Boolean = TransactedCommandExicuteNonQuery(oInsert)
         oConn.Close()
-        Return (ety)
+        Return (isInserted)
 
     End Function
     Public Function AddNewSymbolDataNew(ByVal DrawingName As String, ByVal NodeID As Integer, ByVal path As String, ByVal ApplicationID As Integer,
                                        ByVal ComponentTypeId As Integer, ByVal IsStackable As Boolean, ByVal dateCreated As Date, ByVal dateModified As Date, ByVal SortOrder As Integer, ByVal VESTModified As Date, ByVal ModifiedBy As String) As Boolean
         Dim oInsert As String = "Insert Into GN_PAGEDATA (DrawingName, NodeID, Path, ComponentTypeID, ApplicationID, isStackable,DateCreated,DateModified, DisplayOrder,VESTModified,ModifiedBy) Values("
-        oInsert += AddQuotes(DrawingName) + "," + CType(NodeID, String) + "," + AddQuotes(path) + "," + CType(ComponentTypeId, String) + "," + CType(ApplicationID, String) + "," + CType(GetBooleanValue(IsStackable), String) + ",'" & GetDate(dateCreated) & "',' " & GetDate(dateModified) & " '," & SortOrder & " , '" + GetDate(VESTModified) & "' , " & AddQuotes(ModifiedBy) & ")"
+        oInsert += AddQuotes(DrawingName) + "," + CType(NodeID, String) + "," + AddQuotes(path) + "," + CType(ComponentTypeId, String) + "," + CType(ApplicationID, String) + "," + GetBooleanValue(IsStackable) + ",'" & GetDate(dateCreated) & "',' " & GetDate(dateModified) & " '," & SortOrder & " , '" + GetDate(VESTModified) & "' , " & AddQuotes(ModifiedBy) & ")"
         Return TransactedCommandExicuteNonQuery(oInsert)
 
     End Function
@@ -2044,8 +2042,8 @@ Public Class LibrariesData
 
             Dim sqladp As New OleDbDataAdapter(oSQL, oConn)
             sqladp.Fill(dt)
-            Dim a As Integer = dt.Columns.IndexOf(ColumnName)
-            If a = -1 Then
+            Dim columnIndex As Integer = dt.Columns.IndexOf(ColumnName)
+            If columnIndex = -1 Then
                 Return False
             Else
                 Return True
@@ -2086,12 +2084,11 @@ Public Class LibrariesData
             If oConn.State = ConnectionState.Closed Then
                 oConn.Open()
             End If
-            Dim str As String = "Select DateModified from GN_PAGEDATA where DrawingName='" & Replace(Dname, "'", "''") & "'"
-            ocomm1 = New OleDbCommand(str, oConn)
+            Dim sqlText As String = "Select DateModified from GN_PAGEDATA where DrawingName='" & Replace(Dname, "'", "''") & "'"
+            ocomm1 = New OleDbCommand(sqlText, oConn)
             ' CDate(Nothing) gives Date's default value when no row matches. A failure returns the
             ' same default, because the function ends without a Return.
-            Dim dt As Date = CDate(ocomm1.ExecuteScalar)
-            Return dt
+            Return CDate(ocomm1.ExecuteScalar)
         Catch ex As Exception
 
         End Try
@@ -2102,12 +2099,11 @@ Public Class LibrariesData
             If oConn.State = ConnectionState.Closed Then
                 oConn.Open()
             End If
-            Dim str As String = "Select ModifiedBy from GN_PAGEDATA where DrawingName='" & Replace(Dname, "'", "''") & "'"
-            ocomm1 = New OleDbCommand(str, oConn)
+            Dim sqlText As String = "Select ModifiedBy from GN_PAGEDATA where DrawingName='" & Replace(Dname, "'", "''") & "'"
+            ocomm1 = New OleDbCommand(sqlText, oConn)
             ' Three outcomes: the stored name, Nothing when no row matches, or "NONE" when the
             ' value is NULL or the query fails.
-            Dim dt As String = CType(ocomm1.ExecuteScalar, String)
-            Return dt
+            Return CType(ocomm1.ExecuteScalar, String)
         Catch ex As Exception
             Return "NONE"
         End Try
@@ -2173,10 +2169,9 @@ Public Class LibrariesData
     Public Function GetDateCreatedOfSelectedItem(ByVal Dname As String) As Date
         Dim ocomm1 As OleDbCommand
         Try
-            Dim str As String = "Select DateCreated from GN_PAGEDATA where DrawingName='" & Replace(Dname, "'", "''") & "'"
-            ocomm1 = New OleDbCommand(str, oConn)
-            Dim dt As Date = CDate(ocomm1.ExecuteScalar)
-            Return dt
+            Dim sqlText As String = "Select DateCreated from GN_PAGEDATA where DrawingName='" & Replace(Dname, "'", "''") & "'"
+            ocomm1 = New OleDbCommand(sqlText, oConn)
+            Return CDate(ocomm1.ExecuteScalar)
         Catch ex As Exception
 
         End Try
@@ -2188,10 +2183,9 @@ Public Class LibrariesData
             If oConn.State = ConnectionState.Closed Then
                 oConn.Open()
             End If
-            Dim str As String = "Select VESTModified from GN_PAGEDATA where DrawingName='" & Replace(Dname, "'", "''") & "'"
-            ocomm1 = New OleDbCommand(str, oConn)
-            Dim dt As Date = CDate(ocomm1.ExecuteScalar)
-            Return dt
+            Dim sqlText As String = "Select VESTModified from GN_PAGEDATA where DrawingName='" & Replace(Dname, "'", "''") & "'"
+            ocomm1 = New OleDbCommand(sqlText, oConn)
+            Return CDate(ocomm1.ExecuteScalar)
         Catch ex As Exception
 
         End Try
@@ -2201,19 +2195,17 @@ Public Class LibrariesData
         If oConn.State = ConnectionState.Closed Then
             oConn.Open()
         End If
-        Dim str As String = "Select ComponentTypeID from GN_PAGEDATA where DrawingName='" & Replace(Dname, "'", "''") & "'"
-        Dim ocomm1 As OleDbCommand = New OleDbCommand(str, oConn)
+        Dim sqlText As String = "Select ComponentTypeID from GN_PAGEDATA where DrawingName='" & Replace(Dname, "'", "''") & "'"
+        Dim ocomm1 As OleDbCommand = New OleDbCommand(sqlText, oConn)
         ' A numeric column is returned as text. Nothing comes back when no row matches, and a NULL
         ' throws.
-        Dim dt As String = CType(ocomm1.ExecuteScalar, String)
-        Return dt
+        Return CType(ocomm1.ExecuteScalar, String)
     End Function
 
     Public Function GetSymbolName(ByVal Dname As String) As String
-        Dim str As String = "Select SymbolName from GN_PAGEDATA where DrawingName='" & Replace(Dname, "'", "''") & "'"
-        Dim ocomm1 As OleDbCommand = New OleDbCommand(str, oConn)
-        Dim dt As String = CType(ocomm1.ExecuteScalar, String)
-        Return dt
+        Dim sqlText As String = "Select SymbolName from GN_PAGEDATA where DrawingName='" & Replace(Dname, "'", "''") & "'"
+        Dim ocomm1 As OleDbCommand = New OleDbCommand(sqlText, oConn)
+        Return CType(ocomm1.ExecuteScalar, String)
     End Function
 
     Public Function FetchDataTablebyDrawingNamesMod(ByVal DrawingNames As Collection) As DataTable
@@ -2268,7 +2260,7 @@ Public Class LibrariesData
         oConn = New OleDbConnection(connstring)
         oConn.Open()
         ChangeFolderIDDataType()
-        Dim sqlCommandText As String = "Insert into MenuData (NodeName,ParentID, IsStackable,SortOrder,FolderID) values(" + AddQuotes(NodeName) + ", " + CType(ParentNodeID, String) + "," + CType(GetBooleanValue(IsStackable), String) + "," + CType(SortOrder, String) + ", '" + Replace(FolderID, "'", "''") + "')"
+        Dim sqlCommandText As String = "Insert into MenuData (NodeName,ParentID, IsStackable,SortOrder,FolderID) values(" + AddQuotes(NodeName) + ", " + CType(ParentNodeID, String) + "," + GetBooleanValue(IsStackable) + "," + CType(SortOrder, String) + ", '" + Replace(FolderID, "'", "''") + "')"
 
         If TransactedCommandExicuteNonQuery(sqlCommandText) Then
             oConn.Close()

@@ -70,7 +70,7 @@ Partial Public Class ManageModelData
         Dim ModelCodeID As String
         Dim Msg As String = String.Empty
 
-        Dim DialogResult As MsgBoxResult
+        Dim answer As MsgBoxResult
         Dim IndexIDToRemove As Integer
         Dim i As Integer
 
@@ -85,8 +85,8 @@ Partial Public Class ManageModelData
             Exit Sub
         End If
         If DGVModelProperties.SelectedRows.Count > 0 Then
-            DialogResult = MsgBox(resManager.GetString("AreYouSureYouWantToDeleteAllSelectedModels"), MsgBoxStyle.YesNo, Me.Text)
-            If DialogResult = MsgBoxResult.Yes Then
+            answer = MsgBox(resManager.GetString("AreYouSureYouWantToDeleteAllSelectedModels"), MsgBoxStyle.YesNo, Me.Text)
+            If answer = MsgBoxResult.Yes Then
                 Msg = String.Empty
                 ' Rows are removed inside the loop, so SelectedRows shrinks as it goes. Walking it
                 ' from the end keeps the indexes still to be read valid.
@@ -452,17 +452,17 @@ Partial Public Class ManageModelData
 
         End If
 
-        Dim SF As New SaveFileDialog
-        SF.DefaultExt = ".xls;.xlsx;.xlsm"
-        SF.FileName = resManager.GetString("PartsList")
-        SF.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)
-        SF.Title = resManager.GetString("SavePartsList")
-        SF.AddExtension = True
-        SF.Filter = "Excel File (*.xls;*.xlsx;*.xlsm)|*.xls;*.xlsx;*.xlsm"
+        Dim saveDialog As New SaveFileDialog
+        saveDialog.DefaultExt = ".xls;.xlsx;.xlsm"
+        saveDialog.FileName = resManager.GetString("PartsList")
+        saveDialog.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)
+        saveDialog.Title = resManager.GetString("SavePartsList")
+        saveDialog.AddExtension = True
+        saveDialog.Filter = "Excel File (*.xls;*.xlsx;*.xlsm)|*.xls;*.xlsx;*.xlsm"
         Try
-            If SF.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            If saveDialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
 
-                Dim file_ext As String = System.IO.Path.GetExtension(SF.FileName).ToLower()
+                Dim file_ext As String = System.IO.Path.GetExtension(saveDialog.FileName).ToLower()
                 Dim filetypeindex As Long
                 ' These are the Excel SaveAs file format codes: 56 for the .xls format, 51 for
                 ' .xlsx and 52 for macro-enabled .xlsm. Any other extension is saved in the .xls
@@ -480,7 +480,7 @@ Partial Public Class ManageModelData
 
 
                 ' Saving the worksheet writes its whole workbook to the chosen file.
-                mysheet.SaveAs(SF.FileName, filetypeindex)
+                mysheet.SaveAs(saveDialog.FileName, filetypeindex)
                 If MsgBox(resManager.GetString("DataExportedSuccessfully"), MsgBoxStyle.OkCancel, Me.Text) = MsgBoxResult.Cancel Then
                     tsbExport.Enabled = True
                     Me.Enabled = True

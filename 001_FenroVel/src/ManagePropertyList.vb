@@ -156,10 +156,10 @@ Public Class ManagePropertyList
                 End If
                 mvarComdata.UpdateMasterPropertyValue(mvarPropertyInternalName, CStr(txtSelctdPropertyName.Tag), txtSelctdPropertyName.Text)
                 oIsPopulating = True
-                Dim lSelceName As String = txtSelctdPropertyName.Text
+                Dim selectedName As String = txtSelctdPropertyName.Text
                 ' Removing and re-adding lets the sorted list place the new name in order.
                 lsbProperties.Items.Remove(lsbProperties.Text)
-                lsbProperties.Items.Add(lSelceName)
+                lsbProperties.Items.Add(selectedName)
                 Me.ClearSelection()
             End If
             oLeaveSelected = False
@@ -206,13 +206,13 @@ Public Class ManagePropertyList
                     End If
                 End If
                 mvarComdata.UpdateMasterPropertyValue(mvarPropertyInternalName, CStr(txtSelctdPropertyName.Tag), txtSelctdPropertyName.Text)
-                Dim lSelceName As String = txtSelctdPropertyName.Text
+                Dim selectedName As String = txtSelctdPropertyName.Text
                 oIsPopulating = True
                 ' The old item is removed by oSelIndex, because the list selection may already
                 ' point at another item.
                 Dim pSelItem As Object = lsbProperties.SelectedItem
                 lsbProperties.Items.RemoveAt(oSelIndex)
-                lsbProperties.Items.Add(lSelceName)
+                lsbProperties.Items.Add(selectedName)
                 Me.ClearSelection()
                 If oSave AndAlso pSelItem IsNot Nothing Then lsbProperties.SelectedIndex = lsbProperties.Items.IndexOf(pSelItem)
                 oSave = False

@@ -531,9 +531,9 @@ Public Class fAddDocuments
                 Else
                     PrimaryNeedle = My.Resources.Expand
                 End If
-                Dim GRA As Graphics = Graphics.FromImage(PrimaryNeedle)
-                Dim hdc As IntPtr = GRA.GetHdc()
-                GRA.ReleaseHdc()
+                Dim imageGraphics As Graphics = Graphics.FromImage(PrimaryNeedle)
+                Dim hdc As IntPtr = imageGraphics.GetHdc()
+                imageGraphics.ReleaseHdc()
                 e.Graphics.DrawImage(PrimaryNeedle, PrimaryPoint)
                 Dim SecondaryPoint As Point = New Point(PrimaryBounds.Location.X + 17, PrimaryBounds.Location.Y + 2)
                 Dim SecondaryNeedle As Image
@@ -542,16 +542,16 @@ Public Class fAddDocuments
                 Else
                     SecondaryNeedle = My.Resources.Closed_standing_folder_64_32_24_16
                 End If
-                GRA = Graphics.FromImage(SecondaryNeedle)
-                hdc = GRA.GetHdc()
-                GRA.ReleaseHdc()
+                imageGraphics = Graphics.FromImage(SecondaryNeedle)
+                hdc = imageGraphics.GetHdc()
+                imageGraphics.ReleaseHdc()
                 e.Graphics.DrawImage(SecondaryNeedle, SecondaryPoint)
-                Dim Tfont As Font = e.Node.NodeFont
-                If Tfont Is Nothing Then Tfont = trvSubFolder.Font
-                Dim TText As System.Drawing.Brush = SystemBrushes.WindowText
+                Dim textFont As Font = e.Node.NodeFont
+                If textFont Is Nothing Then textFont = trvSubFolder.Font
+                Dim textBrush As System.Drawing.Brush = SystemBrushes.WindowText
                 Dim CopyBounds As Rectangle = PrimaryBounds
                 CopyBounds.Width += 95
-                e.Graphics.DrawString(e.Node.Text, Tfont, TText, Rectangle.Inflate(CopyBounds, -35, 0))
+                e.Graphics.DrawString(e.Node.Text, textFont, textBrush, Rectangle.Inflate(CopyBounds, -35, 0))
             End If
         Else
             If Not e.Node.Bounds.IsEmpty Then
@@ -563,12 +563,12 @@ Public Class fAddDocuments
                     SecondaryNeedle = My.Resources.Closed_standing_folder_64_32_24_16
                 End If
                 e.Graphics.DrawImage(SecondaryNeedle, SecondaryPoint)
-                Dim Tfont As Font = e.Node.NodeFont
-                If Tfont Is Nothing Then Tfont = trvSubFolder.Font
-                Dim TText As System.Drawing.Brush = SystemBrushes.WindowText
+                Dim textFont As Font = e.Node.NodeFont
+                If textFont Is Nothing Then textFont = trvSubFolder.Font
+                Dim textBrush As System.Drawing.Brush = SystemBrushes.WindowText
                 Dim CopyBounds As Rectangle = PrimaryBounds
                 CopyBounds.Width += 95
-                e.Graphics.DrawString(e.Node.Text, Tfont, TText, Rectangle.Inflate(CopyBounds, -35, 0))
+                e.Graphics.DrawString(e.Node.Text, textFont, textBrush, Rectangle.Inflate(CopyBounds, -35, 0))
             End If
         End If
     End Sub

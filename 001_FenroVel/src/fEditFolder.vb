@@ -107,8 +107,8 @@ Friend Class fEditFolder
 
         If datacomponent.isWebFolder(lsFolders.SelectedItem.ToString) Then
             Dim sDocumentRoot As String = txtFolderName.Text
-            Dim u As Uri = Nothing
-            If Not MComponent.isValidWebpath(sDocumentRoot, u) Then
+            Dim webUri As Uri = Nothing
+            If Not MComponent.isValidWebpath(sDocumentRoot, webUri) Then
                 MsgBox(resManager.GetString("InvalidRootPathPleaseSelectAValidPath"), MsgBoxStyle.OkOnly, Text)
                 Me.DialogResult = System.Windows.Forms.DialogResult.None
                 Exit Sub
@@ -117,8 +117,8 @@ Friend Class fEditFolder
         Else
             If Directory.Exists(txtFolderName.Text) Then
                 ' A local root is accepted only if it has at least one subdirectory.
-                Dim s() As String = Directory.GetDirectories(txtFolderName.Text)
-                If s.Length = 0 Then
+                Dim subDirectories() As String = Directory.GetDirectories(txtFolderName.Text)
+                If subDirectories.Length = 0 Then
                     MsgBox(resManager.GetString("TheSelectedPathHasNoSubdirectoriesPleaseSelectAValidDirectory"), MsgBoxStyle.OkOnly, Me.Text)
                     Exit Sub
                 End If

@@ -106,18 +106,18 @@ Public Class fManageConnectionLines
                             'Populate grid
                             Dim nRowIndex As Integer = DGVSearchResults.Rows.Add
                             'Add all other columns
-                            Dim Index1 As Integer
-                            For Index1 = 0 To DGVSearchResults.Columns.Count - 1
-                                If DGVSearchResults.Columns(Index1).Name = "LineID" Then
+                            Dim columnIndex As Integer
+                            For columnIndex = 0 To DGVSearchResults.Columns.Count - 1
+                                If DGVSearchResults.Columns(columnIndex).Name = "LineID" Then
                                     DGVSearchResults.Rows(nRowIndex).Cells(0).Value = rDataRow("LineID")
                                 Else
-                                    ' Grid column Index1 maps to mandatory row Index1 - 1 because
+                                    ' Grid column columnIndex maps to mandatory row columnIndex - 1 because
                                     ' the hidden LineID column sits at index 0. This holds only
                                     ' while the columns are added in the same order as the rows of
                                     ' oMandatoryPropsDt.
-                                    If oMandatoryPropsDt.Rows(Index1 - 1)(0).ToString.ToUpper = DGVSearchResults.Columns(Index1).Name.ToUpper Then
+                                    If oMandatoryPropsDt.Rows(columnIndex - 1)(0).ToString.ToUpper = DGVSearchResults.Columns(columnIndex).Name.ToUpper Then
                                         Dim ColumnName As String
-                                        ColumnName = DGVSearchResults.Columns(Index1).Name
+                                        ColumnName = DGVSearchResults.Columns(columnIndex).Name
                                         If SearchResults.Columns.Contains(ColumnName) Then
                                             ' Data type ID "4" is shown as the localized Yes or No
                                             ' text. The selection handler turns that text back
@@ -343,7 +343,7 @@ Public Class fManageConnectionLines
                     mvarSelectedLineId = DGVSearchResults.Rows(CurSelRowIndex).Cells(0).Value
                     For Index As Integer = 1 To DGVSearchResults.Columns.Count - 1
                         If mvarConLineProperties.PropertyExists(DGVSearchResults.Columns(Index).Name) = True Then
-                            If mvarConLineProperties.Item(DGVSearchResults.Columns(Index).Name).Datatype = 4 Then
+                            If mvarConLineProperties.Item(DGVSearchResults.Columns(Index).Name).Datatype = PropertySpec.EnumDataType.kBoolean Then
                                 mvarConLineProperties.Item(DGVSearchResults.Columns(Index).Name).ShowList = True
                                 ' An empty or missing cell leaves the Yes/No property unset, as
                                 ' for new rows.
