@@ -57,10 +57,10 @@ namespace BellaVia
         {
             DataTable oTable = new DataTable();
             int i;
-            string sUsageId, sLibraryName, sUserLibraryName, sDataLibrary;
+            string sLibraryId, sLibraryName, sSymbolLibraryPath, sDataLibrary;
             bool bIsUserData, bIsDefaultData, bIsSubSystem;
             string sLibraryRoot, sDatabase;
-            string sFullFileName, sSymbolLibraryLocation;
+            string sSymbolLibraryLocation, sDatabasePath;
             int iBaseLibraryID = 0;
 
             object[] args = new object[] { "" };
@@ -96,8 +96,8 @@ namespace BellaVia
                 try { iBaseLibraryID = Conversions.ToInteger(oTable.Rows[i]["ParentLibraryID"]); }
                 catch (Exception ex) { iBaseLibraryID = 0; }
 
-                try { sUsageId = Conversions.ToString(oTable.Rows[i]["ID"]); }
-                catch (Exception ex) { sUsageId = ""; }
+                try { sLibraryId = Conversions.ToString(oTable.Rows[i]["ID"]); }
+                catch (Exception ex) { sLibraryId = ""; }
 
                 try { sLibraryName = Conversions.ToString(oTable.Rows[i]["LibraryName"]); }
                 catch (Exception ex) { sLibraryName = ""; }
@@ -125,11 +125,11 @@ namespace BellaVia
                     try
                     {
                         args = new object[] { oTable.Rows[i]["SymbolLibraryPath"] };
-                        sFullFileName = Conversions.ToString(args[0]);
-                        sUserLibraryName = MExplorer.oUtility.SubSystemDataPath + @"\Symbols";
+                        sSymbolLibraryLocation = Conversions.ToString(args[0]);
+                        sSymbolLibraryPath = MExplorer.oUtility.SubSystemDataPath + @"\Symbols";
                     }
-                    catch (Exception ex) { sFullFileName = ""; sUserLibraryName = ""; }
-                    sSymbolLibraryLocation = MExplorer.oUtility.SubSystemDataPath + @"\MenuData\" + sDatabase;
+                    catch (Exception ex) { sSymbolLibraryLocation = ""; sSymbolLibraryPath = ""; }
+                    sDatabasePath = MExplorer.oUtility.SubSystemDataPath + @"\MenuData\" + sDatabase;
                 }
                 else
                 {
@@ -140,26 +140,26 @@ namespace BellaVia
                     try
                     {
                         args = new object[] { oTable.Rows[i]["SymbolLibraryPath"] };
-                        sFullFileName = Conversions.ToString(args[0]);
-                        sUserLibraryName = sLibraryRoot + @"\" + sFullFileName + @"\Symbols";
+                        sSymbolLibraryLocation = Conversions.ToString(args[0]);
+                        sSymbolLibraryPath = sLibraryRoot + @"\" + sSymbolLibraryLocation + @"\Symbols";
                     }
-                    catch (Exception ex) { sFullFileName = ""; sUserLibraryName = ""; }
-                    sSymbolLibraryLocation = sLibraryRoot + @"\" + sLibraryName + @"\MenuData\" + sDatabase;
+                    catch (Exception ex) { sSymbolLibraryLocation = ""; sSymbolLibraryPath = ""; }
+                    sDatabasePath = sLibraryRoot + @"\" + sLibraryName + @"\MenuData\" + sDatabase;
                 }
 
                 // The lists start empty and i rises from 0, so each Insert appends and all lists
                 // stay aligned by row.
-                mvarLibraryId.Insert(i, sUsageId);
+                mvarLibraryId.Insert(i, sLibraryId);
                 mvarLibraryName.Insert(i, sLibraryName);
                 mvarDatabaseName.Insert(i, sDatabase);
-                mvarDatabasePath.Insert(i, sSymbolLibraryLocation);
-                mvarSymbolLibraryPath.Insert(i, sUserLibraryName);
+                mvarDatabasePath.Insert(i, sDatabasePath);
+                mvarSymbolLibraryPath.Insert(i, sSymbolLibraryPath);
                 mvarIsUserData.Insert(i, bIsUserData);
                 mvarIsDefaultData.Insert(i, bIsDefaultData);
                 mvarIsSubSystem.Insert(i, bIsSubSystem);
                 mvarDataLibrary.Insert(i, sDataLibrary);
                 mvarBaseLibraryID.Insert(i, iBaseLibraryID);
-                mvarSymbolLibraryLocation.Insert(i, sFullFileName);
+                mvarSymbolLibraryLocation.Insert(i, sSymbolLibraryLocation);
             }
         }
 

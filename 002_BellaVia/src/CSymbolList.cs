@@ -145,68 +145,68 @@ namespace BellaVia
                     {
                         // Position i's values are saved first so they can be written into position
                         // j after j's values move to i.
-                        string str = Conversions.ToString(mvarDrawingName[i]);
-                        string str2 = Conversions.ToString(mvarDrawingPath[i]);
-                        int num = Conversions.ToInteger(mvarImageDispOrder[i]);
-                        double num2 = Conversions.ToDouble(mvarImageHeight[i]);
-                        double num3 = Conversions.ToDouble(mvarImageWidth[i]);
+                        string drawingName = Conversions.ToString(mvarDrawingName[i]);
+                        string drawingPath = Conversions.ToString(mvarDrawingPath[i]);
+                        int displayOrder = Conversions.ToInteger(mvarImageDispOrder[i]);
+                        double imageHeight = Conversions.ToDouble(mvarImageHeight[i]);
+                        double imageWidth = Conversions.ToDouble(mvarImageWidth[i]);
 
                         mvarDrawingName[i] = mvarDrawingName[j];
                         mvarDrawingPath[i] = mvarDrawingPath[j];
                         mvarImageWidth[i] = mvarImageWidth[j];
                         mvarImageDispOrder[i] = mvarImageDispOrder[j];
                         mvarImageHeight[i] = mvarImageHeight[j];
-                        mvarDrawingName[j] = str;
-                        mvarDrawingPath[j] = str2;
-                        mvarImageHeight[j] = num2;
-                        mvarImageWidth[j] = num3;
-                        mvarImageDispOrder[j] = num;
+                        mvarDrawingName[j] = drawingName;
+                        mvarDrawingPath[j] = drawingPath;
+                        mvarImageHeight[j] = imageHeight;
+                        mvarImageWidth[j] = imageWidth;
+                        mvarImageDispOrder[j] = displayOrder;
 
                         // Only the lists that were filled are swapped, which keeps optional
                         // descriptions and library names attached to their drawings.
                         if (mvarDescription.Count > 0)
                         {
-                            string str3 = Conversions.ToString(mvarDescription[i]);
+                            string description = Conversions.ToString(mvarDescription[i]);
                             mvarDescription[i] = mvarDescription[j];
-                            mvarDescription[j] = str3;
+                            mvarDescription[j] = description;
                         }
                         if (mvarLibraryName.Count > 0)
                         {
-                            string str4 = Conversions.ToString(mvarLibraryName[i]);
+                            string libraryName = Conversions.ToString(mvarLibraryName[i]);
                             mvarLibraryName[i] = mvarLibraryName[j];
-                            mvarLibraryName[j] = str4;
+                            mvarLibraryName[j] = libraryName;
                         }
                     }
                     else if (Conversions.ToBoolean(Operators.AndObject(Operators.ConditionalCompareObjectEqual(mvarImageHeight[j], mvarImageHeight[i], false), Operators.ConditionalCompareObjectLess(mvarImageWidth[j], mvarImageWidth[i], false))))
                     {
-                        string str = Conversions.ToString(mvarDrawingName[i]);
-                        string str2 = Conversions.ToString(mvarDrawingPath[i]);
-                        int num = Conversions.ToInteger(mvarImageDispOrder[i]);
-                        double num2 = Conversions.ToDouble(mvarImageHeight[i]);
-                        double num3 = Conversions.ToDouble(mvarImageWidth[i]);
+                        string drawingName = Conversions.ToString(mvarDrawingName[i]);
+                        string drawingPath = Conversions.ToString(mvarDrawingPath[i]);
+                        int displayOrder = Conversions.ToInteger(mvarImageDispOrder[i]);
+                        double imageHeight = Conversions.ToDouble(mvarImageHeight[i]);
+                        double imageWidth = Conversions.ToDouble(mvarImageWidth[i]);
 
                         mvarDrawingName[i] = mvarDrawingName[j];
                         mvarDrawingPath[i] = mvarDrawingPath[j];
                         mvarImageWidth[i] = mvarImageWidth[j];
                         mvarImageDispOrder[i] = mvarImageDispOrder[j];
                         mvarImageHeight[i] = mvarImageHeight[j];
-                        mvarDrawingName[j] = str;
-                        mvarDrawingPath[j] = str2;
-                        mvarImageHeight[j] = num2;
-                        mvarImageWidth[j] = num3;
-                        mvarImageDispOrder[j] = num;
+                        mvarDrawingName[j] = drawingName;
+                        mvarDrawingPath[j] = drawingPath;
+                        mvarImageHeight[j] = imageHeight;
+                        mvarImageWidth[j] = imageWidth;
+                        mvarImageDispOrder[j] = displayOrder;
 
                         if (mvarDescription.Count > 0)
                         {
-                            string str3 = Conversions.ToString(mvarDescription[i]);
+                            string description = Conversions.ToString(mvarDescription[i]);
                             mvarDescription[i] = mvarDescription[j];
-                            mvarDescription[j] = str3;
+                            mvarDescription[j] = description;
                         }
                         if (mvarLibraryName.Count > 0)
                         {
-                            string str4 = Conversions.ToString(mvarLibraryName[i]);
+                            string libraryName = Conversions.ToString(mvarLibraryName[i]);
                             mvarLibraryName[i] = mvarLibraryName[j];
-                            mvarLibraryName[j] = str4;
+                            mvarLibraryName[j] = libraryName;
                         }
                     }
                 }

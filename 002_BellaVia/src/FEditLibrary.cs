@@ -246,7 +246,7 @@ namespace BellaVia
             var GeneralData_Addin = new FenroVel.HyDrawGenData();
             // A connection state of 0 (Closed) stops the rename with no message and IsOKClicked
             // still false.
-            if (GeneralData_Addin.oConn.State == 0)
+            if (GeneralData_Addin.oConn.State == System.Data.ConnectionState.Closed)
             {
                 GeneralData_Addin.Dispose();
                 return;
@@ -293,10 +293,10 @@ namespace BellaVia
         {
             ComboBoxLibraryName.Items.Clear();
             int i;
-            int iCount;
+            int iLastIndex;
             string strLibraryName;
-            iCount = MExplorer.myLibrary.GetCount - 1;
-            for (i = 0; i <= iCount; i += 1)
+            iLastIndex = MExplorer.myLibrary.GetCount - 1;
+            for (i = 0; i <= iLastIndex; i += 1)
             {
                 strLibraryName = MExplorer.myLibrary.get_GetLibraryName(i);
                 ComboBoxLibraryName.Items.Add(strLibraryName);

@@ -335,7 +335,7 @@ namespace BellaVia
 
             var oLibrariesData = new FenroVel.LibrariesData(strDBPath);
             // A connection state of 0 (Closed) returns without showing any message.
-            if (oLibrariesData.oConn.State == 0)
+            if (oLibrariesData.oConn.State == System.Data.ConnectionState.Closed)
             {
                 oLibrariesData.Dispose();
                 this.DialogResult = System.Windows.Forms.DialogResult.None;

@@ -175,7 +175,7 @@ namespace BellaVia
             var oLibrariesData = new FenroVel.LibrariesData(strDBPath);
             try
             {
-                if (oLibrariesData.oConn is null || oLibrariesData.oConn.State == 0)
+                if (oLibrariesData.oConn is null || oLibrariesData.oConn.State == System.Data.ConnectionState.Closed)
                 {
                     this.DialogResult = System.Windows.Forms.DialogResult.None;
                     return;

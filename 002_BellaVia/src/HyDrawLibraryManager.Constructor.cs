@@ -23,25 +23,25 @@ namespace BellaVia
         {
             if (mainActiveWindow != null  && !SaveChangesOnMenuSelectionchange(mainActiveWindow.Text))
                {return;}
-            if (Conversions.ToBoolean(tsbComponents.Checked | tsbAccessories.Checked))
+            if (tsbComponents.Checked | tsbAccessories.Checked)
             {
                 DisplayProperties.SetResourceManager(OresManager);
                 ChildForm = new DisplayProperties(HyDrawSystem.Utilities.EnumItemType.ComponentType, false, false);
                 ShowChildForm(Conversions.ToString(((dynamic)sender).Text));
             }
-            else if (Conversions.ToBoolean(tsbExternalPorts.Checked))
+            else if (tsbExternalPorts.Checked)
             {
                 DisplayProperties.SetResourceManager(OresManager);
                 ChildForm = new DisplayProperties(HyDrawSystem.Utilities.EnumItemType.ExternalPortType, false, false);
                 ShowChildForm(Conversions.ToString(((dynamic)sender).Text));
             }
-            else if (Conversions.ToBoolean(tsbConnections.Checked))
+            else if (tsbConnections.Checked)
             {
                 DisplayProperties.SetResourceManager(OresManager);
                 ChildForm = new DisplayProperties(HyDrawSystem.Utilities.EnumItemType.ConnectionLineType, false, false);
                 ShowChildForm(Conversions.ToString(((dynamic)sender).Text));
             }
-            else if (Conversions.ToBoolean(tsbSubSystems.Checked))
+            else if (tsbSubSystems.Checked)
             {
                 DisplayProperties.SetResourceManager(OresManager);
                 ChildForm = new DisplayProperties(HyDrawSystem.Utilities.EnumItemType.ComponentType, false, true);
@@ -179,10 +179,10 @@ namespace BellaVia
                 OresManager = new ResManager();
             }
             string localText = Text;
-            OresManager.UpdateFromResourceFile((Control.ControlCollection)Controls, ref localText);
+            OresManager.UpdateFromResourceFile(Controls, ref localText);
             Text = localText;
             ToolTip toolTips = ToolTip;
-            OresManager.UpdateToolTipFromResourseFile((Control.ControlCollection)Controls, ref toolTips);
+            OresManager.UpdateToolTipFromResourseFile(Controls, ref toolTips);
             ToolTip = toolTips;
             tsbCompDesignProps.Text = OresManager.GetString("DesignProperties");
             tsbcompDisplayFormats.Text = OresManager.GetString("DisplayFormats");

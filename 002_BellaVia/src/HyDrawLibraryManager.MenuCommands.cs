@@ -134,8 +134,7 @@ public partial class HyDrawLibraryManager : Form
             this.windManageComponents.WindowState = FormWindowState.Maximized;
             this.windManageComponents.BringToFront();
             this.windManageComponents.Show();
-            var argwind = (Form)this.windManageComponents;
-            this.mainActiveWindow = argwind;
+            this.mainActiveWindow = this.windManageComponents;
         }
 
         this.mainActiveWindow.Visible = true;
@@ -177,8 +176,7 @@ public partial class HyDrawLibraryManager : Form
             this.windManageSubsystem.WindowState = FormWindowState.Maximized;
             this.windManageSubsystem.BringToFront();
             this.windManageSubsystem.Show();
-            var argwind = (Form)this.windManageSubsystem;
-            this.mainActiveWindow = argwind;
+            this.mainActiveWindow = this.windManageSubsystem;
         }
 
         this.mainActiveWindow.Visible = true;

@@ -123,20 +123,20 @@ namespace BellaVia
                     // there are no root rows.
                     if (drRoot.GetUpperBound(0) >= 0)
                     {
-                        int num = 0;
-                        int num2 = drRoot.GetUpperBound(0);
-                        while (num <= num2)
+                        int rootIndex = 0;
+                        int lastRootIndex = drRoot.GetUpperBound(0);
+                        while (rootIndex <= lastRootIndex)
                         {
-                            string text = Conversions.ToString(drRoot[num]["NodeID"]);
+                            string nodeId = Conversions.ToString(drRoot[rootIndex]["NodeID"]);
 
-                            NewNode = new TreeNode(Conversions.ToString(drRoot[num]["NodeName"]));
-                            NewNode.Tag = text;
+                            NewNode = new TreeNode(Conversions.ToString(drRoot[rootIndex]["NodeName"]));
+                            NewNode.Tag = nodeId;
                             NewNode.NodeFont = oTreeView.Font;
                             // A repeated root NodeID makes Add throw. The outer catch then ends
                             // the method before any root reaches the tree.
-                            dicNodeInfo.Add(text, NewNode);
-                            treeOrder.Add(text);
-                            num++;
+                            dicNodeInfo.Add(nodeId, NewNode);
+                            treeOrder.Add(nodeId);
+                            rootIndex++;
                         }
                     }
                     strSQL = "ParentID > 0";
@@ -147,13 +147,13 @@ namespace BellaVia
                         // A row that throws is skipped and the loop goes on. Nodes linked so far
                         // are kept, and the roots are still added below.
                         {
-                            int num3 = 0;
-                            int num4 = drRoot.GetUpperBound(0);
-                            while (num3 <= num4)
+                            int childIndex = 0;
+                            int lastChildIndex = drRoot.GetUpperBound(0);
+                            while (childIndex <= lastChildIndex)
                             {
                                 try
                                 {
-                                string key = Conversions.ToString(drRoot[num3]["NodeID"]);
+                                string key = Conversions.ToString(drRoot[childIndex]["NodeID"]);
                                 // The node may already exist as a placeholder, created when an
                                 // earlier row named it as a parent. In that case only its text is
                                 // replaced, so the children already attached stay with it.
@@ -167,17 +167,17 @@ namespace BellaVia
                                 }
                                 if (NewNode == null)
                                 {
-                                    NewNode = new TreeNode(Conversions.ToString(drRoot[num3]["NodeName"]));
+                                    NewNode = new TreeNode(Conversions.ToString(drRoot[childIndex]["NodeName"]));
                                     NewNode.Tag = key;
                                     NewNode.NodeFont = oTreeView.Font;
                                     dicNodeInfo.Add(key, NewNode);
                                 }
                                 else
                                 {
-                                    NewNode.Text = Conversions.ToString(drRoot[num3]["NodeName"]);
+                                    NewNode.Text = Conversions.ToString(drRoot[childIndex]["NodeName"]);
                                 }
                                 // add PARENT node
-                                key = Conversions.ToString(drRoot[num3]["ParentID"]);
+                                key = Conversions.ToString(drRoot[childIndex]["ParentID"]);
                                 if (dicNodeInfo.ContainsKey(key))
                                 {
                                     ParentNode = dicNodeInfo[key];
@@ -204,20 +204,20 @@ namespace BellaVia
                                 catch (Exception)
                                 {
                                 }
-                                num3++;
+                                childIndex++;
                             }
                         }
                     }
 
                     // treeOrder is 1-based, hence the loop runs from 1 to Count. Children appear
                     // through their root's Nodes collection.
-                    int num5 = 1;
-                    int num6 = treeOrder.Count;
-                    while (num5 <= num6)
+                    int orderIndex = 1;
+                    int orderCount = treeOrder.Count;
+                    while (orderIndex <= orderCount)
                     {
-                        NewNode = dicNodeInfo[Conversions.ToString(treeOrder[num5])];
+                        NewNode = dicNodeInfo[Conversions.ToString(treeOrder[orderIndex])];
                         oTreeView.Nodes.Add(NewNode);
-                        num5++;
+                        orderIndex++;
                     }
                 }
             }
@@ -384,9 +384,9 @@ namespace BellaVia
         /// </summary>
         public static string GetAccessConnectionStringOleDb(string LibraryPath)
         {
-            string strConn = null; string memberValue = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + LibraryPath + ";";
+            string strConn = null;
             // Default use : .Mdb v.1997-2007
-            strConn = memberValue;
+            strConn = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + LibraryPath + ";";
             return strConn;
         }
 
@@ -763,10 +763,10 @@ namespace BellaVia
                             // The smaller of the width and height ratios wins. For example, a
                             // 256x256 tile and a 512x300 image give rates 0.5 and 0.853. 0.5 is
                             // kept and the image is drawn at 255x149.
-                            double rate = Convert.ToDouble(iWidth / Convert.ToDouble(noWhiteSpaceImage.Width));
+                            double rate = iWidth / Convert.ToDouble(noWhiteSpaceImage.Width);
                             if (rate > iHeight / Convert.ToDouble(noWhiteSpaceImage.Height))
                             {
-                                rate = Convert.ToDouble(iHeight / Convert.ToDouble(noWhiteSpaceImage.Height));
+                                rate = iHeight / Convert.ToDouble(noWhiteSpaceImage.Height);
                             }
 
                             thumbnailGraph.DrawImage(noWhiteSpaceImage, 0, 0, (int)Math.Round(noWhiteSpaceImage.Width * rate) - 1, (int)Math.Round(noWhiteSpaceImage.Height * rate) - 1);

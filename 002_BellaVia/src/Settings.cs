@@ -338,7 +338,7 @@ namespace BellaVia
                     {
                         int oRowIndex = this.DGVUnitCategories.Rows.Add();
                         for (int j = 0, loopTo1 = oDT.Columns.Count - 1; j <= loopTo1; j++)
-                            DGVUnitCategories.Rows[oRowIndex].Cells[oDT.Columns[j].ColumnName].Value = (object)oDT.Rows[i][j].ToString();
+                            DGVUnitCategories.Rows[oRowIndex].Cells[oDT.Columns[j].ColumnName].Value = oDT.Rows[i][j].ToString();
                     }
                     oGridViewColumn = DGVUnitCategories.SortedColumn;
                     if (oGridViewColumn is null)

@@ -516,11 +516,11 @@ namespace BellaVia
 
         private void ImportModelDataLinkToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            string modelCode = string.Empty;
+            string symbolPath = string.Empty;
             string applicationName = string.Empty;
-            string sLibraryPath = string.Empty;
-            string databaseName = string.Empty;
-            string dataBaseFile = string.Empty;
+            string componentType = string.Empty;
+            string databasePath = string.Empty;
+            string dataLibrary = string.Empty;
             string LibraryName = mvarCurrentLibraryName;
             int modelLibraryId = mvarCurrentLibraryID;
 
@@ -530,8 +530,8 @@ namespace BellaVia
                 modelLibraryId = mvarParentLibraryID;
             }
 
-            MExplorer.GetDatabaseNamebyLibraryName(LibraryName, ref dataBaseFile, ref databaseName);
-            GetSymbolDetailsByDrawingName(databaseName, Conversions.ToString(dgvLinkedModels.Tag), ref modelCode, ref applicationName, ref sLibraryPath);
+            MExplorer.GetDatabaseNamebyLibraryName(LibraryName, ref dataLibrary, ref databasePath);
+            GetSymbolDetailsByDrawingName(databasePath, Conversions.ToString(dgvLinkedModels.Tag), ref symbolPath, ref applicationName, ref componentType);
             var oApplicationdata = new FenroVel.HyDrawGenData("", null, 0);
             int ApplicationID = oApplicationdata.GetApplicationID(applicationName);
             oApplicationdata.Dispose();
@@ -539,7 +539,7 @@ namespace BellaVia
             try
             {
                 VelraLor.ImportfromExcel.SetResourceManager(oResManager);
-                var frmImportExcel = new VelraLor.ImportfromExcel(ApplicationID, sLibraryPath, true, true);
+                var frmImportExcel = new VelraLor.ImportfromExcel(ApplicationID, componentType, true, true);
                 frmImportExcel.ShowDialog();
                 try
                 {
@@ -636,12 +636,12 @@ namespace BellaVia
                 modelLibraryId = mvarParentLibraryID;
             }
 
-            string modelCode;
+            string modelCodeID;
             var oLibraryData = new FenroVel.ComponentData("", null, 0);
             for (int i = 0, loopTo = dt.Rows.Count - 1; i <= loopTo; i++)
             {
-                modelCode = Conversions.ToString(dt.Rows[i][0]);
-                oLibraryData.LinkComponentToSymbol(Conversions.ToString(dgvLinkedModels.Tag), Conversions.ToInteger(modelCode), modelLibraryId);
+                modelCodeID = Conversions.ToString(dt.Rows[i][0]);
+                oLibraryData.LinkComponentToSymbol(Conversions.ToString(dgvLinkedModels.Tag), Conversions.ToInteger(modelCodeID), modelLibraryId);
             }
 
             oLibraryData.Dispose();

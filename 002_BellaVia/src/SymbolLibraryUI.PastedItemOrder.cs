@@ -205,13 +205,13 @@ namespace BellaVia
         private Bitmap RemoveWhiteSpaceFromImage(Image myImage)
         {
             Bitmap bitmap = new Bitmap(myImage);
-            int top = MExplorer.GetNonWhitePixel(bitmap, 3);
+            int bottom = MExplorer.GetNonWhitePixel(bitmap, 3);
             int left = MExplorer.GetNonWhitePixel(bitmap, 2);
-            int bottom = MExplorer.GetNonWhitePixel(bitmap, 1);
+            int top = MExplorer.GetNonWhitePixel(bitmap, 1);
             int right = MExplorer.GetNonWhitePixel(bitmap, 4);
             try
             {
-                var rect = new Rectangle(left, bottom, right - left, top - bottom);
+                var rect = new Rectangle(left, top, right - left, bottom - top);
                 var actualPart = bitmap.Clone(rect, bitmap.PixelFormat);
                 bitmap.Dispose();
                 return actualPart;

@@ -597,7 +597,7 @@ namespace BellaVia
             try
             {
                 filestream = new FileStream(imgPath, FileMode.Open, FileAccess.Read);
-                bitmap1 = (Bitmap)Bitmap.FromStream((System.IO.Stream)filestream);
+                bitmap1 = (Bitmap)Bitmap.FromStream(filestream);
                 bitmap = RemoveWhiteSpaceFromImage(bitmap1);
                 filestream.Close();
                 filestream.Dispose();

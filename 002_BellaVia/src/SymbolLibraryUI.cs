@@ -178,11 +178,7 @@ namespace BellaVia
             for (int i = 0, loopTo = ListViewHyDwExplorer.Items.Count - 1; i <= loopTo; i++)
             {
                 string strDrawingName = Conversions.ToString(ListViewHyDwExplorer.Items[i].Tag);
-                {
-                    string withBlock = strDrawingName;
-                    var withBlock1 = System.IO.Path.GetFileNameWithoutExtension(withBlock);
-                    strDrawingName = Conversions.ToString(withBlock1);
-                }
+                strDrawingName = System.IO.Path.GetFileNameWithoutExtension(strDrawingName);
 
                 o.UpdateDisplayOrder(i, strDrawingName);
             }
@@ -827,8 +823,7 @@ namespace BellaVia
         private string ReadDefaultLibrary()
         {
             FenroVel.HyDrawGenData oHyDwGenData = new FenroVel.HyDrawGenData("", null, 0);
-            var oHyDwGenData1 = oHyDwGenData;
-            return oHyDwGenData1.GetDefaultLibrary();
+            return oHyDwGenData.GetDefaultLibrary();
         }
 
         private void tsbDeleteFolder_Click(object sender, EventArgs e)
@@ -889,15 +884,10 @@ namespace BellaVia
             {
                 if (Interaction.MsgBox(oResManager.GetString("ModelLinkWillBeDeletedPermanentlyClickOkToContinue"), MsgBoxStyle.OkCancel, DIALOUGEMESSAGE) == MsgBoxResult.Ok)
                 {
-                    string strsymblEq = Conversions.ToString(dgvLinkedModels[0, dgvLinkedModels.SelectedRows[0].Index].Value);
-                    string tmpModelCode = Conversions.ToString(dgvLinkedModels.Tag);
-                    {
-                        string withBlock = tmpModelCode;
-                        var withBlock1 = MExplorer.oUtility.GetFileName(withBlock);
-                        tmpModelCode = Conversions.ToString(withBlock1);
-                        var withBlock2 = MExplorer.oUtility.GetFileNameWithOutExt(tmpModelCode);
-                        tmpModelCode = Conversions.ToString(withBlock2);
-                    }
+                    string strModelCode = Conversions.ToString(dgvLinkedModels[0, dgvLinkedModels.SelectedRows[0].Index].Value);
+                    string strSymbolName = Conversions.ToString(dgvLinkedModels.Tag);
+                    strSymbolName = MExplorer.oUtility.GetFileName(strSymbolName);
+                    strSymbolName = MExplorer.oUtility.GetFileNameWithOutExt(strSymbolName);
 
                     int intLibraryID = mvarCurrentLibraryID;
                     if (mvarParentLibraryID > 0)
@@ -906,11 +896,11 @@ namespace BellaVia
                     }
 
                     FenroVel.ComponentData oComponentData = new FenroVel.ComponentData("", null, 0);
-                    int intModelCodeID = oComponentData.getModelCodeIDbyModelCode(strsymblEq);
+                    int intModelCodeID = oComponentData.getModelCodeIDbyModelCode(strModelCode);
 
                     // The grid is rebound only when the delete reports success; otherwise it keeps
                     // showing the old link.
-                    if (oComponentData.DeleteModelCodeSymbolLink(intModelCodeID, tmpModelCode, intLibraryID))
+                    if (oComponentData.DeleteModelCodeSymbolLink(intModelCodeID, strSymbolName, intLibraryID))
                     {
                         PopulateLinkedModelsData(Conversions.ToString(dgvLinkedModels.Tag));
                     }
