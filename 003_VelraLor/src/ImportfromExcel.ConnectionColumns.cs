@@ -60,7 +60,7 @@ namespace VelraLor
                     {
                         if (columnsInExcel.Contains(key))
                         {
-                            columnsInExcel[columnsInExcel.IndexOf(key)] = MapProp[key] as string;
+                            columnsInExcel[columnsInExcel.IndexOf(key)] = MapProp[key];
                         }
                     }
                 }

@@ -406,8 +406,7 @@ namespace VelraLor
 
                 string errorMessage = "";
 
-                var tempVar = mvarComponentData.UpdateComponentData(Props, ID, ref errorMessage, CurrentUnit);
-                if ((bool)tempVar)
+                if (mvarComponentData.UpdateComponentData(Props, ID, ref errorMessage, CurrentUnit))
                 {
                     return true;
                 }
@@ -520,7 +519,7 @@ namespace VelraLor
                         {
                             if (i == (LinkedProps.Count - 1))
                             {
-                                Temp = (string)(Temp + " " + resManager.GetString("And") + " " + LinkedProps.Item(i).Name);
+                                Temp = Temp + " " + resManager.GetString("And") + " " + LinkedProps.Item(i).Name;
                             }
                             else if (i == 0)
                             {
@@ -543,8 +542,7 @@ namespace VelraLor
                     ComponentTypeWithPropertiesNotLinked.Add(resManager.GetString("MessageShown"), ComponentType);
                 }
 
-                var tempVar = mvarComponentData.InsertCompData(Props, CompTypeID, Conversions.ToInteger(StrApplicationID), CurrentUnit);
-                if ((bool)tempVar)
+                if (mvarComponentData.InsertCompData(Props, CompTypeID, Conversions.ToInteger(StrApplicationID), CurrentUnit))
                 {
                     return true;
                 }

@@ -29,12 +29,12 @@ public partial class ImportfromExcel : Form
                 {
                     checked
                     {
-                        for (int c = 0, loopTo = dgvModelList.Rows.Count - 1; c <= loopTo; c++)
+                        for (int rowIndex = 0, loopTo = dgvModelList.Rows.Count - 1; rowIndex <= loopTo; rowIndex++)
                         {
-                            dynamic tag = ((dynamic)dgvModelList.Rows[c].Cells[0].Value).Tag;
+                            dynamic tag = ((dynamic)dgvModelList.Rows[rowIndex].Cells[0].Value).Tag;
                             if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(tag, "green", false)))
                             {
-                                dgvModelList.Rows[c].Visible = true;
+                                dgvModelList.Rows[rowIndex].Visible = true;
                                 
                             }
                         }
@@ -48,12 +48,12 @@ public partial class ImportfromExcel : Form
                         currencyManager.SuspendBinding();
                         try
                         {
-                        for (int d = 0, loopTo1 = dgvModelList.Rows.Count - 1; d <= loopTo1; d++)
+                        for (int rowIndex = 0, loopTo1 = dgvModelList.Rows.Count - 1; rowIndex <= loopTo1; rowIndex++)
                         {
-                            dynamic tag = ((dynamic)dgvModelList.Rows[d].Cells[0].Value).Tag;
+                            dynamic tag = ((dynamic)dgvModelList.Rows[rowIndex].Cells[0].Value).Tag;
                             if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(tag, "green", false)))
                             {
-                                dgvModelList.Rows[d].Visible = false;
+                                dgvModelList.Rows[rowIndex].Visible = false;
                                 
                             }
                         }

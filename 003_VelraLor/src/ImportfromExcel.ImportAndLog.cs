@@ -54,9 +54,9 @@ namespace VelraLor
                 // down are walked between 1 and Count. Null entries are skipped rather than
                 // printed as blank lines.
                 var loopTo = NewModelsInExcelSheet.Count - 1;
-                for (int c = 0; c <= loopTo; c++) {
-                    if (NewModelsInExcelSheet[c] != null) {
-                        ErrorLog.WriteErrorLog(NewModelsInExcelSheet[c]);
+                for (int modelIndex = 0; modelIndex <= loopTo; modelIndex++) {
+                    if (NewModelsInExcelSheet[modelIndex] != null) {
+                        ErrorLog.WriteErrorLog(NewModelsInExcelSheet[modelIndex]);
                     }
                 }
             } else {
@@ -67,9 +67,9 @@ namespace VelraLor
             if (ExistingModelsInExcelSheet.Count > 0)
             {
                 var loopTo1 = ExistingModelsInExcelSheet.Count - 1;
-                for (int o = 0; o <= loopTo1; o++) {
-                    if (ExistingModelsInExcelSheet[o] != null) {
-                        ErrorLog.WriteErrorLog(ExistingModelsInExcelSheet[o]);
+                for (int modelIndex = 0; modelIndex <= loopTo1; modelIndex++) {
+                    if (ExistingModelsInExcelSheet[modelIndex] != null) {
+                        ErrorLog.WriteErrorLog(ExistingModelsInExcelSheet[modelIndex]);
                     }
                 }
             } else {
@@ -97,8 +97,8 @@ namespace VelraLor
                     ErrorLog.WriteErrorLog(resManager.GetString("FollowingComponentTypesDonTExistInTheHydrawLibrary"));
                 }
                 var loopTo3 = MissingCoponentTypesInExcelSheet.Count;
-                for (int by = 1; by <= loopTo3; by++) {
-                    ErrorLog.WriteErrorLog(ConvWinForms.ToString(MissingCoponentTypesInExcelSheet[by]));
+                for (int typeIndex = 1; typeIndex <= loopTo3; typeIndex++) {
+                    ErrorLog.WriteErrorLog(ConvWinForms.ToString(MissingCoponentTypesInExcelSheet[typeIndex]));
                 }
             }
 
@@ -107,8 +107,8 @@ namespace VelraLor
                 ErrorLog.WriteErrorLog(string.Empty);
                 ErrorLog.WriteErrorLog(resManager.GetString("InvalidPropertyValuesInTheExcelSheet"));
                 var loopTo4 = InvalidDatatypeInExcelSheet.Count;
-                for (int cc = 1; cc <= loopTo4; cc++) {
-                    ErrorLog.WriteErrorLog(ConvWinForms.ToString(InvalidDatatypeInExcelSheet[cc]));
+                for (int messageIndex = 1; messageIndex <= loopTo4; messageIndex++) {
+                    ErrorLog.WriteErrorLog(ConvWinForms.ToString(InvalidDatatypeInExcelSheet[messageIndex]));
                 }
             }
 
@@ -120,8 +120,8 @@ namespace VelraLor
                 // Walks from Count down to 1, so the most recently added item is printed first;
                 // with three entries the order is 3, 2, 1. The updated section below uses the same
                 // newest-first order.
-                for (int ce = loopTo5; ce >= 1; ce--) {
-                    ErrorLog.WriteErrorLog(ConvWinForms.ToString(NewModelsAdded[ce]));
+                for (int itemIndex = loopTo5; itemIndex >= 1; itemIndex--) {
+                    ErrorLog.WriteErrorLog(ConvWinForms.ToString(NewModelsAdded[itemIndex]));
                 }
             }
 
@@ -130,8 +130,8 @@ namespace VelraLor
                 ErrorLog.WriteErrorLog(string.Empty);
                 ErrorLog.WriteErrorLog(resManager.GetString("ModelsImportedIntoTheHydrawLibraryItemsUpdated"));
                 var loopTo6 = ModelsUpdated.Count;
-                for (int cf = loopTo6; cf >= 1; cf--) {
-                    ErrorLog.WriteErrorLog(ConvWinForms.ToString(ModelsUpdated[cf]));
+                for (int itemIndex = loopTo6; itemIndex >= 1; itemIndex--) {
+                    ErrorLog.WriteErrorLog(ConvWinForms.ToString(ModelsUpdated[itemIndex]));
                 }
             }
 
@@ -142,8 +142,8 @@ namespace VelraLor
                 // to a different model, in the order they were rejected.
                 ErrorLog.WriteErrorLog(resManager.GetString("FollowingItemsCannotBeAddedOrUpdatedBecauseTheyWouldCreateDuplicateModelCodes"));
                 var loopTo7 = ModelsLinkedToDiffrentPartNumber.Count;
-                for (int cg = 1; cg <= loopTo7; cg++) {
-                    ErrorLog.WriteErrorLog(ConvWinForms.ToString(ModelsLinkedToDiffrentPartNumber[cg]));
+                for (int itemIndex = 1; itemIndex <= loopTo7; itemIndex++) {
+                    ErrorLog.WriteErrorLog(ConvWinForms.ToString(ModelsLinkedToDiffrentPartNumber[itemIndex]));
                 }
             }
         }
@@ -174,8 +174,8 @@ namespace VelraLor
                     var loopTo = NewConnectionsAdded.Count;
                     // Entries are printed newest first, from Count down to 1, as in the other two
                     // sections.
-                    for (int e = loopTo; e >= 1; e--) {
-                        ErrorLogConn.WriteErrorLog(ConvWinForms.ToString(NewConnectionsAdded[e]));
+                    for (int itemIndex = loopTo; itemIndex >= 1; itemIndex--) {
+                        ErrorLogConn.WriteErrorLog(ConvWinForms.ToString(NewConnectionsAdded[itemIndex]));
                     }
                 }
 
@@ -188,8 +188,8 @@ namespace VelraLor
                         ErrorLogConn.WriteErrorLog($"{SelectedConnectorType}s {resManager.GetString("Updated")}  [ {resManager.GetString("Pressure")} ({pressureUnit}) - {resManager.GetString("NominalSize")} - {resManager.GetString("Material")}  ]");
                     }
                     var loopTo1 = ConnectionsUpdated.Count;
-                    for (int o = loopTo1; o >= 1; o--) {
-                        ErrorLogConn.WriteErrorLog(ConvWinForms.ToString(ConnectionsUpdated[o]));
+                    for (int itemIndex = loopTo1; itemIndex >= 1; itemIndex--) {
+                        ErrorLogConn.WriteErrorLog(ConvWinForms.ToString(ConnectionsUpdated[itemIndex]));
                     }
                 }
 
@@ -204,8 +204,8 @@ namespace VelraLor
                         ErrorLogConn.WriteErrorLog($"{resManager.GetString("ErrorOccurredWhileImporting")} {SelectedConnectorType}s - \n[ {resManager.GetString("Pressure")} ({pressureUnit}) - {resManager.GetString("NominalSize")} - {resManager.GetString("Material")}  ]");
                     }
                     var loopTo2 = NotImported.Count;
-                    for (int ad = loopTo2; ad >= 1; ad--) {
-                        ErrorLogConn.WriteErrorLog(ConvWinForms.ToString(NotImported[ad]));
+                    for (int itemIndex = loopTo2; itemIndex >= 1; itemIndex--) {
+                        ErrorLogConn.WriteErrorLog(ConvWinForms.ToString(NotImported[itemIndex]));
                     }
                 }
             } catch (Exception ex) {
@@ -242,18 +242,18 @@ namespace VelraLor
                             // index is offset by the used range start: for the first entry (o = 0)
                             // with UsedRangeColStartIndex = 2, ColumnNameFromIndex receives 3.
                             if (headerText == null) {
-                                headerText = resManager.GetString("BColumn") + " " + ColumnNameFromIndex((object)(o + 1 + UsedRangeColStartIndex)) + ")";
+                                headerText = resManager.GetString("BColumn") + " " + ColumnNameFromIndex(o + 1 + UsedRangeColStartIndex) + ")";
                             } else if (string.IsNullOrEmpty(headerText.Trim())) {
-                                headerText = resManager.GetString("BColumn") + " " + ColumnNameFromIndex((object)(o + 1 + UsedRangeColStartIndex)) + ")";
+                                headerText = resManager.GetString("BColumn") + " " + ColumnNameFromIndex(o + 1 + UsedRangeColStartIndex) + ")";
                             }
                             ChkListBoxSelectColumn.Items.Add(headerText, isSelectAll);
                         }
                     } else {
                         int loopLimit2 = strArrayColumnHeaders.Length - 1;
-                        for (int cf = 0; cf <= loopLimit2; cf++) {
+                        for (int columnIndex = 0; columnIndex <= loopLimit2; columnIndex++) {
                             // This uses the same offset as above, so the names follow the
                             // worksheet columns rather than the position in the grid.
-                            ChkListBoxSelectColumn.Items.Add(resManager.GetString("Column") + " " + ColumnNameFromIndex((object)(cf + 1 + UsedRangeColStartIndex)), isSelectAll);
+                            ChkListBoxSelectColumn.Items.Add(resManager.GetString("Column") + " " + ColumnNameFromIndex(columnIndex + 1 + UsedRangeColStartIndex), isSelectAll);
                         }
                     }
                 }
@@ -409,13 +409,13 @@ namespace VelraLor
                     connectorType = comboBoxConnectors.SelectedItem.ToString();
                     if (result == MsgBoxResult.Yes)
                     {
-                        for (int o = 0; o < dgvModelList.SelectedRows.Count; o++) {
-                            int rowIdx = dgvModelList.SelectedRows[o].Index;
+                        for (int selectedIndex = 0; selectedIndex < dgvModelList.SelectedRows.Count; selectedIndex++) {
+                            int rowIdx = dgvModelList.SelectedRows[selectedIndex].Index;
                             ProcessRow(connectorType, rowIdx);
                             // The value is computed before the row counter advances, so with 4
                             // selected rows the bar shows 0, 25, 50 and 75 and never reaches 100
                             // inside the loop.
-                            ProgressBarImport.Value = (int)System.Math.Round((double)o / dgvModelList.SelectedRows.Count * 100.0);
+                            ProgressBarImport.Value = (int)System.Math.Round((double)selectedIndex / dgvModelList.SelectedRows.Count * 100.0);
                             System.Windows.Forms.Application.DoEvents();
                         }
                         FinalizeImport();
@@ -436,8 +436,8 @@ namespace VelraLor
                 // This pass only checks. A single row with an empty component type stops the whole
                 // import before any row is saved, and the warning is worded by how many rows are
                 // selected.
-                for (int o = 0; o < dgvModelList.SelectedRows.Count; o++) {
-                    int rowIdx = dgvModelList.SelectedRows[o].Index;
+                for (int selectedIndex = 0; selectedIndex < dgvModelList.SelectedRows.Count; selectedIndex++) {
+                    int rowIdx = dgvModelList.SelectedRows[selectedIndex].Index;
                     ctype = ConvWinForms.ToString(dgvModelList.Rows[rowIdx].Cells["Component Type"].Value);
                     if (ctype == null || ctype.Length == 0)
                     {
@@ -477,8 +477,8 @@ namespace VelraLor
                     CurrencyManager dtBindingManager = (CurrencyManager)BindingContext[dgvModelList.DataSource];
                     dtBindingManager.SuspendBinding();
 
-                    for (int o = 0; o < dgvModelList.SelectedRows.Count; o++) {
-                        int rowIdx = dgvModelList.SelectedRows[o].Index;
+                    for (int selectedIndex = 0; selectedIndex < dgvModelList.SelectedRows.Count; selectedIndex++) {
+                        int rowIdx = dgvModelList.SelectedRows[selectedIndex].Index;
                         int rowIndex = rowIdx;
                         // isNewModel is passed by reference to the save and update calls; together
                         // with isSaved it decides how the row is marked below.
@@ -632,7 +632,7 @@ namespace VelraLor
                             dgvModelList.Rows[rowIndex].Cells[0].Value = My.Resources.Resources.NetErr;
                         }
 
-                        ProgressBarImport.Value = (int)System.Math.Round((double)o / dgvModelList.SelectedRows.Count * 100.0);
+                        ProgressBarImport.Value = (int)System.Math.Round((double)selectedIndex / dgvModelList.SelectedRows.Count * 100.0);
                         // DoEvents lets the grid and the progress bar repaint between rows.
                         System.Windows.Forms.Application.DoEvents();
                         System.Windows.Forms.Application.DoEvents();

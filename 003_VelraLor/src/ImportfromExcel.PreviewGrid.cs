@@ -40,7 +40,7 @@ public partial class ImportfromExcel : Form
             int applicationID = Conversions.ToInteger(StrApplicationID);
             // Every model code already in the library for the selected application is loaded. The
             // sheet's codes are compared against this list to tell new models from existing ones.
-            DataTable dataTable = (DataTable)(object)mvarComponentData.GetAllModelCodes(applicationID);
+            DataTable dataTable = mvarComponentData.GetAllModelCodes(applicationID);
             var modelCodeList = dataTable.AsEnumerable().Select(row => row.Field<string>("ModelCode")).ToList();
             List<string> headerList = new List<string>();
             // Header names are lowered and stripped of spaces so they can be compared with the
@@ -601,8 +601,8 @@ public partial class ImportfromExcel : Form
             // needs a non-null tag.
             if (dgvModelList.Columns[index].Tag.ToString().ToLowerInvariant() != "status" & dgvModelList.Columns[index].Tag.ToString().ToLowerInvariant() != "componenttype")
             {
-                bool flag = string.Equals(dgvModelList.Columns[index].Tag.ToString().ToUpper().Trim() ?? "", InternalName.ToUpper().Trim() ?? "");
-                if (flag)
+                bool isMatch = string.Equals(dgvModelList.Columns[index].Tag.ToString().ToUpper().Trim() ?? "", InternalName.ToUpper().Trim() ?? "");
+                if (isMatch)
                 {
                     // Subtracting 2 removes the two leading columns. Example: a match at grid
                     // index 4 returns 2.
@@ -623,8 +623,8 @@ public partial class ImportfromExcel : Form
         int cnt = DataGridViewMapProp.Rows.Count - 1;
         for (int index = 0; index <= cnt; index++)
         {
-            bool flag = string.Equals(DataGridViewMapProp.Rows[index].Cells[1].Value.ToString().Trim().ToUpper() ?? "", JalnoVikPropertyName.Trim().ToUpper() ?? "");
-            if (flag)
+            bool isMatch = string.Equals(DataGridViewMapProp.Rows[index].Cells[1].Value.ToString().Trim().ToUpper() ?? "", JalnoVikPropertyName.Trim().ToUpper() ?? "");
+            if (isMatch)
             {
                 return Conversions.ToString(DataGridViewMapProp.Rows[index].Cells[0].Value);
             }
@@ -641,8 +641,8 @@ public partial class ImportfromExcel : Form
         int cnt = oExcelTable.Columns.Count - 1;
         for (int index = 0; index <= cnt; index++)
         {
-            bool flag = string.Equals(oExcelTable.Rows[0][index].ToString().ToUpper().Trim() ?? "", ExcelColumnName.ToUpper().Trim() ?? "");
-            if (flag)
+            bool isMatch = string.Equals(oExcelTable.Rows[0][index].ToString().ToUpper().Trim() ?? "", ExcelColumnName.ToUpper().Trim() ?? "");
+            if (isMatch)
             {
                 return index;
             }
