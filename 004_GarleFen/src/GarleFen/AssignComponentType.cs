@@ -99,9 +99,9 @@ namespace GarleFen
 			InitializeComponent();
 
 			oApplicationType = oAppType;
-			string rStr = Text;
-			resManager.UpdateFromResourceFile(Controls, ref rStr);
-			Text = rStr;
+			string caption = Text;
+			resManager.UpdateFromResourceFile(Controls, ref caption);
+			Text = caption;
 		}
 
 

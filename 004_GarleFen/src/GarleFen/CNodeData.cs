@@ -97,9 +97,8 @@ namespace GarleFen
 			bool bRtnVal = false;
 
 			bRtnVal = false;
-			var strDB = strDatabasePath;
 
-			using (var mLibraryDB = new LibrariesData(strDB))
+			using (var mLibraryDB = new LibrariesData(strDatabasePath))
 			{
 				using (var oSymbolTable = mLibraryDB.GetSymbolDetailsByDrawingName(strDrawingName))
 				using (var oGenData = new HyDrawGenData())

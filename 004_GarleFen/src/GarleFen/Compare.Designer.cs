@@ -37,7 +37,7 @@ namespace GarleFen
                 byte[] bImageBytes;
                 using (System.IO.FileStream objFileStream = new System.IO.FileStream(FilePath, System.IO.FileMode.Open, System.IO.FileAccess.Read))
                 {
-                    bImageBytes = new byte[(int)(objFileStream.Length - 1 + 1)];
+                    bImageBytes = new byte[(int)objFileStream.Length];
                     objFileStream.Read(bImageBytes, 0, (int)objFileStream.Length);
                     objFileStream.Close();
                 }

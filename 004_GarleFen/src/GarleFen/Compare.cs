@@ -59,9 +59,9 @@ namespace GarleFen
             cLibraryName = LibraryName;
             // A property can't be passed by ref, so the title goes through a local and is written
             // back after localization.
-            string argctrl = this.Text;
-            ((ResManager)resManager).UpdateFromResourceFile(this.Controls, ref argctrl);
-            this.Text = argctrl;
+            string caption = this.Text;
+            ((ResManager)resManager).UpdateFromResourceFile(this.Controls, ref caption);
+            this.Text = caption;
         }
 
         /// <summary>
@@ -199,10 +199,10 @@ namespace GarleFen
             {
                 oldImage.Dispose();
             }
-            ImageData struc = oCollection[Indx];
+            ImageData symbol = oCollection[Indx];
             // Example: library root L, Path P and DrawingName D give L\P\Pgif\D.gif, so the Path
             // value names both the folder and its gif subfolder.
-            imagepath = strSymbolLibraryPath + "\\" + struc.Path + "\\" + struc.Path + "gif\\" + struc.DrawingName +
+            imagepath = strSymbolLibraryPath + "\\" + symbol.Path + "\\" + symbol.Path + "gif\\" + symbol.DrawingName +
                         ".gif";
             // When no GIF exists, PictureBox2 is left empty.
             Image oldLocalImage = PictureBox2.Image;
@@ -217,9 +217,8 @@ namespace GarleFen
                 byte[] bImageBytes;
                 using (FileStream objFileStream = new FileStream(imagepath, FileMode.Open, FileAccess.Read))
                 {
-                    // Length - 1 + 1 is just Length, so the whole file is read into the buffer in one
-                    // Read call.
-                    bImageBytes = new byte[(int)(objFileStream.Length - 1 + 1)];
+                    // The whole file is read into the buffer in one Read call.
+                    bImageBytes = new byte[(int)objFileStream.Length];
                     objFileStream.Read(bImageBytes, 0, (int)objFileStream.Length);
                 }
                 MemoryStream ms1 = new MemoryStream(bImageBytes);
@@ -243,22 +242,22 @@ namespace GarleFen
         public void ReplaceItemsAndUpdate()
         {
             List<string> drnames = new List<string>();
-            int Count_1;
-            for (Count_1 = 0; Count_1 <= ImageDataCollection.Count - 1; Count_1++)
+            int libraryIndex;
+            for (libraryIndex = 0; libraryIndex <= ImageDataCollection.Count - 1; libraryIndex++)
             {
-                if (ImageDataCollection[Count_1].DrawingName == oCollection[SelCount].DrawingName)
+                if (ImageDataCollection[libraryIndex].DrawingName == oCollection[SelCount].DrawingName)
                 {
                     // Symbols the user edited need a Yes/No confirmation first. Any answer other
                     // than Yes leaves the symbol, its image and the Replace button untouched.
-                    if (ImageDataCollection[Count_1].IsUserModify)
+                    if (ImageDataCollection[libraryIndex].IsUserModify)
                     {
-                        object StrMsg;
-                        Object LibraryList;
-                        StrMsg = ((dynamic)resManager).GetString("IfYouReplaceSymbolsThatYouModifiedThenYouWillPermanentlyLoseYourModificationsAreYouSureYouWantToReplaceTheSymbols");
-                        StrMsg = Conversions.ToString(StrMsg);
-                        LibraryList = MsgBoxStyle.YesNo | MsgBoxStyle.DefaultButton2;
-                        Object _predefinedDialogResult = Interaction.MsgBox(StrMsg, (MsgBoxStyle)Conversions.ToInteger(LibraryList), PublicModule.DialogCaption);
-                        if (Operators.ConditionalCompareObjectEqual(_predefinedDialogResult, MsgBoxResult.Yes, false))
+                        object prompt;
+                        Object buttons;
+                        prompt = ((dynamic)resManager).GetString("IfYouReplaceSymbolsThatYouModifiedThenYouWillPermanentlyLoseYourModificationsAreYouSureYouWantToReplaceTheSymbols");
+                        prompt = Conversions.ToString(prompt);
+                        buttons = MsgBoxStyle.YesNo | MsgBoxStyle.DefaultButton2;
+                        Object answer = Interaction.MsgBox(prompt, (MsgBoxStyle)Conversions.ToInteger(buttons), PublicModule.DialogCaption);
+                        if (Operators.ConditionalCompareObjectEqual(answer, MsgBoxResult.Yes, false))
                         {
                             drnames.Add(oCollection[SelCount].DrawingName);
                             GetDrawingNameForPictureboxSymbol(drnames);
@@ -410,10 +409,10 @@ namespace GarleFen
                 // Clone copies the table's columns but none of its rows, so the update table ends
                 // up holding only the selected symbol's row.
                 PublicModule.PageDataTableWithUpdates = PublicModule.ModifiedSymbolDT.Clone();
-                DataRow[] dr = PublicModule.ModifiedSymbolDT.Select("DrawingName='" + DrgNamesColl[0].Replace("'", "''") + "'");
+                DataRow[] symbolRows = PublicModule.ModifiedSymbolDT.Select("DrawingName='" + DrgNamesColl[0].Replace("'", "''") + "'");
                 // Takes the first row matched by the filter. An empty result throws here.
-                DataRow edr = (DataRow)dr.GetValue(0);
-                PublicModule.PageDataTableWithUpdates.Rows.Add(edr.ItemArray);
+                DataRow symbolRow = (DataRow)symbolRows.GetValue(0);
+                PublicModule.PageDataTableWithUpdates.Rows.Add(symbolRow.ItemArray);
                 PublicModule.SaveFilesAndUpdateDatabaseModuleForSelected(DrgNamesColl, ref ImageDataCollection);
                 // Both this early exit and the code that follows close the client. The early
                 // return only skips the second check.
@@ -449,7 +448,7 @@ namespace GarleFen
         /// </summary>
         public void CmpLnkLabelDetails_LinkClicked(object sender, LinkLabelLinkClickedEventArgs e)
         {
-            string ObjectStatusImage;
+            string status;
 
             ComponentData oComponentData = new ComponentData(string.Empty, null);
             string ModifiedBy;
@@ -467,9 +466,9 @@ namespace GarleFen
                         {
                             if (ImageDataCollection[j].DrawingName == oCollection[i].DrawingName)
                             {
-                                System.DateTime datembreoverdesc = oLibraryData.GetDateModifiedOfSelectedItem(oCollection[i].DrawingName);
-                                System.DateTime datecreo = oLibraryData.GetVESTModifiedOfSelectedItem(oCollection[i].DrawingName);
-                                string ofilename = oCollection[i].DrawingName + ".dwg";
+                                System.DateTime dateModified = oLibraryData.GetDateModifiedOfSelectedItem(oCollection[i].DrawingName);
+                                System.DateTime vestModified = oLibraryData.GetVESTModifiedOfSelectedItem(oCollection[i].DrawingName);
+                                string fileName = oCollection[i].DrawingName + ".dwg";
                                 // int.Parse throws if the stored component type ID is not an
                                 // integer.
                                 int componenttypeid = int.Parse(oLibraryData.GetComponentTypeID(oCollection[i].DrawingName));
@@ -488,19 +487,19 @@ namespace GarleFen
                                 // gives the fixed alternative status.
                                 if (ModifiedBy == "NONE")
                                 {
-                                    ObjectStatusImage = "NONE";
+                                    status = "NONE";
                                 }
                                 else
                                 {
-                                    ObjectStatusImage = "VEST";
+                                    status = "VEST";
                                 }
 
                                 // Either outcome of this comparison builds and shows the same
                                 // dialog with the same values.
-                                if (DateTime.Compare(datecreo, datembreoverdesc) == 0)
+                                if (DateTime.Compare(vestModified, dateModified) == 0)
                                 {
-                                    LinkLabelDetails oLinklabelDetails = new LinkLabelDetails(ObjectStatusImage,
-                                        datembreoverdesc, ModifiedBy, ofilename, Component, Location, datecreo, DateCreated);
+                                    LinkLabelDetails oLinklabelDetails = new LinkLabelDetails(status,
+                                        dateModified, ModifiedBy, fileName, Component, Location, vestModified, DateCreated);
                                     oLinklabelDetails.EnterValues();
                                     oLinklabelDetails.Location = MousePosition;
                                     oLinklabelDetails.ShowDialog();
@@ -509,8 +508,8 @@ namespace GarleFen
                                 }
                                 else
                                 {
-                                    LinkLabelDetails oLinklabelDetails = new LinkLabelDetails(ObjectStatusImage,
-                                        datembreoverdesc, ModifiedBy, ofilename, Component, Location, datecreo, DateCreated);
+                                    LinkLabelDetails oLinklabelDetails = new LinkLabelDetails(status,
+                                        dateModified, ModifiedBy, fileName, Component, Location, vestModified, DateCreated);
                                     oLinklabelDetails.EnterValues();
                                     oLinklabelDetails.Location = MousePosition;
                                     oLinklabelDetails.ShowDialog();
@@ -530,16 +529,16 @@ namespace GarleFen
                             ModifiedBy = oLibraryData.GetModifiedByOfSelectedItem(oCollection[i].DrawingName);
                             if (ModifiedBy == "NONE")
                             {
-                                ObjectStatusImage = "NONE";
+                                status = "NONE";
                             }
                             else
                             {
-                                ObjectStatusImage = "VEST";
+                                status = "VEST";
                             }
 
-                            System.DateTime datecreo = oLibraryData.GetVESTModifiedOfSelectedItem(oCollection[i].DrawingName);
-                            System.DateTime datembreoverdesc = oLibraryData.GetDateModifiedOfSelectedItem(oCollection[i].DrawingName);
-                            string ofilename = oCollection[i].DrawingName + ".dwg";
+                            System.DateTime vestModified = oLibraryData.GetVESTModifiedOfSelectedItem(oCollection[i].DrawingName);
+                            System.DateTime dateModified = oLibraryData.GetDateModifiedOfSelectedItem(oCollection[i].DrawingName);
+                            string fileName = oCollection[i].DrawingName + ".dwg";
                             int componenttypeid = int.Parse(oLibraryData.GetComponentTypeID(oCollection[i].DrawingName));
                             string Component = oComponentData.GetCompTypeFromCompTypeID(componenttypeid);
                             System.DateTime DateCreated = oLibraryData.GetDateCreatedOfSelectedItem(oCollection[i].DrawingName);
@@ -547,8 +546,8 @@ namespace GarleFen
                             string Location = PublicModule.oUtility.SymbolLibraryPath + "\\\r\n" + cLibraryName +
                                               "\\Symbols\\" + Path + "\\" + Path + "dwg\\\r\n" +
                                               oCollection[i].DrawingName + ".dwg";
-                            LinkLabelDetails oLinklabelDetails = new LinkLabelDetails(ObjectStatusImage, datembreoverdesc,
-                                ModifiedBy, ofilename, Component, Location, datecreo, DateCreated);
+                            LinkLabelDetails oLinklabelDetails = new LinkLabelDetails(status, dateModified,
+                                ModifiedBy, fileName, Component, Location, vestModified, DateCreated);
                             oLinklabelDetails.EnterValues();
                             oLinklabelDetails.Location = MousePosition;
                             oLinklabelDetails.ShowDialog();
@@ -573,11 +572,11 @@ namespace GarleFen
         /// </summary>
         private void CmpLnkLblDetailsMod_LinkClicked(object sender, LinkLabelLinkClickedEventArgs e)
         {
-            string ObjectStatusImage;
+            string status;
             PublicFunctions oPublicFunction = new PublicFunctions();
             string ModifiedBy;
-            DataRow[] dr;
-            DataRow edr;
+            DataRow[] serverRows;
+            DataRow serverRow;
 
             int i;
             for (i = 0; i <= ImageDataCollection.Count - 1; i++)
@@ -586,32 +585,32 @@ namespace GarleFen
                 {
                     if (ImageDataCollection[i].IsUserModify)
                     {
-                        dr = PublicModule.ServerDataTable.Select("DrawingName='" +
+                        serverRows = PublicModule.ServerDataTable.Select("DrawingName='" +
                                                                  ImageDataCollection[i].DrawingName.Replace("'", "''") + "'");
                         // An empty Select result throws here, because GetValue(0) needs at least
                         // one row.
-                        edr = (DataRow)dr.GetValue(0);
-                        System.DateTime datembreoverdesc = Conversions.ToDate(edr["DateModified"]);
-                        System.DateTime datecreo = Conversions.ToDate(edr["VESTModified"]);
-                        string ofilename = ImageDataCollection[i].DrawingName + ".dwg";
+                        serverRow = (DataRow)serverRows.GetValue(0);
+                        System.DateTime dateModified = Conversions.ToDate(serverRow["DateModified"]);
+                        System.DateTime vestModified = Conversions.ToDate(serverRow["VESTModified"]);
+                        string fileName = ImageDataCollection[i].DrawingName + ".dwg";
 
-                        int componenttypeid = Conversions.ToInteger(edr["ComponentTypeID"]);
+                        int componenttypeid = Conversions.ToInteger(serverRow["ComponentTypeID"]);
 
-                        int appid = Conversions.ToInteger(edr["ApplicationID"]);
+                        int appid = Conversions.ToInteger(serverRow["ApplicationID"]);
                         string Component = string.Empty;
                         // Component is filled through the ref argument from the type ID and
                         // application ID taken from the row.
                         PublicModule.ComponentTypesFromComponentIDAndAppID(componenttypeid, appid.ToString(), ref Component);
 
-                        System.DateTime DateCreated = Conversions.ToDate(edr["DateCreated"]);
-                        string Path = Conversions.ToString(edr["Path"]);
+                        System.DateTime DateCreated = Conversions.ToDate(serverRow["DateCreated"]);
+                        string Path = Conversions.ToString(serverRow["Path"]);
                         string Location = "symbollibrary.example";
 
                         ModifiedBy = "VEST";
-                        ObjectStatusImage = "VEST";
+                        status = "VEST";
 
-                        LinkLabelDetails oLinklabelDetails = new LinkLabelDetails(ObjectStatusImage, datembreoverdesc,
-                            ModifiedBy, ofilename, Component, Location, datecreo, DateCreated);
+                        LinkLabelDetails oLinklabelDetails = new LinkLabelDetails(status, dateModified,
+                            ModifiedBy, fileName, Component, Location, vestModified, DateCreated);
                         oLinklabelDetails.EnterValues();
                         oLinklabelDetails.Location = MousePosition;
                         oLinklabelDetails.ShowDialog();
@@ -620,28 +619,28 @@ namespace GarleFen
                     }
                     else
                     {
-                        dr = PublicModule.ServerDataTable.Select("DrawingName='" +
+                        serverRows = PublicModule.ServerDataTable.Select("DrawingName='" +
                                                                  ImageDataCollection[i].DrawingName.Replace("'", "''") + "'");
-                        edr = (DataRow)dr.GetValue(0);
-                        System.DateTime datembreoverdesc = Conversions.ToDate(edr["DateModified"]);
-                        System.DateTime datecreo = Conversions.ToDate(edr["VESTModified"]);
-                        string ofilename = ImageDataCollection[i].DrawingName + ".dwg";
+                        serverRow = (DataRow)serverRows.GetValue(0);
+                        System.DateTime dateModified = Conversions.ToDate(serverRow["DateModified"]);
+                        System.DateTime vestModified = Conversions.ToDate(serverRow["VESTModified"]);
+                        string fileName = ImageDataCollection[i].DrawingName + ".dwg";
 
-                        int componenttypeid = Conversions.ToInteger(edr["ComponentTypeID"]);
+                        int componenttypeid = Conversions.ToInteger(serverRow["ComponentTypeID"]);
 
-                        int appid = Conversions.ToInteger(edr["ApplicationID"]);
+                        int appid = Conversions.ToInteger(serverRow["ApplicationID"]);
                         string Component = string.Empty;
                         PublicModule.ComponentTypesFromComponentIDAndAppID(componenttypeid, appid.ToString(), ref Component);
 
-                        System.DateTime DateCreated = Conversions.ToDate(edr["DateCreated"]);
-                        string Path = Conversions.ToString(edr["Path"]);
+                        System.DateTime DateCreated = Conversions.ToDate(serverRow["DateCreated"]);
+                        string Path = Conversions.ToString(serverRow["Path"]);
                         string Location = "symbollibrary.example";
 
                         ModifiedBy = "VEST";
-                        ObjectStatusImage = "VEST";
+                        status = "VEST";
 
-                        LinkLabelDetails oLinklabelDetails = new LinkLabelDetails(ObjectStatusImage, datembreoverdesc,
-                            ModifiedBy, ofilename, Component, Location, datecreo, DateCreated);
+                        LinkLabelDetails oLinklabelDetails = new LinkLabelDetails(status, dateModified,
+                            ModifiedBy, fileName, Component, Location, vestModified, DateCreated);
                         oLinklabelDetails.EnterValues();
                         oLinklabelDetails.Location = MousePosition;
                         oLinklabelDetails.ShowDialog();

@@ -53,9 +53,9 @@ namespace GarleFen
         {
             // A property cannot be passed by ref, so the title goes through a local and is written
             // back.
-            string d = this.Text;
-            MyResManager.UpdateFromResourceFile(this.Controls, ref d);
-            this.Text = d;
+            string caption = this.Text;
+            MyResManager.UpdateFromResourceFile(this.Controls, ref caption);
+            this.Text = caption;
         }
     }
 }

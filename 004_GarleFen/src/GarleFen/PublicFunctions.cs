@@ -63,7 +63,7 @@ namespace GarleFen
 		}
 		public bool Testing()
 		{
-			bool result = Conversions.ToBoolean(false);
+			bool result = false;
 			return result;
 		}
 		public void CloseClient()
@@ -140,7 +140,7 @@ namespace GarleFen
 			}
 			catch (Exception eX)
 			{
-				PublicModule.log(Conversions.ToString("exc : " + client.State));
+				PublicModule.log("exc : " + client.State);
 				PublicModule.ExceptionOccurred = Conversions.ToBoolean(1);
 				PublicModule.ServiceEx = eX;
 				return 0;

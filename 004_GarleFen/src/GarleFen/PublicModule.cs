@@ -155,7 +155,7 @@ namespace GarleFen
 		{
 			try
 			{
-				DataRow[] array;
+				DataRow[] matchingRows;
 				if (Conversions.ToDouble(ApplicationID) == 1.0)
 				{
 					List<DataRow> list = new List<DataRow>();
@@ -167,7 +167,7 @@ namespace GarleFen
 							list.Add(dataRow);
 						}
 					}
-					array = list.ToArray();
+					matchingRows = list.ToArray();
 				}
 				else if (Conversions.ToDouble(ApplicationID) == 2.0)
 				{
@@ -180,7 +180,7 @@ namespace GarleFen
 							list2.Add(dataRow2);
 						}
 					}
-					array = list2.ToArray();
+					matchingRows = list2.ToArray();
 				}
 				else
 				{
@@ -193,13 +193,13 @@ namespace GarleFen
 							list3.Add(dataRow3);
 						}
 					}
-					array = list3.ToArray();
+					matchingRows = list3.ToArray();
 				}
 				// ToArray never returns null, so the lookup always tries element 0.
-				if (array != null)
+				if (matchingRows != null)
 				{
-					DataRow dataRow4 = (DataRow)array.GetValue(0);
-					ComponentType = Conversions.ToString(dataRow4["ComponentType"]);
+					DataRow typeRow = (DataRow)matchingRows.GetValue(0);
+					ComponentType = Conversions.ToString(typeRow["ComponentType"]);
 				}
 			}
 			catch (Exception ex)
@@ -249,10 +249,10 @@ namespace GarleFen
 		private static void SaveSelectedImageFiles(List<string> DrgNamesColl, ref BindingList<ImageData> SelectedImageColl)
 		{
 			string filePath;
-			object arg = Interaction.CreateObject("Scripting.FileSystemObject");
+			object fileSystem = Interaction.CreateObject("Scripting.FileSystemObject");
 			Application.DoEvents();
-			int num = SelectedImageColl.Count - 1;
-			for (int i = 0; i <= num; i++)
+			int lastIndex = SelectedImageColl.Count - 1;
+			for (int i = 0; i <= lastIndex; i++)
 			{
 				ImageData imageData = SelectedImageColl[i];
 				if (DrgNamesColl[0].ToString() != imageData.DrawingName)
@@ -273,7 +273,7 @@ namespace GarleFen
 					break;
 				}
 				object path = strSymbolLibraryPath + "\\" + imageData.Path + "\\" + imageData.Path + "gif";
-				if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(NewLateBinding.LateGet(arg, null, "FolderExists", new object[1] { path }, null, null, null), true, false)))
+				if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(NewLateBinding.LateGet(fileSystem, null, "FolderExists", new object[1] { path }, null, null, null), true, false)))
 				{
 					SaveFiles(filePath, imageData.Image);
 					break;
@@ -298,10 +298,10 @@ namespace GarleFen
 		private static void SaveImageFiles(List<string> DrgNamesColl)
 		{
 			string filePath;
-			object arg = Interaction.CreateObject("Scripting.FileSystemObject");
+			object fileSystem = Interaction.CreateObject("Scripting.FileSystemObject");
 			Application.DoEvents();
-			int num = SelectedFolderImageDataCol.Count - 1;
-			for (int i = 0; i <= num; i++)
+			int lastIndex = SelectedFolderImageDataCol.Count - 1;
+			for (int i = 0; i <= lastIndex; i++)
 			{
 				ImageData imageData = SelectedFolderImageDataCol[i];
 				if (DrgNamesColl[0].ToString() != imageData.DrawingName)
@@ -320,7 +320,7 @@ namespace GarleFen
 					break;
 				}
 				object path = strSymbolLibraryPath + "\\" + imageData.Path + "\\" + imageData.Path + "gif";
-				if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(NewLateBinding.LateGet(arg, null, "FolderExists", new object[1] { path }, null, null, null), true, false)))
+				if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(NewLateBinding.LateGet(fileSystem, null, "FolderExists", new object[1] { path }, null, null, null), true, false)))
 				{
 					SaveFiles(filePath, imageData.Image);
 					break;
@@ -345,10 +345,10 @@ namespace GarleFen
 			{
 				return;
 			}
-			object arg = Interaction.CreateObject("Scripting.FileSystemObject");
-			if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(NewLateBinding.LateGet(arg, null, "FolderExists", new object[1] { path }, null, null, null), false, false)))
+			object fileSystem = Interaction.CreateObject("Scripting.FileSystemObject");
+			if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(NewLateBinding.LateGet(fileSystem, null, "FolderExists", new object[1] { path }, null, null, null), false, false)))
 			{
-				NewLateBinding.LateCall(arg, null, "CreateFolder", new object[1] { path }, null, null, null, true);
+				NewLateBinding.LateCall(fileSystem, null, "CreateFolder", new object[1] { path }, null, null, null, true);
 			}
 		}
 
@@ -407,10 +407,10 @@ namespace GarleFen
 		private static void SaveDwgFiles(List<string> DrgNamesColl)
 		{
 			string filePath;
-			object arg = Interaction.CreateObject("Scripting.FileSystemObject");
+			object fileSystem = Interaction.CreateObject("Scripting.FileSystemObject");
 			Application.DoEvents();
-			int num = VisioDataCollection.Count - 1;
-			for (int i = 0; i <= num; i++)
+			int lastIndex = VisioDataCollection.Count - 1;
+			for (int i = 0; i <= lastIndex; i++)
 			{
 				VisioFilesData visioFilesData = VisioDataCollection[i];
 				filePath = strSymbolLibraryPath + "\\" + visioFilesData.Path + "\\" + visioFilesData.Path + "dwg\\" + visioFilesData.Drawingname + ".dwg";
@@ -424,7 +424,7 @@ namespace GarleFen
 					continue;
 				}
 				object path = strSymbolLibraryPath + "\\" + visioFilesData.Path + "\\" + visioFilesData.Path + "dwg";
-				if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(NewLateBinding.LateGet(arg, null, "FolderExists", new object[1] { path }, null, null, null), true, false)))
+				if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(NewLateBinding.LateGet(fileSystem, null, "FolderExists", new object[1] { path }, null, null, null), true, false)))
 				{
 					SaveFiles(filePath, visioFilesData.VisioFile);
 					continue;
@@ -446,13 +446,13 @@ namespace GarleFen
 		{
 			try
 			{
-				DataRow[] array = PageDataTableWithUpdates.Select("DrawingName='" + DrgNamesColl[0].ToString().Replace("'", "''") + "'");
-				if (array.Length != 0)
+				DataRow[] pageRows = PageDataTableWithUpdates.Select("DrawingName='" + DrgNamesColl[0].ToString().Replace("'", "''") + "'");
+				if (pageRows.Length != 0)
 				{
-					DataRow dataRow = (DataRow)array.GetValue(0);
-					int serverComponentTypeID = Conversions.ToInteger(dataRow["ComponentTypeID"]);
-					int applicationID = Conversions.ToInteger(dataRow["ApplicationID"]);
-					if (!ValidateAndAssignComponentType(ref dataRow, serverComponentTypeID, applicationID))
+					DataRow pageRow = (DataRow)pageRows.GetValue(0);
+					int serverComponentTypeID = Conversions.ToInteger(pageRow["ComponentTypeID"]);
+					int applicationID = Conversions.ToInteger(pageRow["ApplicationID"]);
+					if (!ValidateAndAssignComponentType(ref pageRow, serverComponentTypeID, applicationID))
 					{
 						return false;
 					}
@@ -473,76 +473,76 @@ namespace GarleFen
 		/// </summary>
 		private static void UpdateMenuDataTable(List<string> DrgNamesColl)
 		{
-			DataRow[] array;
+			DataRow[] pageRows;
 			string parentNodeId = "";
-			string text;
+			string folderId;
 			string nodeName;
-			int num;
+			int parentId;
 			int sortOrder;
 			bool isStackable;
-			int num2;
+			int localRowCount;
 			DataRow dataRow;
-			DataRow[] array2;
+			DataRow[] menuRows;
 			Collection collection = new Collection();
-			bool flag = true;
-			array = PageDataTableWithUpdates.Select("DrawingName='" + DrgNamesColl[0].ToString().Replace("'", "''") + "'");
-			if (array.Length != 0)
+			bool keepWalking = true;
+			pageRows = PageDataTableWithUpdates.Select("DrawingName='" + DrgNamesColl[0].ToString().Replace("'", "''") + "'");
+			if (pageRows.Length != 0)
 			{
-				dataRow = (DataRow)array.GetValue(0);
+				dataRow = (DataRow)pageRows.GetValue(0);
 				int ComponentTypeID = Conversions.ToInteger(dataRow["ComponentTypeID"]);
 				parentNodeId = dataRow["NodeID"].ToString();
-				array2 = tempMenuDataTable.Select("NodeID = '" + parentNodeId + "'");
-				dataRow = (DataRow)array2.GetValue(0);
-				text = dataRow["FolderID"].ToString();
+				menuRows = tempMenuDataTable.Select("NodeID = '" + parentNodeId + "'");
+				dataRow = (DataRow)menuRows.GetValue(0);
+				folderId = dataRow["FolderID"].ToString();
 				// The VB Collection is 1-based, so after the walk, item 1 is the drawing's own
 				// folder and item Count is the highest one reached.
-				while (flag)
+				while (keepWalking)
 				{
-					collection.Add(text);
-					num2 = oLibraryData.GetRowCountInMenuData(text);
-					if (num2 > 0)
+					collection.Add(folderId);
+					localRowCount = oLibraryData.GetRowCountInMenuData(folderId);
+					if (localRowCount > 0)
 					{
-						flag = false;
+						keepWalking = false;
 						break;
 					}
-					array2 = tempMenuDataTable.Select("FolderID='" + text + "'");
-					dataRow = (DataRow)array2.GetValue(0);
-					num = Conversions.ToInteger(dataRow["ParentID"]);
-					if (num == 0)
+					menuRows = tempMenuDataTable.Select("FolderID='" + folderId + "'");
+					dataRow = (DataRow)menuRows.GetValue(0);
+					parentId = Conversions.ToInteger(dataRow["ParentID"]);
+					if (parentId == 0)
 					{
 						break;
 					}
-					array2 = tempMenuDataTable.Select( "NodeID = '" + num + "'");
-					dataRow = (DataRow)array2.GetValue(0);
-					text = dataRow["FolderID"].ToString();
+					menuRows = tempMenuDataTable.Select( "NodeID = '" + parentId + "'");
+					dataRow = (DataRow)menuRows.GetValue(0);
+					folderId = dataRow["FolderID"].ToString();
 				}
 				// Going from Count down to 1 means each folder's parent already exists locally by
 				// the time the folder is added, either from before or from the previous iteration.
-				for (int num3 = collection.Count; num3 >= 1; num3--)
+				for (int folderIndex = collection.Count; folderIndex >= 1; folderIndex--)
 				{
-					num2 = oLibraryData.GetRowCountInMenuData(collection[num3].ToString());
-					if (num2 > 0)
+					localRowCount = oLibraryData.GetRowCountInMenuData(collection[folderIndex].ToString());
+					if (localRowCount > 0)
 					{
 						continue;
 					}
 					// The parent is the local node of the next-higher collected folder. The
 					// topmost collected folder only gets here when it is missing locally, which
 					// means the walk ended at ParentID 0, so it becomes a root with parent 0.
-					if (num3 < collection.Count)
+					if (folderIndex < collection.Count)
 					{
-						num = oLibraryData.GetNodeIdFromMenuData(collection[num3 + 1].ToString());
+						parentId = oLibraryData.GetNodeIdFromMenuData(collection[folderIndex + 1].ToString());
 					}
 					else
 					{
-						num = 0;
+						parentId = 0;
 					}
-					array2 = tempMenuDataTable.Select("FolderID='" + collection[num3].ToString() + "'");
-					dataRow = (DataRow)array2.GetValue(0);
+					menuRows = tempMenuDataTable.Select("FolderID='" + collection[folderIndex].ToString() + "'");
+					dataRow = (DataRow)menuRows.GetValue(0);
 					parentNodeId = Conversions.ToString(dataRow["NodeID"]);
 					nodeName = Conversions.ToString(dataRow["NodeName"]);
 					isStackable = Conversions.ToBoolean(dataRow["IsStackable"]);
 					sortOrder = Conversions.ToInteger(dataRow["SortOrder"]);
-					text = dataRow["FolderID"].ToString();
+					folderId = dataRow["FolderID"].ToString();
 					// Finds the server sibling with the largest SortOrder below this folder's and
 					// places the new folder right after its local position. For example, if that
 					// sibling's local sort order is 4, items below 4 are shifted and the new
@@ -553,12 +553,12 @@ namespace GarleFen
 					if (source.Count() > 0)
 					{
 						dataRow = source.First();
-						string text2 = dataRow["FolderID"].ToString();
-						sortOrder = oLibraryData.GetMenuSortOrder(oLibraryData.GetNodeIdFromMenuData(text2));
-						oLibraryData.MakeSpaceForMenuBelow(sortOrder, num);
+						string siblingFolderId = dataRow["FolderID"].ToString();
+						sortOrder = oLibraryData.GetMenuSortOrder(oLibraryData.GetNodeIdFromMenuData(siblingFolderId));
+						oLibraryData.MakeSpaceForMenuBelow(sortOrder, parentId);
 						sortOrder++;
 					}
-					oLibraryData.AddMenuItem(num, nodeName, isStackable, sortOrder, text);
+					oLibraryData.AddMenuItem(parentId, nodeName, isStackable, sortOrder, folderId);
 				}
 				collection.Clear();
 			}
@@ -577,8 +577,8 @@ namespace GarleFen
 			{
 				ComponentData componentData = new ComponentData("");
 				DataRow dataRow = null;
-				string text = string.Empty;
-				int num = 0;
+				string serverTypeName = string.Empty;
+				int localComponentTypeID = 0;
 				DataTable dataTable;
 				switch (applicationID)
 				{
@@ -603,12 +603,12 @@ namespace GarleFen
 				}
 				try
 				{
-					DataRow[] array = dataTable2.Select("ComponentTypeID='" + serverComponentTypeID + "'");
-					if (array.Length != 0)
+					DataRow[] matchingRows = dataTable2.Select("ComponentTypeID='" + serverComponentTypeID + "'");
+					if (matchingRows.Length != 0)
 					{
-						dataRow = array[0];
-						text = ((oUtility.Language == "it-IT" && dataRow.Table.Columns.Contains( "ComponentType_IT")) ? Conversions.ToString(dataRow["ComponentType_IT"]) : Conversions.ToString(dataRow["ComponentType"]));
-						text = text.Trim();
+						dataRow = matchingRows[0];
+						serverTypeName = ((oUtility.Language == "it-IT" && dataRow.Table.Columns.Contains( "ComponentType_IT")) ? Conversions.ToString(dataRow["ComponentType_IT"]) : Conversions.ToString(dataRow["ComponentType"]));
+						serverTypeName = serverTypeName.Trim();
 					}
 				}
 				catch (Exception ex)
@@ -618,22 +618,22 @@ namespace GarleFen
 				}
 				// A name that was not found stays empty, and the call is then made with an empty
 				// type name.
-				num = componentData.GetCompTypeIDFromCompType(text, applicationID);
-				if (num == 0 || num != serverComponentTypeID)
+				localComponentTypeID = componentData.GetCompTypeIDFromCompType(serverTypeName, applicationID);
+				if (localComponentTypeID == 0 || localComponentTypeID != serverComponentTypeID)
 				{
-					Collection collection = new Collection
+					Collection typeNames = new Collection
 					{
-						{ text, text }
+						{ serverTypeName, serverTypeName }
 					};
-					Collection collection2 = new Collection();
+					Collection assignedTypeIDs = new Collection();
 					AssignComponentType.SetResourceManager(new VestLocalization.ResManager());
 					AssignComponentType assignComponentType = new AssignComponentType(applicationID);
-					// On success, collection2 holds the chosen ID under the type name. That ID is
+					// On success, assignedTypeIDs holds the chosen ID under the type name. That ID is
 					// written into the shared page row, so UpdatePageDataTable saves the
 					// reassigned ID rather than the server one.
-					if (assignComponentType.AssignComponentTypes(ref collection2, applicationID, collection, null))
+					if (assignComponentType.AssignComponentTypes(ref assignedTypeIDs, applicationID, typeNames, null))
 					{
-						pageDataRow["ComponentTypeID"] = collection2[text];
+						pageDataRow["ComponentTypeID"] = assignedTypeIDs[serverTypeName];
 						componentData.Dispose();
 						return true;
 					}
@@ -657,38 +657,38 @@ namespace GarleFen
 		/// </summary>
 		private static void UpdatePageDataTable(DataTable PageTable, List<string> DrgNamesColl)
 		{
-			string text = "VEST";
+			string modifiedBy = "VEST";
 			System.DateTime now = System.DateTime.Now;
 			Application.DoEvents();
-			DataRow[] array = PageDataTableWithUpdates.Select("DrawingName='" + DrgNamesColl[0].ToString().Replace("'", "''") + "'");
-			if (array.Length != 0)
+			DataRow[] pageRows = PageDataTableWithUpdates.Select("DrawingName='" + DrgNamesColl[0].ToString().Replace("'", "''") + "'");
+			if (pageRows.Length != 0)
 			{
-				DataRow dataRow = (DataRow)array.GetValue(0);
-				DataRow[] array2 = tempMenuDataTable.Select("NodeID = '" + dataRow["NodeID"].ToString().Replace("'", "''") + "'");
-				DataRow dataRow2 = (DataRow)array2.GetValue(0);
-				string text2 = dataRow2["FolderID"].ToString();
-				int nodeIdFromMenuData = oLibraryData.GetNodeIdFromMenuData(text2);
-				string path = Conversions.ToString(dataRow["Path"]);
-				bool isStackable = Conversions.ToBoolean(dataRow["IsStackable"]);
-				int serverComponentTypeID = Conversions.ToInteger(dataRow["ComponentTypeID"]);
-				int applicationID = Conversions.ToInteger(dataRow["ApplicationID"]);
-				System.DateTime dateCreated = Conversions.ToDate(dataRow["DateCreated"]);
-				System.DateTime dateModified = Conversions.ToDate(dataRow["DateModified"]);
-				int num = 1;
-				// int.TryParse sets num to 0 when DisplayOrder is not a valid integer, so the
+				DataRow pageRow = (DataRow)pageRows.GetValue(0);
+				DataRow[] menuRows = tempMenuDataTable.Select("NodeID = '" + pageRow["NodeID"].ToString().Replace("'", "''") + "'");
+				DataRow menuRow = (DataRow)menuRows.GetValue(0);
+				string folderId = menuRow["FolderID"].ToString();
+				int nodeIdFromMenuData = oLibraryData.GetNodeIdFromMenuData(folderId);
+				string path = Conversions.ToString(pageRow["Path"]);
+				bool isStackable = Conversions.ToBoolean(pageRow["IsStackable"]);
+				int serverComponentTypeID = Conversions.ToInteger(pageRow["ComponentTypeID"]);
+				int applicationID = Conversions.ToInteger(pageRow["ApplicationID"]);
+				System.DateTime dateCreated = Conversions.ToDate(pageRow["DateCreated"]);
+				System.DateTime dateModified = Conversions.ToDate(pageRow["DateModified"]);
+				int displayOrder = 1;
+				// int.TryParse sets displayOrder to 0 when DisplayOrder is not a valid integer, so the
 				// initial 1 does not survive a failed parse.
-				int.TryParse(dataRow["DisplayOrder"].ToString(), out num);
-				if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(DrgNamesColl[0].ToString(), dataRow["DrawingName"], false)))
+				int.TryParse(pageRow["DisplayOrder"].ToString(), out displayOrder);
+				if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(DrgNamesColl[0].ToString(), pageRow["DrawingName"], false)))
 				{
-					if (oLibraryData.GetCountByDrawingName(dataRow["DrawingName"].ToString()) > 0)
+					if (oLibraryData.GetCountByDrawingName(pageRow["DrawingName"].ToString()) > 0)
 					{
 						now = System.DateTime.Now;
-						oLibraryData.UpdatePageDataNew(DrgNamesColl[0].ToString(), nodeIdFromMenuData, path, isStackable, serverComponentTypeID, applicationID, dateCreated, dateModified, now, text);
+						oLibraryData.UpdatePageDataNew(DrgNamesColl[0].ToString(), nodeIdFromMenuData, path, isStackable, serverComponentTypeID, applicationID, dateCreated, dateModified, now, modifiedBy);
 					}
 					else
 					{
 						now = System.DateTime.Now;
-						oLibraryData.AddNewSymbolDataNew(dataRow["DrawingName"].ToString(), nodeIdFromMenuData, path, applicationID, serverComponentTypeID, isStackable, dateCreated, dateModified, num, now, text);
+						oLibraryData.AddNewSymbolDataNew(pageRow["DrawingName"].ToString(), nodeIdFromMenuData, path, applicationID, serverComponentTypeID, isStackable, dateCreated, dateModified, displayOrder, now, modifiedBy);
 					}
 				}
 			}
@@ -705,9 +705,9 @@ namespace GarleFen
 			{
 				return new DataTable();
 			}
-			string text = UpdateXmlNodeNames(xmlData);
+			string correctedXml = UpdateXmlNodeNames(xmlData);
 			DataSet dataSet = new DataSet();
-			using (StringReader input = new StringReader(text))
+			using (StringReader input = new StringReader(correctedXml))
 			{
 				dataSet.ReadXml(input);
 			}
@@ -729,13 +729,12 @@ namespace GarleFen
 			}
 			try
 			{
-				string[] array = new string[3] { "id", "rowOrder", "hasChanges" };
-				string[] array2 = array;
-				foreach (string text in array2)
+				string[] columnNames = new string[3] { "id", "rowOrder", "hasChanges" };
+				foreach (string columnName in columnNames)
 				{
-					if (table.Columns.Contains(text))
+					if (table.Columns.Contains(columnName))
 					{
-						table.Columns.Remove(text);
+						table.Columns.Remove(columnName);
 					}
 				}
 			}

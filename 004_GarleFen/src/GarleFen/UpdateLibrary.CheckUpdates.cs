@@ -124,7 +124,7 @@ namespace GarleFen
             // the local table, copied in server column order. Example: server keys A, B, C and
             // local keys A, C give one row, B. Both tables are placed in a temporary DataSet so a
             // DataRelation can find the matching local rows for each server row.
-            var _with1 = new System.Data.DataSet();
+            var dataSet = new System.Data.DataSet();
             System.Data.DataTable NewSymbolsDT = new DataTable("NewAndModifiedSymbols");
 
             // A DataSet cannot hold two tables with the same name, so the renames let both Add
@@ -132,20 +132,20 @@ namespace GarleFen
             // already belong to another DataSet when passed in.
             ServerDT.TableName = "ServerTable";
             LocalDT.TableName = "ClientTable";
-            _with1.Tables.Add(ServerDT);
-            _with1.Tables.Add(LocalDT);
+            dataSet.Tables.Add(ServerDT);
+            dataSet.Tables.Add(LocalDT);
 
             // The result gets the same column names and types as the server table, so each server
             // row's ItemArray can be loaded by position.
-            System.Data.DataColumn[] Parent = new System.Data.DataColumn[_with1.Tables[0].Columns.Count];
+            System.Data.DataColumn[] Parent = new System.Data.DataColumn[dataSet.Tables[0].Columns.Count];
 
             for (int i = 0; i <= Parent.Length - 1; i++)
             {
                 Parent[i] = ServerDT.Columns[i];
-                NewSymbolsDT.Columns.Add(_with1.Tables[0].Columns[i].ColumnName, _with1.Tables[0].Columns[i].DataType);
+                NewSymbolsDT.Columns.Add(dataSet.Tables[0].Columns[i].ColumnName, dataSet.Tables[0].Columns[i].DataType);
             }
 
-            System.Data.DataColumn[] Child = new DataColumn[_with1.Tables[1].Columns.Count];
+            System.Data.DataColumn[] Child = new DataColumn[dataSet.Tables[1].Columns.Count];
             for (int i = 0; i <= Child.Length - 1; i++)
                 Child[i] = LocalDT.Columns[i];
 
@@ -153,7 +153,7 @@ namespace GarleFen
             // in both tables. Passing false creates no constraints, which means duplicate server
             // keys and local rows without a server parent are allowed.
             var relation = new System.Data.DataRelation(string.Empty, Parent[0], Child[0], false);
-            _with1.Relations.Add(relation);
+            dataSet.Relations.Add(relation);
 
             // BeginLoadData suspends notifications and index upkeep while rows are bulk loaded;
             // EndLoadData restores them.
@@ -186,25 +186,25 @@ namespace GarleFen
             System.Data.DataTable ModifiedSymbolsDT = new DataTable("ModifiedSymbols");
 
             NewAndModifiedDT.TableName = "ServerDTFunction";
-            var _with2 = new System.Data.DataSet();
+            var dataSet = new System.Data.DataSet();
             NewSymbolsDT.TableName = "NewSymbolsDT";
-            _with2.Tables.Add(NewAndModifiedDT);
-            _with2.Tables.Add(NewSymbolsDT);
+            dataSet.Tables.Add(NewAndModifiedDT);
+            dataSet.Tables.Add(NewSymbolsDT);
 
-            System.Data.DataColumn[] Parent = new System.Data.DataColumn[_with2.Tables[0].Columns.Count];
+            System.Data.DataColumn[] Parent = new System.Data.DataColumn[dataSet.Tables[0].Columns.Count];
 
             for (int i = 0; i <= Parent.Length - 1; i++)
             {
                 Parent[i] = NewAndModifiedDT.Columns[i];
-                ModifiedSymbolsDT.Columns.Add(_with2.Tables[0].Columns[i].ColumnName, _with2.Tables[0].Columns[i].DataType);
+                ModifiedSymbolsDT.Columns.Add(dataSet.Tables[0].Columns[i].ColumnName, dataSet.Tables[0].Columns[i].DataType);
             }
 
-            System.Data.DataColumn[] Child = new DataColumn[_with2.Tables[1].Columns.Count];
+            System.Data.DataColumn[] Child = new DataColumn[dataSet.Tables[1].Columns.Count];
             for (int i = 0; i <= Child.Length - 1; i++)
                 Child[i] = NewSymbolsDT.Columns[i];
 
             var relation = new System.Data.DataRelation(string.Empty, Parent[0], Child[0], false);
-            _with2.Relations.Add(relation);
+            dataSet.Relations.Add(relation);
 
             ModifiedSymbolsDT.BeginLoadData();
 
@@ -828,8 +828,8 @@ namespace GarleFen
         {
             // Library data object used only to look up who last modified the selected drawing.
             FenroVel.LibrariesData libdata = new FenroVel.LibrariesData(PublicModule.oLibraryPath, string.Empty, null, (short)0);
-            var sel = LstViewImages.FocusedItem.Index;
-            var drgName = LstViewImages.Items[sel].Name;
+            var focusedIndex = LstViewImages.FocusedItem.Index;
+            var drgName = LstViewImages.Items[focusedIndex].Name;
             bool drgnameFound = false;
             // An item with no name shows no dialog.
             if (!string.IsNullOrEmpty(drgName))
@@ -860,15 +860,15 @@ namespace GarleFen
                         // Single quotes are doubled for the DataTable.Select filter, so a name
                         // such as O'Ring becomes 'O''Ring'. The first matching row is used, so the
                         // name must exist in ServerDataTable.
-                        System.Data.DataRow[] dr = PublicModule.ServerDataTable.Select("DrawingName='" + drgName.Replace("'", "''") + "'");
-                        var dataRow = (DataRow)dr.GetValue(0);
+                        System.Data.DataRow[] serverRows = PublicModule.ServerDataTable.Select("DrawingName='" + drgName.Replace("'", "''") + "'");
+                        var dataRow = (DataRow)serverRows.GetValue(0);
 
                         var dateModified = Conversions.ToDate(dataRow["DateModified"]);
                         var VestModified = Conversions.ToDate(dataRow["VESTModified"]);
                         var path = Conversions.ToString(dataRow["Path"]);
                         var dateCreated = Conversions.ToDate(dataRow["DateCreated"]);
                         var user = "SymbolVendor.example";
-                        var drgname = drgName + ".dwg";
+                        var drawingFileName = drgName + ".dwg";
                         var compTypeID = Conversions.ToInteger(dataRow["ComponentTypeID"]);
                         var appID = Conversions.ToInteger(dataRow["ApplicationID"]);
                         var compType = string.Empty;
@@ -886,7 +886,7 @@ namespace GarleFen
                                 name = resManager.GetString("User");
                             if (DateTime.Compare(VestModified, dateModified) == 0)
                             {
-                                var linkdetails = new LinkLabelDetails(name, dateModified, modifiedBy, drgname, compType, user, VestModified, dateCreated);
+                                var linkdetails = new LinkLabelDetails(name, dateModified, modifiedBy, drawingFileName, compType, user, VestModified, dateCreated);
                                 linkdetails.EnterValues();
                                 linkdetails.Location = Control.MousePosition;
                                 linkdetails.ShowDialog();
@@ -895,7 +895,7 @@ namespace GarleFen
                             }
                             else
                             {
-                                var linkdetails = new LinkLabelDetails(name, dateModified, modifiedBy, drgname, compType, user, VestModified, dateCreated);
+                                var linkdetails = new LinkLabelDetails(name, dateModified, modifiedBy, drawingFileName, compType, user, VestModified, dateCreated);
                                 linkdetails.EnterValues();
                                 linkdetails.Location = Control.MousePosition;
                                 linkdetails.ShowDialog();
@@ -913,7 +913,7 @@ namespace GarleFen
                                 name = resManager.GetString("None");
                             else
                                 name = resManager.GetString("Vest");
-                            var linkdetails = new LinkLabelDetails(name, dateModified, modifiedBy, drgname, compType, user, VestModified, dateCreated);
+                            var linkdetails = new LinkLabelDetails(name, dateModified, modifiedBy, drawingFileName, compType, user, VestModified, dateCreated);
                             linkdetails.EnterValues();
                             linkdetails.Location = Control.MousePosition;
                             linkdetails.ShowDialog();
@@ -926,12 +926,12 @@ namespace GarleFen
                     {
                         // New symbols have no local version, so only creation date, file name,
                         // component type and user are shown.
-                        System.Data.DataRow[] dr = PublicModule.ServerDataTable.Select("DrawingName='" + PublicModule.SelectedFolderImageDataCol[i].DrawingName.Replace("'", "''") + "'");
+                        System.Data.DataRow[] serverRows = PublicModule.ServerDataTable.Select("DrawingName='" + PublicModule.SelectedFolderImageDataCol[i].DrawingName.Replace("'", "''") + "'");
 
-                        var dataRow = (DataRow)dr.GetValue(0);
+                        var dataRow = (DataRow)serverRows.GetValue(0);
 
 
-                        var drgname = drgName + ".dwg";
+                        var drawingFileName = drgName + ".dwg";
                         var compTypeID = Conversions.ToInteger(dataRow["ComponentTypeID"]);
                         var appID = Conversions.ToInteger(dataRow["ApplicationID"]);
                         var compType = string.Empty;
@@ -940,7 +940,7 @@ namespace GarleFen
                         var path = Conversions.ToString(dataRow["Path"]);
                         var dateCreated = Conversions.ToDate(dataRow["DateCreated"]);
 
-                        var newSymbolPrp = new NewSymbolProperty(dateCreated, drgname, compType, user);
+                        var newSymbolPrp = new NewSymbolProperty(dateCreated, drawingFileName, compType, user);
                         newSymbolPrp.EnterValues();
                         newSymbolPrp.Location = Control.MousePosition;
                         newSymbolPrp.ShowDialog();
@@ -1002,7 +1002,7 @@ namespace GarleFen
                 // changed item's Tag can be read by index.
                 var items = LstViewImages.Items;
 
-                string tmpString = Conversions.ToString(items[e.ItemIndex].Tag);
+                string drawingName = Conversions.ToString(items[e.ItemIndex].Tag);
 
                 // Only named items are tracked. The Contains checks keep a name from being added
                 // twice, since Collection.Add throws on a duplicate key, and keep Remove from
@@ -1010,17 +1010,17 @@ namespace GarleFen
                 if (!string.IsNullOrEmpty(e.Item.Name)){
                     if (e.Item.Selected)
                     {
-                        if (!CollDrgNames.Contains(tmpString))
+                        if (!CollDrgNames.Contains(drawingName))
                         {
-                            CollDrgNames.Add(tmpString, tmpString);
+                            CollDrgNames.Add(drawingName, drawingName);
                         }
                     }
                     else
                     {
                         e.Item.Selected = false;
-                        if (CollDrgNames.Contains(tmpString))
+                        if (CollDrgNames.Contains(drawingName))
                         {
-                            CollDrgNames.Remove(tmpString);
+                            CollDrgNames.Remove(drawingName);
                         }
                     }
                 }

@@ -50,7 +50,7 @@ namespace GarleFen
                 System.Drawing.Image plusMinusImg = null;
                 // A node whose bounds start at X=0 gets only the highlight, with no glyph, icon or
                 // text.
-                if (!Conversions.ToBoolean(e.Node.Bounds.X == Conversions.ToDouble("0")))
+                if (!(e.Node.Bounds.X == Conversions.ToDouble("0")))
                 {
                     // Nodes.Count is above zero in this branch, so only IsExpanded decides the
                     // image: an expanded node shows the collapse glyph, a collapsed one shows the
@@ -70,7 +70,7 @@ namespace GarleFen
                     gp.Dispose();
                     e.Graphics.DrawImage(plusMinusImg, point);
 
-                    var pt0 = new System.Drawing.Point(rect.Location.X - 23, (rect.Location.Y + 2));
+                    var folderIconPoint = new System.Drawing.Point(rect.Location.X - 23, (rect.Location.Y + 2));
                     System.Drawing.Image imgfolder;
                     if (e.Node.IsSelected)
                     {
@@ -85,28 +85,28 @@ namespace GarleFen
                     hdc = gp.GetHdc();
                     gp.ReleaseHdc();
                     gp.Dispose();
-                    e.Graphics.DrawImage(imgfolder, pt0);
+                    e.Graphics.DrawImage(imgfolder, folderIconPoint);
                     // Nodes without their own font fall back to the tree's font.
                     var fnt = e.Node.NodeFont;
                     if (fnt is null)
                         fnt = TVAdd.Font;
                     System.Drawing.Brush brsh = SystemBrushes.WindowText;
                     var cr1 = Color.Red;
-                    var rc0 = rect;
+                    var textBounds = rect;
                     // The text area is widened by 95 and then inflated 6 px on each side, for
                     // example X=40, W=65 becomes W=160, then X=34, W=172, so long labels are not
                     // clipped at the node's measured width.
-                    rc0.Width += 95;
-                    e.Graphics.DrawString(e.Node.Text, fnt, brsh, Rectangle.Inflate(rc0, 6, 0));
+                    textBounds.Width += 95;
+                    e.Graphics.DrawString(e.Node.Text, fnt, brsh, Rectangle.Inflate(textBounds, 6, 0));
                 }
             }
             else
             {
                 // Leaf nodes follow the same rule for X=0 and draw only the folder icon and text,
                 // with no glyph.
-                if (!Conversions.ToBoolean(e.Node.Bounds.X == Conversions.ToDouble("0")))
+                if (!(e.Node.Bounds.X == Conversions.ToDouble("0")))
                 {
-                    var pt0 = new System.Drawing.Point(rect.Location.X - 23, (rect.Location.Y + 2));
+                    var folderIconPoint = new System.Drawing.Point(rect.Location.X - 23, (rect.Location.Y + 2));
                     System.Drawing.Image imgfolder;
                     if (e.Node.IsSelected)
                     {
@@ -117,14 +117,14 @@ namespace GarleFen
                         imgfolder = My.Resources.Resources.Closed_standing_folder_64_32_24_16;
                     }
 
-                    e.Graphics.DrawImage(imgfolder, pt0);
+                    e.Graphics.DrawImage(imgfolder, folderIconPoint);
                     var fnt = e.Node.NodeFont;
                     if (fnt is null)
                         fnt = TVAdd.Font;
                     System.Drawing.Brush brsh = SystemBrushes.WindowText;
-                    var rc0 = rect;
-                    rc0.Width += 95;
-                    e.Graphics.DrawString(e.Node.Text, fnt, brsh, Rectangle.Inflate(rc0, 6, 0));
+                    var textBounds = rect;
+                    textBounds.Width += 95;
+                    e.Graphics.DrawString(e.Node.Text, fnt, brsh, Rectangle.Inflate(textBounds, 6, 0));
                 }
             }
         }
@@ -149,7 +149,7 @@ namespace GarleFen
             {
                 var point = new System.Drawing.Point(rect.Location.X - 38, (rect.Location.Y + 2));
                 System.Drawing.Image plusMinusImg = null;
-                if (!Conversions.ToBoolean(e.Node.Bounds.X == Conversions.ToDouble("0")))
+                if (!(e.Node.Bounds.X == Conversions.ToDouble("0")))
                 {
                     if (e.Node.IsExpanded | e.Node.Nodes.Count < 1)
                     {
@@ -166,7 +166,7 @@ namespace GarleFen
                     gp.Dispose();
                     e.Graphics.DrawImage(plusMinusImg, point);
 
-                    var pt0 = new System.Drawing.Point(rect.Location.X - 23, (rect.Location.Y + 2));
+                    var folderIconPoint = new System.Drawing.Point(rect.Location.X - 23, (rect.Location.Y + 2));
                     System.Drawing.Image imgfolder;
                     if (e.Node.IsSelected)
                     {
@@ -181,22 +181,22 @@ namespace GarleFen
                     hdc = gp.GetHdc();
                     gp.ReleaseHdc();
                     gp.Dispose();
-                    e.Graphics.DrawImage(imgfolder, pt0);
+                    e.Graphics.DrawImage(imgfolder, folderIconPoint);
                     var fnt = e.Node.NodeFont;
                     if (fnt is null)
                         fnt = TVAdd.Font;
                     System.Drawing.Brush brsh = SystemBrushes.WindowText;
                     var cr1 = Color.Red;
-                    var rc0 = rect;
-                    rc0.Width += 95;
-                    e.Graphics.DrawString(e.Node.Text, fnt, brsh, Rectangle.Inflate(rc0, 6, 0));
+                    var textBounds = rect;
+                    textBounds.Width += 95;
+                    e.Graphics.DrawString(e.Node.Text, fnt, brsh, Rectangle.Inflate(textBounds, 6, 0));
                 }
             }
             else
             {
-                if (!Conversions.ToBoolean(e.Node.Bounds.X == Conversions.ToDouble("0")))
+                if (!(e.Node.Bounds.X == Conversions.ToDouble("0")))
                 {
-                    var pt0 = new System.Drawing.Point(rect.Location.X - 23, (rect.Location.Y + 2));
+                    var folderIconPoint = new System.Drawing.Point(rect.Location.X - 23, (rect.Location.Y + 2));
                     System.Drawing.Image imgfolder;
                     if (e.Node.IsSelected)
                     {
@@ -207,14 +207,14 @@ namespace GarleFen
                         imgfolder = My.Resources.Resources.Closed_standing_folder_64_32_24_16;
                     }
 
-                    e.Graphics.DrawImage(imgfolder, pt0);
+                    e.Graphics.DrawImage(imgfolder, folderIconPoint);
                     var fnt = e.Node.NodeFont;
                     if (fnt is null)
                         fnt = TVAdd.Font;
                     System.Drawing.Brush brsh = SystemBrushes.WindowText;
-                    var rc0 = rect;
-                    rc0.Width += 95;
-                    e.Graphics.DrawString(e.Node.Text, fnt, brsh, Rectangle.Inflate(rc0, 6, 0));
+                    var textBounds = rect;
+                    textBounds.Width += 95;
+                    e.Graphics.DrawString(e.Node.Text, fnt, brsh, Rectangle.Inflate(textBounds, 6, 0));
                 }
             }
         }
@@ -231,11 +231,11 @@ namespace GarleFen
             // Stays true unless this click turns on the exclude box by itself, in which case
             // CheckUserModifiedForSelectedFolder is skipped further down.
             bool showMessageAboutModifiedSymbolsAndShowingNotModifiedSymbols = true;
-            var Prec = e.Node.Bounds;
+            var labelBounds = e.Node.Bounds;
             // Clicks at or left of three pixels before the label, where the glyph and folder icon
             // are drawn, only select or expand the node. For example, with bounds X=60, only
             // clicks at X 58 and beyond load symbols.
-            if (e.Location.X > Prec.Location.X - 3)
+            if (e.Location.X > labelBounds.Location.X - 3)
             {
                 // Every qualifying click puts the form back into replace mode with an empty list
                 // and reset counters before any symbols load; the selected-symbols button stays

@@ -15,51 +15,51 @@ public partial class UpdateLibrary : Form
     private void UpdatePageDataTable(DataTable PageTable)
     {
         Application.DoEvents();
-        int num = 1;
+        int drawingIndex = 1;
         checked
         {
             int count = CollDrgNames.Count;
-            while (num <= count)
+            while (drawingIndex <= count)
             {
-                DataRow[] array = PublicModule.PageDataTableWithUpdates.Select("DrawingName='" + CollDrgNames[num].ToString().Replace("'", "''") + "'");
-                if (array.Length != 0)
+                DataRow[] pageRows = PublicModule.PageDataTableWithUpdates.Select("DrawingName='" + CollDrgNames[drawingIndex].ToString().Replace("'", "''") + "'");
+                if (pageRows.Length != 0)
                 {
-                    DataRow dataRow = (DataRow)array.GetValue(0);
-                    DataRow[] array2 = PublicModule.tempMenuDataTable.Select(Conversions.ToString(Operators.ConcatenateObject("NodeID=", dataRow["NodeID"])));
-                    DataRow dataRow2 = (DataRow)array2.GetValue(0);
-                    string by = dataRow2["FolderID"].ToString();
-                    int num2 = 0;
-                    int num3 = array.Length - 1;
-                    while (num2 <= num3)
+                    DataRow pageRow = (DataRow)pageRows.GetValue(0);
+                    DataRow[] menuRows = PublicModule.tempMenuDataTable.Select(Conversions.ToString(Operators.ConcatenateObject("NodeID=", pageRow["NodeID"])));
+                    DataRow menuRow = (DataRow)menuRows.GetValue(0);
+                    string folderId = menuRow["FolderID"].ToString();
+                    int rowIndex = 0;
+                    int lastRowIndex = pageRows.Length - 1;
+                    while (rowIndex <= lastRowIndex)
                     {
-                        dataRow = (DataRow)array.GetValue(num2);
-                        int nodeIdFromMenuData = PublicModule.oLibraryData.GetNodeIdFromMenuData(by);
-                        string cg = Conversions.ToString(dataRow["Path"]);
-                        bool ch = Conversions.ToBoolean(dataRow["IsStackable"]);
-                        int componentTypeID = Conversions.ToInteger(dataRow["ComponentTypeID"]);
-                        int applicationID = Conversions.ToInteger(dataRow["ApplicationID"]);
-                        DateTime created = Conversions.ToDate(dataRow["DateCreated"]);
-                        DateTime modified = Conversions.ToDate(dataRow["DateModified"]);
-                        DateTime vestModified = Conversions.ToDate(dataRow["VestModified"]);
-                        int result = 1;
-                        int.TryParse(dataRow["DisplayOrder"].ToString(), out result);
+                        pageRow = (DataRow)pageRows.GetValue(rowIndex);
+                        int nodeIdFromMenuData = PublicModule.oLibraryData.GetNodeIdFromMenuData(folderId);
+                        string path = Conversions.ToString(pageRow["Path"]);
+                        bool isStackable = Conversions.ToBoolean(pageRow["IsStackable"]);
+                        int componentTypeID = Conversions.ToInteger(pageRow["ComponentTypeID"]);
+                        int applicationID = Conversions.ToInteger(pageRow["ApplicationID"]);
+                        DateTime created = Conversions.ToDate(pageRow["DateCreated"]);
+                        DateTime modified = Conversions.ToDate(pageRow["DateModified"]);
+                        DateTime vestModified = Conversions.ToDate(pageRow["VestModified"]);
+                        int displayOrder = 1;
+                        int.TryParse(pageRow["DisplayOrder"].ToString(), out displayOrder);
                         string modifiedBy = "VEST";
-                        if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(CollDrgNames[num].ToString(), dataRow["DrawingName"], TextCompare: false)))
+                        if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(CollDrgNames[drawingIndex].ToString(), pageRow["DrawingName"], TextCompare: false)))
                         {
-                            if (PublicModule.oLibraryData.GetCountByDrawingName(dataRow["DrawingName"].ToString()) > 0)
+                            if (PublicModule.oLibraryData.GetCountByDrawingName(pageRow["DrawingName"].ToString()) > 0)
                             {
-                                PublicModule.oLibraryData.UpdatePageDataNew(CollDrgNames[num].ToString(), nodeIdFromMenuData, cg, ch, componentTypeID, applicationID, created, modified, vestModified, modifiedBy);
+                                PublicModule.oLibraryData.UpdatePageDataNew(CollDrgNames[drawingIndex].ToString(), nodeIdFromMenuData, path, isStackable, componentTypeID, applicationID, created, modified, vestModified, modifiedBy);
                             }
                             else
                             {
-                                PublicModule.oLibraryData.AddNewSymbolDataNew(dataRow["DrawingName"].ToString(), nodeIdFromMenuData, cg, applicationID, componentTypeID, ch, created, modified, result, vestModified, modifiedBy);
+                                PublicModule.oLibraryData.AddNewSymbolDataNew(pageRow["DrawingName"].ToString(), nodeIdFromMenuData, path, applicationID, componentTypeID, isStackable, created, modified, displayOrder, vestModified, modifiedBy);
                             }
                             break;
                         }
-                        num2++;
+                        rowIndex++;
                     }
                 }
-                num++;
+                drawingIndex++;
             }
         }
     }
@@ -90,22 +90,22 @@ public partial class UpdateLibrary : Form
 
     private void GetNotUpdatedImgCollection(BindingList<HyDrawOnlineService.ImageData> NewAndModifiedImgCollection)
     {
-        int num = 0;
-        int num2 = checked(NewAndModifiedImgCollection.Count - 1);
-        while (num <= num2)
+        int imageIndex = 0;
+        int lastIndex = checked(NewAndModifiedImgCollection.Count - 1);
+        while (imageIndex <= lastIndex)
         {
-            HyDrawOnlineService.ImageData imageData = NewAndModifiedImgCollection[num];
+            HyDrawOnlineService.ImageData imageData = NewAndModifiedImgCollection[imageIndex];
             if (!imageData.IsUpdated)
             {
                 // Exclude symbols modified by users when the exclude option is checked
                 if (ChkExclude.Checked && IsUserModifiedSymbol(imageData))
                 {
-                    num = checked(num + 1);
+                    imageIndex = checked(imageIndex + 1);
                     continue;
                 }
                 CollDrgNames.Add(imageData.DrawingName, imageData.DrawingName);
             }
-            num = checked(num + 1);
+            imageIndex = checked(imageIndex + 1);
         }
     }
 
@@ -125,14 +125,14 @@ public partial class UpdateLibrary : Form
         {
             if (PublicModule.RepCount != 0)
             {
-                int num = 0;
-                int num2 = checked(PublicModule.RepDrNameColl.Count - 1);
-                while (num <= num2)
+                int nameIndex = 0;
+                int lastIndex = checked(PublicModule.RepDrNameColl.Count - 1);
+                while (nameIndex <= lastIndex)
                 {
-                    CollDrgNames.Remove(PublicModule.RepDrNameColl[num]);
+                    CollDrgNames.Remove(PublicModule.RepDrNameColl[nameIndex]);
                     checked
                     {
-                        num++;
+                        nameIndex++;
                     }
                 }
             }
@@ -170,8 +170,7 @@ public partial class UpdateLibrary : Form
                 LstViewImages.BeginUpdate();
                 foreach (ListViewItem item in LstViewImages.Items)
                 {
-                    ListViewItem listViewItem = item;
-                    listViewItem.Selected = true;
+                    item.Selected = true;
                 }
                 LstViewImages.EndUpdate();
                 butSelectAll.ToolTipText = resManager.GetString("DeselectAllSymbols");
@@ -183,8 +182,7 @@ public partial class UpdateLibrary : Form
                 LstViewImages.BeginUpdate();
                 foreach (ListViewItem item2 in LstViewImages.Items)
                 {
-                    ListViewItem listViewItem2 = item2;
-                    listViewItem2.Selected = false;
+                    item2.Selected = false;
                 }
                 LstViewImages.EndUpdate();
                 CompareButton.Enabled = false;
@@ -197,49 +195,49 @@ public partial class UpdateLibrary : Form
 
     private void CompareButton_Click(object sender, EventArgs e)
     {
-        List<HyDrawOnlineService.ImageData> list = new List<HyDrawOnlineService.ImageData>();
+        List<HyDrawOnlineService.ImageData> modifiedImages = new List<HyDrawOnlineService.ImageData>();
         if (LstViewImages.SelectedItems.Count > 0)
         {
             if (PublicModule.ImageDataCollection != null && PublicModule.ImageDataCollection.Count != 0)
             {
-                int num = 1;
+                int drawingIndex = 1;
                 int count = CollDrgNames.Count;
-                while (num <= count)
+                while (drawingIndex <= count)
                 {
-                    if (PublicModule.ModifiedImageList.ContainsKey(Conversions.ToString(CollDrgNames[num])))
+                    if (PublicModule.ModifiedImageList.ContainsKey(Conversions.ToString(CollDrgNames[drawingIndex])))
                     {
-                        list.Add(PublicModule.ModifiedImageList[Conversions.ToString(CollDrgNames[num])]);
+                        modifiedImages.Add(PublicModule.ModifiedImageList[Conversions.ToString(CollDrgNames[drawingIndex])]);
                     }
-                    num++;
+                    drawingIndex++;
                 }
                 Compare.SetResourceManager(resManager);
-                Compare compare = new Compare(PublicModule.strSymbolLibraryPath, list, PublicModule.SelectedFolderImageDataCol, ComLibrary.Text);
+                Compare compare = new Compare(PublicModule.strSymbolLibraryPath, modifiedImages, PublicModule.SelectedFolderImageDataCol, ComLibrary.Text);
                 compare.ShowDialog();
                 compare.Dispose();
-                list = null;
+                modifiedImages = null;
                 if (PublicModule.RepCount != 0)
                 {
-                    int num2 = 0;
-                    int num3 = PublicModule.RepDrNameColl.Count - 1;
-                    while (num2 <= num3)
+                    int repIndex = 0;
+                    int lastRepIndex = PublicModule.RepDrNameColl.Count - 1;
+                    while (repIndex <= lastRepIndex)
                     {
-                        int num4 = checked(LstViewImages.Items.Count - 1);
-                        while (num4 >= 0)
+                        int itemIndex = checked(LstViewImages.Items.Count - 1);
+                        while (itemIndex >= 0)
                         {
-                            if (Operators.CompareString(LstViewImages.Items[num4].Name, PublicModule.RepDrNameColl[num2], TextCompare: false) == 0)
+                            if (Operators.CompareString(LstViewImages.Items[itemIndex].Name, PublicModule.RepDrNameColl[repIndex], TextCompare: false) == 0)
                             {
-                                CollDrgNames.Remove(LstViewImages.Items[num4].Name);
-                                LstViewImages.Items[num4].Remove();
+                                CollDrgNames.Remove(LstViewImages.Items[itemIndex].Name);
+                                LstViewImages.Items[itemIndex].Remove();
                                 break;
                             }
                             checked
                             {
-                                num4--;
+                                itemIndex--;
                             }
                         }
                         checked
                         {
-                            num2++;
+                            repIndex++;
                         }
                     }
                 }
@@ -266,23 +264,23 @@ public partial class UpdateLibrary : Form
         checked
         {
             int result = 0;
-            int num = 1;
+            int drawingIndex = 1;
             int count = CollDrgNames.Count;
-            while (num <= count)
+            while (drawingIndex <= count)
             {
-                string text = Conversions.ToString(CollDrgNames[num]);
-                int num2 = 0;
-                int num3 = PublicModule.ImageDataCollection.Count - 1;
-                while (num2 <= num3)
+                string drawingName = Conversions.ToString(CollDrgNames[drawingIndex]);
+                int imageIndex = 0;
+                int lastImageIndex = PublicModule.ImageDataCollection.Count - 1;
+                while (imageIndex <= lastImageIndex)
                 {
-                    if (text == PublicModule.ImageDataCollection[num2].DrawingName && PublicModule.ImageDataCollection[num2].IsUserModify)
+                    if (drawingName == PublicModule.ImageDataCollection[imageIndex].DrawingName && PublicModule.ImageDataCollection[imageIndex].IsUserModify)
                     {
                         result = 1;
                         return result;
                     }
-                    num2++;
+                    imageIndex++;
                 }
-                num++;
+                drawingIndex++;
             }
             return result;
         }
@@ -355,21 +353,21 @@ public partial class UpdateLibrary : Form
                             PublicModule.ModifiedImageDataCollection = new BindingList<HyDrawOnlineService.ImageData>();
                             checked
                             {
-                                int num6 = 0;
-                                int num7 = PublicModule.ImageDataCollection.Count - 1;
-                                while (num6 <= num7)
+                                int imageIndex = 0;
+                                int lastImageIndex = PublicModule.ImageDataCollection.Count - 1;
+                                while (imageIndex <= lastImageIndex)
                                 {
-                                    if (!PublicModule.ImageDataCollection[num6].IsNewSymbols)
+                                    if (!PublicModule.ImageDataCollection[imageIndex].IsNewSymbols)
                                     {
-                                        PublicModule.ModifiedImageDataCollection.Add(PublicModule.ImageDataCollection[num6]);
-                                        PublicModule.ModifiedTempdic.Add(PublicModule.ImageDataCollection[num6].DrawingName.ToString(), PublicModule.ImageDataCollection[num6]);
+                                        PublicModule.ModifiedImageDataCollection.Add(PublicModule.ImageDataCollection[imageIndex]);
+                                        PublicModule.ModifiedTempdic.Add(PublicModule.ImageDataCollection[imageIndex].DrawingName.ToString(), PublicModule.ImageDataCollection[imageIndex]);
                                     }
                                     else
                                     {
-                                        PublicModule.NewImageDataCollection.Add(PublicModule.ImageDataCollection[num6]);
-                                        PublicModule.NewTempdic.Add(PublicModule.ImageDataCollection[num6].DrawingName.ToString(), PublicModule.ImageDataCollection[num6]);
+                                        PublicModule.NewImageDataCollection.Add(PublicModule.ImageDataCollection[imageIndex]);
+                                        PublicModule.NewTempdic.Add(PublicModule.ImageDataCollection[imageIndex].DrawingName.ToString(), PublicModule.ImageDataCollection[imageIndex]);
                                     }
-                                    num6++;
+                                    imageIndex++;
                                 }
                             }
 
@@ -406,15 +404,15 @@ public partial class UpdateLibrary : Form
                         {
                             Application.DoEvents();
                             PublicModule.ExceptionOccurred = false;
-                            int num3 = 0;
-                            while (num3 < CollDrgNames.Count && !PublicModule.ExceptionOccurred)
+                            int downloadedCount = 0;
+                            while (downloadedCount < CollDrgNames.Count && !PublicModule.ExceptionOccurred)
                             {
-                                object[] array4 = new object[999 + 1];
-                                DownloadImageCollection(CollDrgNames, ref array4, ref num3, localResManager, publicFunctions2);
-                                GetPageDataTableWithUpdates(array4, PublicModule.ModifiedSymbolDT);
+                                object[] nameBatch = new object[999 + 1];
+                                DownloadImageCollection(CollDrgNames, ref nameBatch, ref downloadedCount, localResManager, publicFunctions2);
+                                GetPageDataTableWithUpdates(nameBatch, PublicModule.ModifiedSymbolDT);
                                 statuslbl.Text = resManager.GetString("UpdatingModifiedSymbols");
                                 Application.DoEvents();
-                                Save1000FilesAndUpdateDatabase(array4);
+                                Save1000FilesAndUpdateDatabase(nameBatch);
                             }
                             publicFunctions2.CloseClient();
                             publicFunctions2 = null;
@@ -435,15 +433,15 @@ public partial class UpdateLibrary : Form
                         {
                             Application.DoEvents();
                             PublicModule.ExceptionOccurred = false;
-                            int num5 = 0;
-                            while (num5 < CollDrgNames.Count && !PublicModule.ExceptionOccurred)
+                            int downloadedCount = 0;
+                            while (downloadedCount < CollDrgNames.Count && !PublicModule.ExceptionOccurred)
                             {
-                                object[] array6 = new object[999 + 1];
-                                DownloadImageCollection(CollDrgNames, ref array6, ref num5, localResManager, publicFunctions2);
-                                GetPageDataTableWithUpdates(array6, PublicModule.NewsymbolDT);
+                                object[] nameBatch = new object[999 + 1];
+                                DownloadImageCollection(CollDrgNames, ref nameBatch, ref downloadedCount, localResManager, publicFunctions2);
+                                GetPageDataTableWithUpdates(nameBatch, PublicModule.NewsymbolDT);
                                 statuslbl.Text = resManager.GetString("AddingNewSymbolsToLibrary");
                                 Application.DoEvents();
-                                Save1000FilesAndUpdateDatabase(array6);
+                                Save1000FilesAndUpdateDatabase(nameBatch);
                             }
                             publicFunctions2.CloseClient();
                             publicFunctions2 = null;
@@ -469,15 +467,15 @@ public partial class UpdateLibrary : Form
                         if (publicFunctions.OpenClient(ref PublicModule.ExceptionOccurred, ref PublicModule.ServiceEx))
                         {
                             Application.DoEvents();
-                            int i = 0;
-                            while (i < DrawingNamesColl.Count && !PublicModule.ExceptionOccurred)
+                            int downloadedCount = 0;
+                            while (downloadedCount < DrawingNamesColl.Count && !PublicModule.ExceptionOccurred)
                             {
-                                object[] array2 = new object[999 + 1];
-                                DownloadImageCollection(DrawingNamesColl, ref array2, ref i, localResManager, publicFunctions);
-                                GetPageDataTableWithUpdates(array2, PublicModule.ModifiedSymbolDT);
+                                object[] nameBatch = new object[999 + 1];
+                                DownloadImageCollection(DrawingNamesColl, ref nameBatch, ref downloadedCount, localResManager, publicFunctions);
+                                GetPageDataTableWithUpdates(nameBatch, PublicModule.ModifiedSymbolDT);
                                 statuslbl.Text = resManager.GetString("UpdatingModifiedSymbols");
                                 Application.DoEvents();
-                                Save1000FilesAndUpdateDatabase(array2);
+                                Save1000FilesAndUpdateDatabase(nameBatch);
                             }
                             publicFunctions.CloseClient();
                             publicFunctions = null;
@@ -499,15 +497,15 @@ public partial class UpdateLibrary : Form
                         if (publicFunctions4.OpenClient(ref PublicModule.ExceptionOccurred, ref PublicModule.ServiceEx))
                         {
                             Application.DoEvents();
-                            int j = 0;
-                            while (j < DrawingNamesColl.Count && !PublicModule.ExceptionOccurred)
+                            int downloadedCount = 0;
+                            while (downloadedCount < DrawingNamesColl.Count && !PublicModule.ExceptionOccurred)
                             {
-                                object[] array8 = new object[999 + 1];
-                                DownloadImageCollection(DrawingNamesColl, ref array8, ref j, localResManager, publicFunctions4);
-                                GetPageDataTableWithUpdates(array8, PublicModule.NewsymbolDT);
+                                object[] nameBatch = new object[999 + 1];
+                                DownloadImageCollection(DrawingNamesColl, ref nameBatch, ref downloadedCount, localResManager, publicFunctions4);
+                                GetPageDataTableWithUpdates(nameBatch, PublicModule.NewsymbolDT);
                                 statuslbl.Text = resManager.GetString("AddingNewSymbolsToLibrary");
                                 Application.DoEvents();
-                                Save1000FilesAndUpdateDatabase(array8);
+                                Save1000FilesAndUpdateDatabase(nameBatch);
                             }
                             publicFunctions4.CloseClient();
                             publicFunctions4 = null;
@@ -578,16 +576,16 @@ public partial class UpdateLibrary : Form
         PublicModule.PageDataTableWithUpdates = NewAndModifiedImagedataTable.Clone();
         checked
         {
-            int num = 0;
-            int num2 = DrNamesArray.Length - 1;
-            while (num <= num2)
+            int nameIndex = 0;
+            int lastIndex = DrNamesArray.Length - 1;
+            while (nameIndex <= lastIndex)
             {
-                if (Conversions.ToBoolean(DrNamesArray[num] != null))
+                if (DrNamesArray[nameIndex] != null)
                 {
-                    DataRow[] array = NewAndModifiedImagedataTable.Select(Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject("DrawingName='", Conversions.ToString(DrNamesArray[num]).Replace("'", "''")), "'")));
-                    DataRow dataRow = (DataRow)array.GetValue(0);
-                    PublicModule.PageDataTableWithUpdates.Rows.Add(dataRow.ItemArray);
-                    num++;
+                    DataRow[] matchingRows = NewAndModifiedImagedataTable.Select(Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject("DrawingName='", Conversions.ToString(DrNamesArray[nameIndex]).Replace("'", "''")), "'")));
+                    DataRow pageRow = (DataRow)matchingRows.GetValue(0);
+                    PublicModule.PageDataTableWithUpdates.Rows.Add(pageRow.ItemArray);
+                    nameIndex++;
                     continue;
                 }
                 break;
@@ -599,27 +597,27 @@ public partial class UpdateLibrary : Form
     {
         checked
         {
-            int num = TempTable.Rows.Count - 1;
-            while (num >= 0)
+            int rowIndex = TempTable.Rows.Count - 1;
+            while (rowIndex >= 0)
             {
-                DataRow[] array = PublicModule.LocalPAGEDATA.Select(Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject("DrawingName='", TempTable.Rows[num]["DrawingName"].ToString().Replace("'", "''")), "'")));
-                DataRow dataRow = (DataRow)array.GetValue(0);
-                short num2;
+                DataRow[] localRows = PublicModule.LocalPAGEDATA.Select(Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject("DrawingName='", TempTable.Rows[rowIndex]["DrawingName"].ToString().Replace("'", "''")), "'")));
+                DataRow localRow = (DataRow)localRows.GetValue(0);
+                short comparison;
                 try
                 {
-                    num2 = (short)DateTime.Compare(Conversions.ToDate(TempTable.Rows[num]["VESTModified"]), Conversions.ToDate(dataRow["VESTModified"]));
+                    comparison = (short)DateTime.Compare(Conversions.ToDate(TempTable.Rows[rowIndex]["VESTModified"]), Conversions.ToDate(localRow["VESTModified"]));
                 }
                 catch
                 {
-                    bool flag = dataRow["VESTModified"] is DBNull;
-                    bool flag2 = dataRow["DateModified"] is DBNull;
-                    num2 = (short)(flag && flag2 ? 0 : (flag ? 1 : flag2 ? (-1) : 0));
+                    bool localVestModifiedMissing = localRow["VESTModified"] is DBNull;
+                    bool localDateModifiedMissing = localRow["DateModified"] is DBNull;
+                    comparison = (short)(localVestModifiedMissing && localDateModifiedMissing ? 0 : (localVestModifiedMissing ? 1 : localDateModifiedMissing ? (-1) : 0));
                 }
-                if (num2 <= 0)
+                if (comparison <= 0)
                 {
-                    TempTable.Rows.RemoveAt(num);
+                    TempTable.Rows.RemoveAt(rowIndex);
                 }
-                num += -1;
+                rowIndex += -1;
             }
             return TempTable;
         }
@@ -664,23 +662,23 @@ public partial class UpdateLibrary : Form
     {
         checked
         {
-            int num = 0;
-            int num2 = PublicModule.UserModifiedImageList.Count - 1;
-            while (num <= num2)
+            int imageIndex = 0;
+            int lastIndex = PublicModule.UserModifiedImageList.Count - 1;
+            while (imageIndex <= lastIndex)
             {
-                if (PublicModule.UserModifiedImageList[num].IsUserModify)
+                if (PublicModule.UserModifiedImageList[imageIndex].IsUserModify)
                 {
-                    string text = PublicModule.UserModifiedImageList[num].DrawingName;
+                    string drawingName = PublicModule.UserModifiedImageList[imageIndex].DrawingName;
                     foreach (ListViewItem item in LstViewImages.Items)
                     {
-                        if (Operators.CompareString(item.Name, text, TextCompare: false) == 0)
+                        if (Operators.CompareString(item.Name, drawingName, TextCompare: false) == 0)
                         {
                             item.Remove();
                             break;
                         }
                     }
                 }
-                num++;
+                imageIndex++;
             }
         }
     }

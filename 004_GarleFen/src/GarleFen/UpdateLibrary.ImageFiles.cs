@@ -28,7 +28,7 @@ namespace GarleFen
 			string ImagePath;
 			// The FileSystemObject is created once per call and is used only to test whether a gif
 			// folder exists.
-			object FleSysObj = Microsoft.VisualBasic.Interaction.CreateObject("Scripting.FileSystemObject");
+			object fileSystem = Microsoft.VisualBasic.Interaction.CreateObject("Scripting.FileSystemObject");
 			ImageData ImgDataObj = null;
 			var loopTo = CollDrgNames.Count;
 			for (int I = 1; I <= loopTo; I++)
@@ -62,7 +62,7 @@ namespace GarleFen
 					object FolderPath = PublicModule.strSymbolLibraryPath + "\\" + ImgDataObj.Path + "\\" + ImgDataObj.Path + "gif";
 					// FolderExists is reached through a late-bound call, so its result is compared
 					// as an object against true.
-					if (Microsoft.VisualBasic.CompilerServices.Conversions.ToBoolean(Microsoft.VisualBasic.CompilerServices.Operators.ConditionalCompareObjectEqual(((dynamic)FleSysObj).FolderExists(FolderPath), true, false)))
+					if (Microsoft.VisualBasic.CompilerServices.Conversions.ToBoolean(Microsoft.VisualBasic.CompilerServices.Operators.ConditionalCompareObjectEqual(((dynamic)fileSystem).FolderExists(FolderPath), true, false)))
 					{
 						SaveFiles(ImagePath, ImgDataObj.Image);
 					}
@@ -115,14 +115,14 @@ namespace GarleFen
 		private void Save1000NewOrModifiedImageFiles(object[] DrArray, System.Collections.Generic.Dictionary<string, HyDrawOnlineService.ImageData> NewOrModifiedDic)
 		{
 			string ImagePath;
-			object FleSysObj = Microsoft.VisualBasic.Interaction.CreateObject("Scripting.FileSystemObject");
+			object fileSystem = Microsoft.VisualBasic.Interaction.CreateObject("Scripting.FileSystemObject");
 			ImageData ImgDataObj = null;
 			var loopTo = DrArray.Length - 1;
 			for (int I = 0; I <= loopTo; I++)
 			{
 				// Stops at the first null entry, so any names after a null in DrArray are never
 				// saved.
-				if (Microsoft.VisualBasic.CompilerServices.Conversions.ToBoolean(Microsoft.VisualBasic.CompilerServices.Conversions.ToBoolean(DrArray[I] != null)))
+				if (DrArray[I] != null)
 				{
 					if (NewOrModifiedDic.ContainsKey(Microsoft.VisualBasic.CompilerServices.Conversions.ToString(DrArray[I])))
 					{
@@ -145,7 +145,7 @@ namespace GarleFen
 					else
 					{
 						object FolderPath = PublicModule.strSymbolLibraryPath + "\\" + ImgDataObj.Path + "\\" + ImgDataObj.Path + "gif";
-						if (Microsoft.VisualBasic.CompilerServices.Conversions.ToBoolean(Microsoft.VisualBasic.CompilerServices.Operators.ConditionalCompareObjectEqual(((dynamic)FleSysObj).FolderExists(FolderPath), true, false)))
+						if (Microsoft.VisualBasic.CompilerServices.Conversions.ToBoolean(Microsoft.VisualBasic.CompilerServices.Operators.ConditionalCompareObjectEqual(((dynamic)fileSystem).FolderExists(FolderPath), true, false)))
 						{
 							SaveFiles(ImagePath, ImgDataObj.Image);
 						}
@@ -201,18 +201,18 @@ namespace GarleFen
 		private void SaveImageFilesForNewOrModified(System.ComponentModel.BindingList<HyDrawOnlineService.ImageData> NewOrModifiedImageDataColl)
 		{
 			string ImagePath;
-			object FleSysObj = Microsoft.VisualBasic.Interaction.CreateObject("Scripting.FileSystemObject");
+			object fileSystem = Microsoft.VisualBasic.Interaction.CreateObject("Scripting.FileSystemObject");
 			var loopTo = NewOrModifiedImageDataColl.Count - 1;
-			for (int Count = 0; Count <= loopTo; Count++)
+			for (int imageIndex = 0; imageIndex <= loopTo; imageIndex++)
 			{
-				ImageData ImgDataObj = NewOrModifiedImageDataColl[Count];
+				ImageData ImgDataObj = NewOrModifiedImageDataColl[imageIndex];
 				if (!IsInsideLibrary(ImgDataObj))
 				{
 					continue;
 				}
 				// The flag is set on the list element itself, which is the element the
 				// IsInsideLibrary check was run on.
-				NewOrModifiedImageDataColl[Count].IsUpdated = true;
+				NewOrModifiedImageDataColl[imageIndex].IsUpdated = true;
 				ImagePath = PublicModule.strSymbolLibraryPath + "\\" + ImgDataObj.Path + "\\" + ImgDataObj.Path + "gif\\" + ImgDataObj.DrawingName + ".gif";
 				if (System.IO.File.Exists(ImagePath))
 				{
@@ -221,7 +221,7 @@ namespace GarleFen
 				else
 				{
 					object FolderPath = PublicModule.strSymbolLibraryPath + "\\" + ImgDataObj.Path + "\\" + ImgDataObj.Path + "gif";
-					if (Microsoft.VisualBasic.CompilerServices.Conversions.ToBoolean(Microsoft.VisualBasic.CompilerServices.Operators.ConditionalCompareObjectEqual(((dynamic)FleSysObj).FolderExists(FolderPath), true, false)))
+					if (Microsoft.VisualBasic.CompilerServices.Conversions.ToBoolean(Microsoft.VisualBasic.CompilerServices.Operators.ConditionalCompareObjectEqual(((dynamic)fileSystem).FolderExists(FolderPath), true, false)))
 					{
 						SaveFiles(ImagePath, ImgDataObj.Image);
 					}

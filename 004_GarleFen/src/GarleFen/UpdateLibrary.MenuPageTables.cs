@@ -43,32 +43,32 @@ namespace GarleFen
             int TotalFiles = PublicModule.VisioDataCollection.Count - 1;
             for (int iCounter = 0, loopTo = TotalFiles; iCounter <= loopTo; iCounter++)
             {
-                VisioFilesData oCurrochFile = PublicModule.VisioDataCollection[iCounter];
+                VisioFilesData visioFile = PublicModule.VisioDataCollection[iCounter];
                 // The folder name is repeated with a suffix. For example, Path "Elec" and
                 // Drawingname "Pump" give "<library>\Elec\Elecvss\Pump.vss".
-                strSourcePath = PublicModule.strSymbolLibraryPath + @"\" + oCurrochFile.Path + @"\" + oCurrochFile.Path + @"vss\" + oCurrochFile.Drawingname + ".vss";
+                strSourcePath = PublicModule.strSymbolLibraryPath + @"\" + visioFile.Path + @"\" + visioFile.Path + @"vss\" + visioFile.Drawingname + ".vss";
                 if (File.Exists(strSourcePath))
                 {
-                    SaveFiles(strSourcePath, oCurrochFile.VisioFile);
+                    SaveFiles(strSourcePath, visioFile.VisioFile);
                 }
                 else
                 {
-                    object path = PublicModule.strSymbolLibraryPath + @"\" + oCurrochFile.Path + @"\" + oCurrochFile.Path + @"vss";
+                    object path = PublicModule.strSymbolLibraryPath + @"\" + visioFile.Path + @"\" + visioFile.Path + @"vss";
                     // The folder exists but the file does not, so the new file is written into the
                     // existing folder.
                     if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(((dynamic)objFSO).FolderExists(path), true, false)))
                     {
-                        SaveFiles(strSourcePath, oCurrochFile.VisioFile);
+                        SaveFiles(strSourcePath, visioFile.VisioFile);
                     }
                     else
                     {
                         // The category folder is created before its nested "vss" folder, so the
                         // second CreateFolderpath call always has an existing parent.
-                        path = PublicModule.strSymbolLibraryPath + @"\" + oCurrochFile.Path;
+                        path = PublicModule.strSymbolLibraryPath + @"\" + visioFile.Path;
                         CreateFolderpath(path);
-                        path = PublicModule.strSymbolLibraryPath + @"\" + oCurrochFile.Path + @"\" + oCurrochFile.Path + @"vss";
+                        path = PublicModule.strSymbolLibraryPath + @"\" + visioFile.Path + @"\" + visioFile.Path + @"vss";
                         CreateFolderpath(path);
-                        SaveFiles(strSourcePath, oCurrochFile.VisioFile);
+                        SaveFiles(strSourcePath, visioFile.VisioFile);
                     }
                 }
             }
@@ -91,26 +91,26 @@ namespace GarleFen
             int TotalFiles = PublicModule.VisioDataCollection.Count - 1;
             for (int iCounter = 0, loopTo = TotalFiles; iCounter <= loopTo; iCounter++)
             {
-                VisioFilesData oCurrochFile = PublicModule.VisioDataCollection[iCounter];
-                strSourcePath = PublicModule.strSymbolLibraryPath + @"\" + oCurrochFile.Path + @"\" + oCurrochFile.Path + @"dwg\" + oCurrochFile.Drawingname + ".dwg";
+                VisioFilesData visioFile = PublicModule.VisioDataCollection[iCounter];
+                strSourcePath = PublicModule.strSymbolLibraryPath + @"\" + visioFile.Path + @"\" + visioFile.Path + @"dwg\" + visioFile.Drawingname + ".dwg";
                 if (File.Exists(strSourcePath))
                 {
-                    SaveFiles(strSourcePath, oCurrochFile.VisioFile);
+                    SaveFiles(strSourcePath, visioFile.VisioFile);
                 }
                 else
                 {
-                    object path = PublicModule.strSymbolLibraryPath + @"\" + oCurrochFile.Path + @"\" + oCurrochFile.Path + @"dwg";
+                    object path = PublicModule.strSymbolLibraryPath + @"\" + visioFile.Path + @"\" + visioFile.Path + @"dwg";
                     if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(((dynamic)objFSO).FolderExists(path), true, false)))
                     {
-                        SaveFiles(strSourcePath, oCurrochFile.VisioFile);
+                        SaveFiles(strSourcePath, visioFile.VisioFile);
                     }
                     else
                     {
-                        path = PublicModule.strSymbolLibraryPath + @"\" + oCurrochFile.Path;
+                        path = PublicModule.strSymbolLibraryPath + @"\" + visioFile.Path;
                         CreateFolderpath(path);
-                        path = PublicModule.strSymbolLibraryPath + @"\" + oCurrochFile.Path + @"\" + oCurrochFile.Path + @"dwg";
+                        path = PublicModule.strSymbolLibraryPath + @"\" + visioFile.Path + @"\" + visioFile.Path + @"dwg";
                         CreateFolderpath(path);
-                        SaveFiles(strSourcePath, oCurrochFile.VisioFile);
+                        SaveFiles(strSourcePath, visioFile.VisioFile);
                     }
                 }
             }
@@ -124,7 +124,7 @@ namespace GarleFen
         private void UpdateMenuDataTable()
         {
             DataRow[] oPageRow;
-            DataRow[] _oParentMenuRow;
+            DataRow[] menuRows;
             DataRow oParentMenuRow;
             string strNodeID = "";
             string strFolderID, strNodeName;
@@ -148,10 +148,10 @@ namespace GarleFen
                 {
                     oParentMenuRow = (DataRow)oPageRow.GetValue(0);
                     strNodeID = oParentMenuRow["NodeID"].ToString();
-                    _oParentMenuRow = PublicModule.tempMenuDataTable.Select("NodeID=" + strNodeID);
+                    menuRows = PublicModule.tempMenuDataTable.Select("NodeID=" + strNodeID);
                     // GetValue(0) throws on an empty result, so a page NodeID with no row in
                     // tempMenuDataTable ends the method with an exception.
-                    oParentMenuRow = (DataRow)_oParentMenuRow.GetValue(0);
+                    oParentMenuRow = (DataRow)menuRows.GetValue(0);
                     strFolderID = oParentMenuRow["FolderID"].ToString();
                     // Walks up from the drawing's folder. Each folder is added before it is
                     // checked, so the collection holds the chain from the leaf up to and including
@@ -166,8 +166,8 @@ namespace GarleFen
                         }
                         else
                         {
-                            _oParentMenuRow = PublicModule.tempMenuDataTable.Select("FolderID='" + strFolderID + "'");
-                            oParentMenuRow = (DataRow)_oParentMenuRow.GetValue(0);
+                            menuRows = PublicModule.tempMenuDataTable.Select("FolderID='" + strFolderID + "'");
+                            oParentMenuRow = (DataRow)menuRows.GetValue(0);
                             iParentNodeID = Conversions.ToInteger(oParentMenuRow["ParentID"]);
                             // ParentID 0 marks a top-level folder, so the walk ends there and the
                             // whole chain is new.
@@ -177,8 +177,8 @@ namespace GarleFen
                             }
                             else
                             {
-                                _oParentMenuRow = PublicModule.tempMenuDataTable.Select("NodeID=" + iParentNodeID.ToString());
-                                oParentMenuRow = (DataRow)_oParentMenuRow.GetValue(0);
+                                menuRows = PublicModule.tempMenuDataTable.Select("NodeID=" + iParentNodeID.ToString());
+                                oParentMenuRow = (DataRow)menuRows.GetValue(0);
                                 strFolderID = oParentMenuRow["FolderID"].ToString();
                             }
                         }
@@ -208,8 +208,8 @@ namespace GarleFen
                             iParentNodeID = 0;
                         }
 
-                        _oParentMenuRow = PublicModule.tempMenuDataTable.Select("FolderID='" + oFolderID[iCounter].ToString() + "'");
-                        oParentMenuRow = (DataRow)_oParentMenuRow.GetValue(0);
+                        menuRows = PublicModule.tempMenuDataTable.Select("FolderID='" + oFolderID[iCounter].ToString() + "'");
+                        oParentMenuRow = (DataRow)menuRows.GetValue(0);
                         strNodeID = Conversions.ToString(oParentMenuRow["NodeID"]);
                         strNodeName = Conversions.ToString(oParentMenuRow["NodeName"]);
                         isStackable = Conversions.ToBoolean(oParentMenuRow["IsStackable"]);
@@ -218,10 +218,10 @@ namespace GarleFen
                         // Finds the rows in tempMenuDataTable under the folder's server parent with a lower
                         // SortOrder, highest first. The first of these is the sibling that
                         // directly precedes this folder.
-                        var _with1 = PublicModule.tempMenuDataTable.Select("SortOrder< " + iSortOrder.ToString() + " AND ParentID = " + oParentMenuRow["ParentID"].ToString()).OrderByDescending(datarow => datarow["SortOrder"]);
-                        if (_with1.Count() > 0)
+                        var precedingSiblings = PublicModule.tempMenuDataTable.Select("SortOrder< " + iSortOrder.ToString() + " AND ParentID = " + oParentMenuRow["ParentID"].ToString()).OrderByDescending(datarow => datarow["SortOrder"]);
+                        if (precedingSiblings.Count() > 0)
                         {
-                            oParentMenuRow = _with1.First();
+                            oParentMenuRow = precedingSiblings.First();
                             string strFolderIDNew = oParentMenuRow["FolderID"].ToString();
                             // The new folder goes right after that sibling's local position. Space
                             // is opened below it, then the sibling's order + 1 is used. For
@@ -290,7 +290,7 @@ namespace GarleFen
         {
 
             DataRow[] oPageRow;
-            DataRow[] _oParentMenuRow;
+            DataRow[] menuRows;
             DataRow oParentMenuRow;
             string strNodeID = "";
             string strFolderID, strNodeName;
@@ -315,7 +315,7 @@ namespace GarleFen
                 try
                 {
                     // Null array slots are skipped.
-                    if (Conversions.ToBoolean(DrArray[iDrgCollCounter] is not null))
+                    if (DrArray[iDrgCollCounter] is not null)
                     {
                         bChk = true;
                         oPageRow = PublicModule.PageDataTableWithUpdates.Select("DrawingName='" + DrArray[iDrgCollCounter].ToString().Replace("'", "''") + "'");
@@ -323,10 +323,10 @@ namespace GarleFen
                         {
                             oParentMenuRow = (DataRow)oPageRow.GetValue(0);
                             strNodeID = oParentMenuRow["NodeID"].ToString();
-                            _oParentMenuRow = PublicModule.tempMenuDataTable.Select("NodeID = '" + strNodeID + "'");
+                            menuRows = PublicModule.tempMenuDataTable.Select("NodeID = '" + strNodeID + "'");
                             // If the page's node has no menu row in the update table, the drawing
                             // is skipped.
-                            oParentMenuRow = (_oParentMenuRow != null && _oParentMenuRow.Length > 0) ? _oParentMenuRow[0] : null;
+                            oParentMenuRow = (menuRows != null && menuRows.Length > 0) ? menuRows[0] : null;
                             if (oParentMenuRow == null)
                                 continue;
 
@@ -348,8 +348,8 @@ namespace GarleFen
                                 }
                                 else
                                 {
-                                    _oParentMenuRow = PublicModule.tempMenuDataTable.Select("FolderID='" + strFolderID + "'");
-                                    oParentMenuRow = (_oParentMenuRow != null && _oParentMenuRow.Length > 0) ? _oParentMenuRow[0] : null;
+                                    menuRows = PublicModule.tempMenuDataTable.Select("FolderID='" + strFolderID + "'");
+                                    oParentMenuRow = (menuRows != null && menuRows.Length > 0) ? menuRows[0] : null;
                                     if (oParentMenuRow == null)
                                     {
                                         // If a folder has no row in the update table, the walk
@@ -365,8 +365,8 @@ namespace GarleFen
                                     else
                                     {
                                         string strParentNodeID = iParentNodeID.ToString();
-                                        _oParentMenuRow = PublicModule.tempMenuDataTable.Select("NodeID = '" + strParentNodeID + "'");
-                                        oParentMenuRow = (_oParentMenuRow != null && _oParentMenuRow.Length > 0) ? _oParentMenuRow[0] : null;
+                                        menuRows = PublicModule.tempMenuDataTable.Select("NodeID = '" + strParentNodeID + "'");
+                                        oParentMenuRow = (menuRows != null && menuRows.Length > 0) ? menuRows[0] : null;
                                         if (oParentMenuRow == null)
                                         {
                                             break;
@@ -388,19 +388,19 @@ namespace GarleFen
 
                                 if (iCounter < oFolderID.Count)
                                 {
-                                    DataRow[] dr = MenuDataTableLocal.Select("FolderID ='" + oFolderID[iCounter + 1].ToString() + "'");
+                                    DataRow[] localRows = MenuDataTableLocal.Select("FolderID ='" + oFolderID[iCounter + 1].ToString() + "'");
                                     // The parent is the local NodeID of the folder one level up.
                                     // If that folder is not in the snapshot, the value is 0 and
                                     // the item is added at root level.
-                                    iParentNodeID = Conversions.ToInteger(dr != null && dr.Length > 0 ? dr[0]["NodeID"] : 0);
+                                    iParentNodeID = Conversions.ToInteger(localRows != null && localRows.Length > 0 ? localRows[0]["NodeID"] : 0);
                                 }
                                 else
                                 {
                                     iParentNodeID = 0;
                                 }
 
-                                _oParentMenuRow = PublicModule.tempMenuDataTable.Select("FolderID='" + oFolderID[iCounter].ToString() + "'");
-                                oParentMenuRow = (_oParentMenuRow != null && _oParentMenuRow.Length > 0) ? _oParentMenuRow[0] : null;
+                                menuRows = PublicModule.tempMenuDataTable.Select("FolderID='" + oFolderID[iCounter].ToString() + "'");
+                                oParentMenuRow = (menuRows != null && menuRows.Length > 0) ? menuRows[0] : null;
                                 if (oParentMenuRow == null)
                                 {
                                     continue;
@@ -411,17 +411,17 @@ namespace GarleFen
                                 isStackable = Conversions.ToBoolean(oParentMenuRow["IsStackable"]);
                                 iSortOrder = Conversions.ToInteger(oParentMenuRow["SortOrder"]);
                                 strFolderID = oParentMenuRow["FolderID"].ToString();
-                                var _with1 = PublicModule.tempMenuDataTable.Select("SortOrder< " + iSortOrder.ToString() + " AND ParentID = " + oParentMenuRow["ParentID"].ToString()).OrderByDescending(datarow => datarow["SortOrder"]);
-                                if (_with1.Count() > 0)
+                                var precedingSiblings = PublicModule.tempMenuDataTable.Select("SortOrder< " + iSortOrder.ToString() + " AND ParentID = " + oParentMenuRow["ParentID"].ToString()).OrderByDescending(datarow => datarow["SortOrder"]);
+                                if (precedingSiblings.Count() > 0)
                                 {
-                                    oParentMenuRow = _with1.First();
+                                    oParentMenuRow = precedingSiblings.First();
                                     string strFolderIDNew = oParentMenuRow["FolderID"].ToString();
                                     // The sibling's sort order is read from the snapshot. If the
                                     // sibling is not local, 0 is used, so space is made below 0
                                     // and the new item gets order 1.
-                                    DataRow[] dr = MenuDataTableLocal.Select("FolderID ='" + strFolderIDNew + "'");
-                                    if (dr != null && dr.Length > 0)
-                                        iSortOrder = Conversions.ToInteger(dr[0]["SortOrder"]);
+                                    DataRow[] localRows = MenuDataTableLocal.Select("FolderID ='" + strFolderIDNew + "'");
+                                    if (localRows != null && localRows.Length > 0)
+                                        iSortOrder = Conversions.ToInteger(localRows[0]["SortOrder"]);
                                     else
                                         iSortOrder = 0;
 
@@ -463,7 +463,7 @@ namespace GarleFen
         {
 
             DataRow[] oPageRow;
-            DataRow[] _oParentMenuRow;
+            DataRow[] menuRows;
             DataRow oParentMenuRow;
             int iParentNodeID;
 
@@ -493,7 +493,7 @@ namespace GarleFen
                 // the rest of the array.
                 try
                 {
-                    if (Conversions.ToBoolean(DrArray[iDrgCollCounter] is not null))
+                    if (DrArray[iDrgCollCounter] is not null)
                     {
                         oPageRow = PublicModule.PageDataTableWithUpdates.Select("DrawingName='" + DrArray[iDrgCollCounter].ToString().Replace("'", "''") + "'");
                         if (oPageRow.Length != 0)
@@ -502,22 +502,22 @@ namespace GarleFen
                             // Single quotes are doubled so the value stays inside the quoted
                             // filter literal.
                             string strNodeID = oParentMenuRow["NodeID"].ToString().Replace("'", "''");
-                            _oParentMenuRow = PublicModule.tempMenuDataTable.Select("NodeID = '" + strNodeID + "'");
-                            oParentMenuRow = (_oParentMenuRow != null && _oParentMenuRow.Length > 0)? _oParentMenuRow[0] : null;
+                            menuRows = PublicModule.tempMenuDataTable.Select("NodeID = '" + strNodeID + "'");
+                            oParentMenuRow = (menuRows != null && menuRows.Length > 0)? menuRows[0] : null;
                             if (oParentMenuRow == null)
                                 continue;
 
                             string strFolderID = oParentMenuRow["FolderID"].ToString();
 
 
-                            for (int c1 = 0, loopTo1 = oPageRow.Length - 1; c1 <= loopTo1; c1++)
+                            for (int rowIndex = 0, loopTo1 = oPageRow.Length - 1; rowIndex <= loopTo1; rowIndex++)
                             {
 
-                                oParentMenuRow = (DataRow)oPageRow.GetValue(c1);
-                                DataRow[] _dr = MenuDataTableLocal.Select("FolderID ='" + strFolderID + "'");
+                                oParentMenuRow = (DataRow)oPageRow.GetValue(rowIndex);
+                                DataRow[] localMenuRows = MenuDataTableLocal.Select("FolderID ='" + strFolderID + "'");
                                 // The local parent node ID is the first column of the local row
                                 // for this folder. If the folder is not local, 0 is used.
-                                iParentNodeID = Conversions.ToInteger(_dr != null && _dr.Length > 0 ? _dr[0][0] : 0);
+                                iParentNodeID = Conversions.ToInteger(localMenuRows != null && localMenuRows.Length > 0 ? localMenuRows[0][0] : 0);
                                 strPath = Conversions.ToString(oParentMenuRow["Path"]);
                                 isStackable = Conversions.ToBoolean(oParentMenuRow["IsStackable"]);
                                 iTypeID = Conversions.ToInteger(oParentMenuRow["ComponentTypeID"]);
@@ -535,8 +535,8 @@ namespace GarleFen
                                 // break then ends the row loop.
                                 if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(DrArray[iDrgCollCounter].ToString(), oParentMenuRow["DrawingName"], false)))
                                 {
-                                    var _with2 = pageData.Select("DrawingName = '" + oParentMenuRow["DrawingName"].ToString().Replace("'", "''") + "'");
-                                    if (_with2.Length != 0)
+                                    var localPageRows = pageData.Select("DrawingName = '" + oParentMenuRow["DrawingName"].ToString().Replace("'", "''") + "'");
+                                    if (localPageRows.Length != 0)
                                     {
                                         // Every page record written here has ModifiedBy set to
                                         // "VEST".
@@ -552,7 +552,7 @@ namespace GarleFen
                                
                             }
 
-                            _oParentMenuRow = null;
+                            menuRows = null;
                             oParentMenuRow = null;
                         }
                         oPageRow = null;

@@ -119,11 +119,11 @@ namespace GarleFen
 			{
 				string UserModified = resManager.GetString("IfYouReplaceSymbolsThatYouModifiedThenYouWillPermanentlyLoseYourModificationsAreYouSureYouWantToReplaceTheSymbols");
 				object StyleModified = MsgBoxStyle.YesNo | MsgBoxStyle.DefaultButton2;
-                object Rs = Interaction.MsgBox(UserModified, (MsgBoxStyle)Conversions.ToInteger(StyleModified), PublicModule.DialogCaption);
+                object answer = Interaction.MsgBox(UserModified, (MsgBoxStyle)Conversions.ToInteger(StyleModified), PublicModule.DialogCaption);
 				List<string> DrgNamesColl = new List<string>();
 				// Compares the boxed MsgBox result with Yes using binary comparison; any other
 				// answer falls through to the return.
-				if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(Rs, MsgBoxResult.Yes, false)))
+				if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(answer, MsgBoxResult.Yes, false)))
 				{
 					try
 					{
@@ -178,9 +178,9 @@ namespace GarleFen
 					AreYouReplaceString = resManager.GetString("AreYouSureYouWantToAddAllTheSelectedSymbols");
 				}
 				object Style = MsgBoxStyle.YesNo | MsgBoxStyle.DefaultButton3;
-                object Rs1 = Interaction.MsgBox(AreYouReplaceString, (MsgBoxStyle)Conversions.ToInteger(Style), PublicModule.DialogCaption);
+                object answer = Interaction.MsgBox(AreYouReplaceString, (MsgBoxStyle)Conversions.ToInteger(Style), PublicModule.DialogCaption);
 				List<string> DrgNamesColl = new List<string>();
-				if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(Rs1, MsgBoxResult.Yes, false)))
+				if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(answer, MsgBoxResult.Yes, false)))
 				{
 					try
 					{
@@ -320,7 +320,7 @@ namespace GarleFen
 
 				try
 				{
-					System.Data.DataRow dr;
+					System.Data.DataRow typeRow;
 					string CompType;
 					int CompTypeID;
 
@@ -330,16 +330,16 @@ namespace GarleFen
 						// the table, GetValue(0) throws and the catch below skips the rest of that
 						// row, so the row keeps its server ID. The reply's columns are text (it is read
 						// without its schema), so the ID is compared as text.
-						dr = (System.Data.DataRow)PublicModule.HydComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
+						typeRow = (System.Data.DataRow)PublicModule.HydComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
 						// Under the Italian culture the Italian type name is used, so the local
 						// lookup compares names in the user's language.
 						if (PublicModule.oUtility.Language == "it-IT")
 						{
-							CompType = Conversions.ToString(dr["ComponentType_IT"]);
+							CompType = Conversions.ToString(typeRow["ComponentType_IT"]);
 						}
 						else 
 						{
-							CompType = Conversions.ToString(dr["ComponentType"]);
+							CompType = Conversions.ToString(typeRow["ComponentType"]);
 						}
 						CompType = CompType.Trim();
 
@@ -378,14 +378,14 @@ namespace GarleFen
 					{
 						// Pneumatic rows follow the same steps as the hydraulic branch, using the
 						// pneumatic type table and assignments.
-						dr = (System.Data.DataRow)PublicModule.PneumComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
+						typeRow = (System.Data.DataRow)PublicModule.PneumComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
 						if (PublicModule.oUtility.Language == "it-IT")
 						{
-							CompType = Conversions.ToString(dr["ComponentType_IT"]);
+							CompType = Conversions.ToString(typeRow["ComponentType_IT"]);
 						}
 						else 
 						{
-							CompType = Conversions.ToString(dr["ComponentType"]);
+							CompType = Conversions.ToString(typeRow["ComponentType"]);
 						}
 						CompType = CompType.Trim();
 
@@ -414,14 +414,14 @@ namespace GarleFen
 					{
 						// Electrical rows follow the same steps, using the electrical type table
 						// and assignments.
-						dr = (System.Data.DataRow)PublicModule.ElectComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
+						typeRow = (System.Data.DataRow)PublicModule.ElectComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
 						if (PublicModule.oUtility.Language == "it-IT")
 						{
-							CompType = Conversions.ToString(dr["ComponentType_IT"]);
+							CompType = Conversions.ToString(typeRow["ComponentType_IT"]);
 						}
 						else 
 						{
-							CompType = Conversions.ToString(dr["ComponentType"]);
+							CompType = Conversions.ToString(typeRow["ComponentType"]);
 						}
 						CompType = CompType.Trim();
 
@@ -483,15 +483,15 @@ namespace GarleFen
 					{
 						int modifiedIndex = Conversions.ToInteger(ModifiedRowIndices[i]);
 						int oldCompTypeID = Conversions.ToInteger(PublicModule.PageDataTableWithUpdates.Rows[modifiedIndex]["ComponentTypeID"]);
-						System.Data.DataRow dr = (System.Data.DataRow)PublicModule.HydComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
+						System.Data.DataRow typeRow = (System.Data.DataRow)PublicModule.HydComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
 						string CompType;
 						if (PublicModule.oUtility.Language == "it-IT")
 						{
-							CompType = Conversions.ToString(dr["ComponentType_IT"]);
+							CompType = Conversions.ToString(typeRow["ComponentType_IT"]);
 						}
 						else 
 						{
-							CompType = Conversions.ToString(dr["ComponentType"]);
+							CompType = Conversions.ToString(typeRow["ComponentType"]);
 						}
 						CompType = CompType.Trim();
                         PublicModule.PageDataTableWithUpdates.Rows[modifiedIndex]["ComponentTypeID"] = AssignedComponnentTypesHyd[CompType];
@@ -518,15 +518,15 @@ namespace GarleFen
 					{
 						int modifiedIndex = Conversions.ToInteger(ModifiedRowIndices[i]);
 						int oldCompTypeID = Conversions.ToInteger(PublicModule.PageDataTableWithUpdates.Rows[modifiedIndex]["ComponentTypeID"]);
-						System.Data.DataRow dr = (System.Data.DataRow)PublicModule.PneumComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
+						System.Data.DataRow typeRow = (System.Data.DataRow)PublicModule.PneumComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
 						string CompType;
 						if (PublicModule.oUtility.Language == "it-IT")
 						{
-							CompType = Conversions.ToString(dr["ComponentType_IT"]);
+							CompType = Conversions.ToString(typeRow["ComponentType_IT"]);
 						}
 						else 
 						{
-							CompType = Conversions.ToString(dr["ComponentType"]);
+							CompType = Conversions.ToString(typeRow["ComponentType"]);
 						}
 						CompType = CompType.Trim();
                         PublicModule.PageDataTableWithUpdates.Rows[modifiedIndex]["ComponentTypeID"] = AssignedComponnentTypesPneum[CompType];
@@ -553,15 +553,15 @@ namespace GarleFen
 					{
 						int modifiedIndex = Conversions.ToInteger(ModifiedRowIndices[i]);
 						int oldCompTypeID = Conversions.ToInteger(PublicModule.PageDataTableWithUpdates.Rows[modifiedIndex]["ComponentTypeID"]);
-						System.Data.DataRow dr = (System.Data.DataRow)PublicModule.ElectComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
+						System.Data.DataRow typeRow = (System.Data.DataRow)PublicModule.ElectComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
 						string CompType;
 						if (PublicModule.oUtility.Language == "it-IT")
 						{
-							CompType = Conversions.ToString(dr["ComponentType_IT"]);
+							CompType = Conversions.ToString(typeRow["ComponentType_IT"]);
 						}
 						else 
 						{
-							CompType = Conversions.ToString(dr["ComponentType"]);
+							CompType = Conversions.ToString(typeRow["ComponentType"]);
 						}
 						CompType = CompType.Trim();
                         PublicModule.PageDataTableWithUpdates.Rows[modifiedIndex]["ComponentTypeID"] = AssignedComponnentTypesElect[CompType];

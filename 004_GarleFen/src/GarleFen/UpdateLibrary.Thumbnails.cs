@@ -57,8 +57,8 @@ namespace GarleFen
             // Bounds is the node label's rectangle, so only clicks from 3 pixels left of the label
             // onward load images; with a label starting at X = 40, a click at X = 38 loads, while
             // a click on the expand glyph further left does not.
-            var obj = e.Node.Bounds;
-            if (e.Location.X > obj.Location.X - 3)
+            var labelBounds = e.Node.Bounds;
+            if (e.Location.X > labelBounds.Location.X - 3)
             {
                 // Selection-dependent state is reset before loading because the rebuilt list
                 // starts with nothing selected.
@@ -93,7 +93,7 @@ namespace GarleFen
         /// </summary>
         private void GetNodeTages(TreeNode node, ref Collection nodeTags)
         {
-            nodeTags.Add(RuntimeHelpers.GetObjectValue(RuntimeHelpers.GetObjectValue( node.Tag)), (string)null, (object)null, (object)null);
+            nodeTags.Add(RuntimeHelpers.GetObjectValue(RuntimeHelpers.GetObjectValue( node.Tag)), null, null, null);
             if (node.Nodes.Count > 0)
             {
                 foreach (TreeNode treeNode in node.Nodes)
@@ -114,17 +114,17 @@ namespace GarleFen
             {
                 try
                 {
-                    DataRow dataRow1;
-                    DataRow[]? dataRowArray1 = null;
+                    DataRow symbolRow;
+                    DataRow[]? symbolRows = null;
                     // A fresh list is assigned before any lookup, so records from an earlier
                     // folder never carry over, even when every lookup below fails.
                     PublicModule.SelectedFolderImageDataCol = new BindingList<ImageData>();
-                    string str1;
-                    int num = 1;
+                    string drawingName;
+                    int tagIndex = 1;
                     int count = nodeTags.Count;
-                    // Visual Basic Collection indexes start at 1, so num runs from 1 to Count
+                    // Visual Basic Collection indexes start at 1, so tagIndex runs from 1 to Count
                     // inclusive.
-                    for (; num <= count; num++)
+                    for (; tagIndex <= count; tagIndex++)
                     {
                         if (IsNewFlag)
                         {
@@ -133,25 +133,25 @@ namespace GarleFen
                                 // The ID is written as a quoted string literal in the DataTable
                                 // filter, with single quotes doubled so it still parses; an ID of
                                 // O'Ring becomes 'O''Ring'.
-                                dataRowArray1 = PublicModule.NewsymbolDT.Select($"NodeID = '{Convert.ToString(RuntimeHelpers.GetObjectValue(nodeTags[num])).Replace("'", "''")}'");
+                                symbolRows = PublicModule.NewsymbolDT.Select($"NodeID = '{Convert.ToString(RuntimeHelpers.GetObjectValue(nodeTags[tagIndex])).Replace("'", "''")}'");
                             }
                             catch (Exception ex)
                             {
                             }
 
-                            if (dataRowArray1.Length != 0)
+                            if (symbolRows.Length != 0)
                             {
                                 int index = 0;
-                                int length = dataRowArray1.Length - 1;
+                                int length = symbolRows.Length - 1;
                                 for (; index <= length; ++index)
                                 {
-                                    dataRow1 = (DataRow)dataRowArray1.GetValue(index);
+                                    symbolRow = (DataRow)symbolRows.GetValue(index);
                                     // Column 0 of the matched row is the key into the lookup
                                     // dictionary.
-                                    str1 = dataRow1[0].ToString();
-                                    if (PublicModule.NewTempdic.ContainsKey(str1))
+                                    drawingName = symbolRow[0].ToString();
+                                    if (PublicModule.NewTempdic.ContainsKey(drawingName))
                                     {
-                                        var imageData = PublicModule.NewTempdic[str1];
+                                        var imageData = PublicModule.NewTempdic[drawingName];
                                         PublicModule.SelectedFolderImageDataCol.Add(imageData);
                                     }
                                 }
@@ -163,7 +163,7 @@ namespace GarleFen
                             {
                                 try
                                 {
-                                    dataRowArray1 = PublicModule.ModifiedSymbolDT.Select($"NodeId = {RuntimeHelpers.GetObjectValue(nodeTags[num])}");
+                                    symbolRows = PublicModule.ModifiedSymbolDT.Select($"NodeId = {RuntimeHelpers.GetObjectValue(nodeTags[tagIndex])}");
                                 }
                                 catch (InvalidExpressionException)
                                 {
@@ -175,28 +175,28 @@ namespace GarleFen
                                 var filteredRows = new List<DataRow>();
                                 foreach (DataRow row in PublicModule.ModifiedSymbolDT.Rows)
                                 {
-                                    if (row["NodeId"] != null && row["NodeId"].ToString() == nodeTags[num].ToString())
+                                    if (row["NodeId"] != null && row["NodeId"].ToString() == nodeTags[tagIndex].ToString())
                                     {
                                         filteredRows.Add(row);
                                     }
                                 }
-                                dataRowArray1 = filteredRows.ToArray();
+                                symbolRows = filteredRows.ToArray();
                             }
                             catch (Exception ex)
                             {
                             }
 
-                            if (dataRowArray1.Length != 0)
+                            if (symbolRows.Length != 0)
                             {
                                 int index = 0;
-                                int length = dataRowArray1.Length - 1;
+                                int length = symbolRows.Length - 1;
                                 for (; index <= length; ++index)
                                 {
-                                    dataRow1 = (DataRow)dataRowArray1.GetValue(index);
-                                    str1 = dataRow1[0].ToString();
-                                    if (PublicModule.ModifiedTempdic.ContainsKey(str1))
+                                    symbolRow = (DataRow)symbolRows.GetValue(index);
+                                    drawingName = symbolRow[0].ToString();
+                                    if (PublicModule.ModifiedTempdic.ContainsKey(drawingName))
                                     {
-                                        var imageData = PublicModule.ModifiedTempdic[str1];
+                                        var imageData = PublicModule.ModifiedTempdic[drawingName];
                                         PublicModule.SelectedFolderImageDataCol.Add(imageData);
                                     }
                                 }
@@ -252,14 +252,14 @@ namespace GarleFen
                     // Running image index; each list item points at the bitmap added just before
                     // it, so items and images stay aligned because both are added together inside
                     // one try block.
-                    int index1 = 0;
+                    int imageIndex = 0;
                     LstViewImages.OwnerDraw = false;
-                    int num1 = 0;
-                    int num2 = 0;
-                    // num3 and num4 hold the shared cell width and height, starting at 16 by 16
-                    // and only growing; num1 and num2 hold each image's padded size.
-                    int num3 = 16;
-                    int num4 = 16;
+                    int paddedWidth = 0;
+                    int paddedHeight = 0;
+                    // cellWidth and cellHeight hold the shared cell width and height, starting at 16 by 16
+                    // and only growing; paddedWidth and paddedHeight hold each image's padded size.
+                    int cellWidth = 16;
+                    int cellHeight = 16;
                     ImageList imageList = new ImageList();
                     // These shared collections are replaced with new instances rather than
                     // cleared, so anything still holding the old instances keeps the previous
@@ -272,12 +272,12 @@ namespace GarleFen
                     {
                         if(IsNewFlag)
                         {
-                            int index2 = 0;
+                            int recordIndex = 0;
                             int count = PublicModule.SelectedFolderImageDataCol.Count - 1;
-                            for (; index2 <= count; ++index2)
+                            for (; recordIndex <= count; ++recordIndex)
                             {
-                                var imageData = PublicModule.SelectedFolderImageDataCol[index2];
-                                var drawingName = PublicModule.SelectedFolderImageDataCol[index2].DrawingName;
+                                var imageData = PublicModule.SelectedFolderImageDataCol[recordIndex];
+                                var drawingName = PublicModule.SelectedFolderImageDataCol[recordIndex].DrawingName;
                                 bool isUpdated = true;
                                 // Records already marked IsUpdated are left out of the list.
                                 if (!imageData.IsUpdated)
@@ -293,24 +293,24 @@ namespace GarleFen
                                         {
                                             byte[] image = imageData.Image;
                                             using var memoryStream = new MemoryStream(image);
-                                            using var image1 = Image.FromStream(memoryStream);
+                                            using var symbolImage = Image.FromStream(memoryStream);
                                             // A cell is the image plus 10 pixels of width and 50
                                             // of height, each capped at 200; a 120 by 170 image
                                             // gives 130 by 220, then 130 by 200 after the cap.
-                                            num1 = image1.Width + 10;
-                                            num2 = image1.Height + 50;
-                                            using var bitmap = RemoveWhiteSpaceFromImage(image1);
-                                            if (num1 > 200)
-                                                num1 = 200;
-                                            if (num2 > 200)
-                                                num2 = 200;
+                                            paddedWidth = symbolImage.Width + 10;
+                                            paddedHeight = symbolImage.Height + 50;
+                                            using var bitmap = RemoveWhiteSpaceFromImage(symbolImage);
+                                            if (paddedWidth > 200)
+                                                paddedWidth = 200;
+                                            if (paddedHeight > 200)
+                                                paddedHeight = 200;
                                             // The cell only grows, so it ends as the per-axis
                                             // maximum, and its width and height may come from
                                             // different images.
-                                            if (num1 > num3)
-                                                num3 = num1;
-                                            if (num2 > num4)
-                                                num4 = num2;
+                                            if (paddedWidth > cellWidth)
+                                                cellWidth = paddedWidth;
+                                            if (paddedHeight > cellHeight)
+                                                cellHeight = paddedHeight;
                                         }
                                         catch (Exception ex)
                                         {
@@ -323,12 +323,12 @@ namespace GarleFen
                         }
                         else 
                         {
-                            int index2 = 0;
+                            int recordIndex = 0;
                             int count = PublicModule.SelectedFolderImageDataCol.Count - 1;
-                            for (; index2 <= count; ++index2)
+                            for (; recordIndex <= count; ++recordIndex)
                             {
-                                var imageData = PublicModule.SelectedFolderImageDataCol[index2];
-                                var drawingName = PublicModule.SelectedFolderImageDataCol[index2].DrawingName;
+                                var imageData = PublicModule.SelectedFolderImageDataCol[recordIndex];
+                                var drawingName = PublicModule.SelectedFolderImageDataCol[recordIndex].DrawingName;
 
                                 // Populate TagIsUserModify before filtering
                                 AddTagToUserModifiedSymbols(ref imageData);
@@ -353,18 +353,18 @@ namespace GarleFen
                                             {
                                                 byte[] image = imageData.Image;
                                                 using var memoryStream = new MemoryStream(image);
-                                                using var image1 = Image.FromStream(memoryStream);
-                                                num1 = image1.Width + 10;
-                                                num2 = image1.Height + 50;
-                                                using var bitmap = RemoveWhiteSpaceFromImage(image1);
-                                                if (num1 > 200)
-                                                    num1 = 200;
-                                                if (num2 > 200)
-                                                    num2 = 200;
-                                                if (num1 > num3)
-                                                    num3 = num1;
-                                                if (num2 > num4)
-                                                    num4 = num2;
+                                                using var symbolImage = Image.FromStream(memoryStream);
+                                                paddedWidth = symbolImage.Width + 10;
+                                                paddedHeight = symbolImage.Height + 50;
+                                                using var bitmap = RemoveWhiteSpaceFromImage(symbolImage);
+                                                if (paddedWidth > 200)
+                                                    paddedWidth = 200;
+                                                if (paddedHeight > 200)
+                                                    paddedHeight = 200;
+                                                if (paddedWidth > cellWidth)
+                                                    cellWidth = paddedWidth;
+                                                if (paddedHeight > cellHeight)
+                                                    cellHeight = paddedHeight;
                                             }
                                             catch (Exception ex)
                                             {
@@ -378,18 +378,18 @@ namespace GarleFen
                                             {
                                                 byte[] image = imageData.Image;
                                                 using var memoryStream = new MemoryStream(image);
-                                                using var image1 = Image.FromStream(memoryStream);
-                                                num1 = image1.Width + 10;
-                                                num2 = image1.Height + 50;
-                                                using var bitmap = RemoveWhiteSpaceFromImage(image1);
-                                                if (num1 > 200)
-                                                    num1 = 200;
-                                                if (num2 > 200)
-                                                    num2 = 200;
-                                                if (num1 > num3)
-                                                    num3 = num1;
-                                                if (num2 > num4)
-                                                    num4 = num2;
+                                                using var symbolImage = Image.FromStream(memoryStream);
+                                                paddedWidth = symbolImage.Width + 10;
+                                                paddedHeight = symbolImage.Height + 50;
+                                                using var bitmap = RemoveWhiteSpaceFromImage(symbolImage);
+                                                if (paddedWidth > 200)
+                                                    paddedWidth = 200;
+                                                if (paddedHeight > 200)
+                                                    paddedHeight = 200;
+                                                if (paddedWidth > cellWidth)
+                                                    cellWidth = paddedWidth;
+                                                if (paddedHeight > cellHeight)
+                                                    cellHeight = paddedHeight;
                                             }
                                             catch (Exception ex)
                                             {
@@ -403,7 +403,7 @@ namespace GarleFen
                         }
                         // One size for every thumbnail, because an ImageList holds images of a
                         // single size.
-                        imageList.ImageSize = new Size(num3, num4);
+                        imageList.ImageSize = new Size(cellWidth, cellHeight);
 
 
                         if (IsNewFlag)
@@ -416,19 +416,19 @@ namespace GarleFen
                                 {
                                     byte[] image = imageData.Image;
                                     var memoryStream = new MemoryStream(image);
-                                    var image1 = Image.FromStream(memoryStream);
-                                    var image2 = My.Resources.Resources.edit;
+                                    var symbolImage = Image.FromStream(memoryStream);
+                                    var editIcon = My.Resources.Resources.edit;
                                     // Each thumbnail goes into a fresh cell-sized bitmap, anchored
                                     // at the top-left, so a smaller image leaves the rest of the
                                     // cell transparent.
-                                    var editbitmap = new Bitmap(num3, num4);
+                                    var editbitmap = new Bitmap(cellWidth, cellHeight);
                                     using var graphics = Graphics.FromImage(editbitmap);
                                     // An image that fits the cell is drawn at its own size; & is a
                                     // non-short-circuit AND here, which gives the same result as
                                     // && for these two comparisons.
-                                    if (image1.Width <= num3 & image1.Height <= num4)
+                                    if (symbolImage.Width <= cellWidth & symbolImage.Height <= cellHeight)
                                     {
-                                        graphics.DrawImage(image1, 0, 0);
+                                        graphics.DrawImage(symbolImage, 0, 0);
                                     }
                                     else
                                     {
@@ -436,22 +436,22 @@ namespace GarleFen
                                         // ratios so the image fits both ways; a 400 by 100 image
                                         // in a 200 by 200 cell gives min(0.5, 2.0) = 0.5 and is
                                         // drawn at 199 by 49.
-                                        double num7 = (double)num3 / image1.Width;
-                                        if (num7 > (double)num4 / image1.Height)
+                                        double scaleFactor = (double)cellWidth / symbolImage.Width;
+                                        if (scaleFactor > (double)cellHeight / symbolImage.Height)
                                         {
-                                            num7 = (double)num4 / image1.Height;
+                                            scaleFactor = (double)cellHeight / symbolImage.Height;
                                         }
-                                        graphics.DrawImage(image1, 0, 0, (int)Math.Round(image1.Width * num7) - 1, (int)Math.Round(image1.Height * num7) - 1);
+                                        graphics.DrawImage(symbolImage, 0, 0, (int)Math.Round(symbolImage.Width * scaleFactor) - 1, (int)Math.Round(symbolImage.Height * scaleFactor) - 1);
                                     }
                                     imageList.Images.Add(editbitmap);
-                                    // The item shows no text, only the image at index1, the bitmap
+                                    // The item shows no text, only the image at imageIndex, the bitmap
                                     // added just before it.
-                                    var item = new ListViewItem("", index1);
+                                    var item = new ListViewItem("", imageIndex);
                                     // Tag and Name both carry the drawing name, which the check
                                     // handler and the right-click replace read back.
                                     item.Tag = imageData.DrawingName;
                                     LstViewImages.Items.Add(item);
-                                    ++index1;
+                                    ++imageIndex;
                                     item.Name = Conversions.ToString(item.Tag);
                                 }
                                 catch (Exception ex)
@@ -475,30 +475,30 @@ namespace GarleFen
                                     {
                                         byte [] image = imageData.Image;
                                         var memoryStream = new MemoryStream(image);
-                                        var image1 = Image.FromStream(memoryStream);
-                                        var image2 = My.Resources.Resources.edit;
-                                        var editbitmap = new Bitmap(num3, num4);
+                                        var symbolImage = Image.FromStream(memoryStream);
+                                        var editIcon = My.Resources.Resources.edit;
+                                        var editbitmap = new Bitmap(cellWidth, cellHeight);
                                         using var graphics = Graphics.FromImage(editbitmap);
-                                        if (image1.Width <= num3 & image1.Height <= num4)
+                                        if (symbolImage.Width <= cellWidth & symbolImage.Height <= cellHeight)
                                         {
-                                            graphics.DrawImage(image1, 0, 0);
-                                            graphics.DrawImage(image2, editbitmap.Width - 20, 0);
+                                            graphics.DrawImage(symbolImage, 0, 0);
+                                            graphics.DrawImage(editIcon, editbitmap.Width - 20, 0);
                                         }
                                         else
                                         {
-                                            double num7 = (double)num3 / image1.Width;
-                                            if (num7 > (double)num4 / image1.Height)
+                                            double scaleFactor = (double)cellWidth / symbolImage.Width;
+                                            if (scaleFactor > (double)cellHeight / symbolImage.Height)
                                             {
-                                                num7 = (double)num4 / image1.Height;
+                                                scaleFactor = (double)cellHeight / symbolImage.Height;
                                             }
-                                            graphics.DrawImage(image1, 0, 0, (int)Math.Round(image1.Width * num7) - 1, (int)Math.Round(image1.Height * num7) - 1);
-                                            graphics.DrawImage(image2, editbitmap.Width - 20, 0);
+                                            graphics.DrawImage(symbolImage, 0, 0, (int)Math.Round(symbolImage.Width * scaleFactor) - 1, (int)Math.Round(symbolImage.Height * scaleFactor) - 1);
+                                            graphics.DrawImage(editIcon, editbitmap.Width - 20, 0);
                                         }
                                         imageList.Images.Add(editbitmap);
-                                        var item = new ListViewItem("", index1);
+                                        var item = new ListViewItem("", imageIndex);
                                         item.Tag = imageData.DrawingName;
                                         LstViewImages.Items.Add(item);
-                                        ++index1;
+                                        ++imageIndex;
                                         item.Name = Conversions.ToString(item.Tag);
                                     }
                                     catch (Exception ex)
@@ -513,27 +513,27 @@ namespace GarleFen
                                     {
                                         byte[] image = imageData.Image;
                                         var memoryStream = new MemoryStream(image);
-                                        var image1 = Image.FromStream(memoryStream);
-                                        var editbitmap = new Bitmap(num3, num4);
+                                        var symbolImage = Image.FromStream(memoryStream);
+                                        var editbitmap = new Bitmap(cellWidth, cellHeight);
                                         using var graphics = Graphics.FromImage(editbitmap);
-                                        if (image1.Width <= num3 & image1.Height <= num4)
+                                        if (symbolImage.Width <= cellWidth & symbolImage.Height <= cellHeight)
                                         {
-                                            graphics.DrawImage(image1, 0, 0);
+                                            graphics.DrawImage(symbolImage, 0, 0);
                                         }
                                         else
                                         {
-                                            double num7 = (double)num3 / image1.Width;
-                                            if (num7 > (double)num4 / image1.Height)
+                                            double scaleFactor = (double)cellWidth / symbolImage.Width;
+                                            if (scaleFactor > (double)cellHeight / symbolImage.Height)
                                             {
-                                                num7 = (double)num4 / image1.Height;
+                                                scaleFactor = (double)cellHeight / symbolImage.Height;
                                             }
-                                            graphics.DrawImage(image1, 0, 0, (int)Math.Round(image1.Width * num7) - 1, (int)Math.Round(image1.Height * num7) - 1);
+                                            graphics.DrawImage(symbolImage, 0, 0, (int)Math.Round(symbolImage.Width * scaleFactor) - 1, (int)Math.Round(symbolImage.Height * scaleFactor) - 1);
                                         }
                                         imageList.Images.Add(editbitmap);
-                                        var item = new ListViewItem("", index1);
+                                        var item = new ListViewItem("", imageIndex);
                                         item.Tag = imageData.DrawingName;
                                         LstViewImages.Items.Add(item);
-                                        ++index1;
+                                        ++imageIndex;
                                         item.Name = Conversions.ToString(item.Tag);
                                     }
                                     catch (Exception ex)
@@ -587,13 +587,13 @@ namespace GarleFen
         /// </summary>
         private Bitmap RemoveWhiteSpaceFromImage(Image myImage)
         {
-            using var bmpImage = new Bitmap((System.Drawing.Image)myImage);
-            var num1 = GetNonWhitePixel(bmpImage, 1);
-            var num2 = GetNonWhitePixel(bmpImage, 2);
-            var num3 = GetNonWhitePixel(bmpImage, 3);
-            var num4 = GetNonWhitePixel(bmpImage, 4);
-            var rectangle = new Rectangle(num2, num1, num4 - num2, num3 - num1);
-            return bmpImage.Clone(rectangle, ((Image)bmpImage).PixelFormat);
+            using var bmpImage = new Bitmap(myImage);
+            var top = GetNonWhitePixel(bmpImage, 1);
+            var left = GetNonWhitePixel(bmpImage, 2);
+            var bottom = GetNonWhitePixel(bmpImage, 3);
+            var right = GetNonWhitePixel(bmpImage, 4);
+            var rectangle = new Rectangle(left, top, right - left, bottom - top);
+            return bmpImage.Clone(rectangle, bmpImage.PixelFormat);
         }
 
         /// <summary>
@@ -612,13 +612,13 @@ namespace GarleFen
                 switch (iPixelType)
                 {
                     case 1:
-                        int num1 = ((Image)objBmp).Height - 1;
+                        int bottomRow = objBmp.Height - 1;
                         height = 0;
-                        while (height <= num1)
+                        while (height <= bottomRow)
                         {
-                            int num2 = ((Image)objBmp).Width - 1;
+                            int lastColumn = objBmp.Width - 1;
                             width = 0;
-                            while (width <= num2)
+                            while (width <= lastColumn)
                             {
                                 pixel = objBmp.GetPixel(width, height);
                                 // Conversion.Hex adds no leading zero, so the six-character
@@ -632,13 +632,13 @@ namespace GarleFen
                         }
                         break;
                     case 2:
-                        int num3 = ((Image)objBmp).Width - 1;
+                        int rightColumn = objBmp.Width - 1;
                         width = 0;
-                        while (width <= num3)
+                        while (width <= rightColumn)
                         {
-                            int num2 = ((Image)objBmp).Height - 1;
+                            int lastRow = objBmp.Height - 1;
                             height = 0;
-                            while (height <= num2)
+                            while (height <= lastRow)
                             {
                                 pixel = objBmp.GetPixel(width, height);
                                 if (Conversion.Hex(pixel.R) + Conversion.Hex(pixel.G) + Conversion.Hex(pixel.B) != "FFFFFF")
@@ -649,12 +649,12 @@ namespace GarleFen
                         }
                         break;
                     case 3:
-                        height = ((Image)objBmp).Height - 1;
+                        height = objBmp.Height - 1;
                         for (; height >= 0; height = unchecked(height - 1))
                         {
-                            int num2 = ((Image)objBmp).Width - 1;
+                            int lastColumn = objBmp.Width - 1;
                             width = 0;
-                            while (width <= num2)
+                            while (width <= lastColumn)
                             {
                                 pixel = objBmp.GetPixel(width, height);
                                 if (Conversion.Hex(pixel.R) + Conversion.Hex(pixel.G) + Conversion.Hex(pixel.B) != "FFFFFF")
@@ -664,12 +664,12 @@ namespace GarleFen
                         }
                         break;
                     case 4:
-                        width = ((Image)objBmp).Width - 1;
+                        width = objBmp.Width - 1;
                         while (width >= 0)
                         {
-                            int num2 = ((Image)objBmp).Height - 1;
+                            int lastRow = objBmp.Height - 1;
                             height = 0;
-                            while (height <= num2)
+                            while (height <= lastRow)
                             {
                                 pixel = objBmp.GetPixel(width, height);
                                 if (Conversion.Hex(pixel.R) + Conversion.Hex(pixel.G) + Conversion.Hex(pixel.B) != "FFFFFF")
@@ -702,7 +702,7 @@ namespace GarleFen
                 // The list view's own items (a new wrapper over it holds none under Mono), so indexing
                 // it by e.Item.Index returns the changed item itself.
                 ListView.ListViewItemCollection listViewItemCollection = LstViewImages.Items;
-                string text = Conversions.ToString(listViewItemCollection[e.Item.Index].Tag);
+                string drawingName = Conversions.ToString(listViewItemCollection[e.Item.Index].Tag);
                 // Items without a Name get no bookkeeping but still count toward the button state
                 // below.
                 if (!string.IsNullOrEmpty(e.Item.Name))
@@ -711,14 +711,14 @@ namespace GarleFen
                     {
                         checked
                         {
-                            int num = LstViewImages.SelectedItems.Count - 1;
-                            for (int i = 0; i <= num; i++)
+                            int lastSelectedIndex = LstViewImages.SelectedItems.Count - 1;
+                            for (int i = 0; i <= lastSelectedIndex; i++)
                             {
                                 // The name is its own key, so checking Contains first avoids the
                                 // duplicate-key error Add would raise.
-                                if (!CollDrgNames.Contains(text))
+                                if (!CollDrgNames.Contains(drawingName))
                                 {
-                                    CollDrgNames.Add(text, text, null, null);
+                                    CollDrgNames.Add(drawingName, drawingName, null, null);
                                 }
                             }
                         }
@@ -728,9 +728,9 @@ namespace GarleFen
                         e.Item.Selected = false;
                         // Removal goes by key only when present, because removing a missing key
                         // throws.
-                        if (CollDrgNames.Contains(text))
+                        if (CollDrgNames.Contains(drawingName))
                         {
-                            CollDrgNames.Remove(text);
+                            CollDrgNames.Remove(drawingName);
                         }
                     }
                 }
@@ -777,8 +777,8 @@ namespace GarleFen
             string name = LstViewImages.Items[LstViewImages.FocusedItem.Index].Name;
             checked
             {
-                int num = PublicModule.SelectedFolderImageDataCol.Count - 1;
-                for (int i = 0; i <= num; i++)
+                int lastIndex = PublicModule.SelectedFolderImageDataCol.Count - 1;
+                for (int i = 0; i <= lastIndex; i++)
                 {
                     if (name == PublicModule.SelectedFolderImageDataCol[i].DrawingName)
                     {
@@ -786,11 +786,11 @@ namespace GarleFen
                         {
                             string prompt = resManager.GetString("IfYouReplaceSymbolsThatYouModifiedThenYouWillPermanentlyLoseYourModificationsAreYouSureYouWantToReplaceTheSymbols");
                             object buttons = MsgBoxStyle.YesNo | MsgBoxStyle.DefaultButton2;
-                            object obj = Interaction.MsgBox(prompt, (MsgBoxStyle)Conversions.ToInteger(buttons), PublicModule.DialogCaption);
-                            List<string> list = new List<string>();
+                            object answer = Interaction.MsgBox(prompt, (MsgBoxStyle)Conversions.ToInteger(buttons), PublicModule.DialogCaption);
+                            List<string> drawingNames = new List<string>();
                             // The MsgBox result comes back as an object, so it is compared with
                             // Yes through Visual Basic late-bound comparison.
-                            if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(RuntimeHelpers.GetObjectValue(obj), MsgBoxResult.Yes, false)))
+                            if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(RuntimeHelpers.GetObjectValue(answer), MsgBoxResult.Yes, false)))
                             {
                                 // The user-modified tag is removed before ReplaceDoWork runs, and
                                 // GetReplaceDrName receives the accumulated name list only after
@@ -801,11 +801,11 @@ namespace GarleFen
                                 PublicModule.RepCount = 1;
                                 RemoveTagIsUserModifyFoc();
                                 CollForRemoveFromListViewImages.Add(name);
-                                list.Add(name);
-                                ReplaceDoWork(list);
+                                drawingNames.Add(name);
+                                ReplaceDoWork(drawingNames);
                                 PublicModule.GetReplaceDrName(CollForRemoveFromListViewImages);
                             }
-                            list = null;
+                            drawingNames = null;
                             // The controls are re-enabled and the progress bar stopped whichever
                             // answer was given.
                             ComLibrary.Enabled = true;
@@ -821,14 +821,14 @@ namespace GarleFen
                         else
                         {
                             StartProgressBar();
-                            List<string> list = new List<string>();
+                            List<string> drawingNames = new List<string>();
                             EnableRep++;
                             PublicModule.RepCount = 1;
                             CollForRemoveFromListViewImages.Add(name);
-                            list.Add(name);
-                            ReplaceDoWork(list);
+                            drawingNames.Add(name);
+                            ReplaceDoWork(drawingNames);
                             PublicModule.GetReplaceDrName(CollForRemoveFromListViewImages);
-                            list = null;
+                            drawingNames = null;
                             ComLibrary.Enabled = true;
                             butCheckUpdates.Enabled = true;
                             StopProgressBar();

@@ -535,18 +535,17 @@ namespace GarleFen
                 // The number is quoted, for example NodeID = '42'. A DataTable filter converts the
                 // string to the column's type before comparing.
                 DataRow[] rows = PublicModule.tempMenuDataTable.Select((@"NodeID = '" + nodeID) + "'");
-                var rows1 = tmpTableForTreeVw.Select((@"NodeID = '" + nodeID) + "'");
+                var existingRows = tmpTableForTreeVw.Select((@"NodeID = '" + nodeID) + "'");
                 // A node that is already present stops the climb, so shared ancestors are imported
                 // only once. For example, node 42 in folder 7 under root 3 imports 42, 7 and 3; a
                 // later node 43 in folder 7 imports 43, finds 7 already there and stops.
-                if (rows1.Length == 0)
+                if (existingRows.Length == 0)
                     try
                     {
                         // If the node is missing from the menu table, rows[0] throws and the catch
                         // returns, so none of its ancestors are added.
                         tmpTableForTreeVw.ImportRow(rows[0]);
-                        DataRow dr = rows[0];
-                        int parentID = Convert.ToInt32(dr["ParentID"]);
+                        int parentID = Convert.ToInt32(rows[0]["ParentID"]);
                         // A ParentID of 0 marks a root, which ends the recursion.
                         if (parentID != 0)
                             FillTmpTableTreeVw(parentID);
@@ -876,12 +875,12 @@ namespace GarleFen
                     if (Conversions.ToDouble(oCNodeData.getNodeParentID(Conversions.ToShort(iRowInd))) == 0d)
                     {
                         {
-                            var withBlock = new TreeNode(oCNodeData.getNodeName(Conversions.ToShort(iRowInd)));
+                            var rootNode = new TreeNode(oCNodeData.getNodeName(Conversions.ToShort(iRowInd)));
                             // The Tag holds the node ID as a string, which
                             // CheckForUserModifiedSymbol converts back to an integer.
-                            withBlock.Tag = oCNodeData.getNodeID(Conversions.ToShort(iRowInd)).ToString();
-                            PopulateChildNode(ref withBlock, oCNodeData.getNodeID(Conversions.ToShort(iRowInd)).ToString());
-                            TreeView1.Nodes.Add(withBlock);
+                            rootNode.Tag = oCNodeData.getNodeID(Conversions.ToShort(iRowInd)).ToString();
+                            PopulateChildNode(ref rootNode, oCNodeData.getNodeID(Conversions.ToShort(iRowInd)).ToString());
+                            TreeView1.Nodes.Add(rootNode);
                         }
                     }
                 }
@@ -938,10 +937,10 @@ namespace GarleFen
                     if (Conversions.ToDouble(oCNodeData.getNodeParentID(Conversions.ToShort(iRowInd))) == 0d)
                     {
                         {
-                            var withBlock = new TreeNode(oCNodeData.getNodeName(Conversions.ToShort(iRowInd)));
-                            withBlock.Tag = oCNodeData.getNodeID(Conversions.ToShort(iRowInd)).ToString();
-                            PopulateChildNode(ref withBlock, oCNodeData.getNodeID(Conversions.ToShort(iRowInd)).ToString());
-                            TreeView1.Nodes.Add(withBlock);
+                            var rootNode = new TreeNode(oCNodeData.getNodeName(Conversions.ToShort(iRowInd)));
+                            rootNode.Tag = oCNodeData.getNodeID(Conversions.ToShort(iRowInd)).ToString();
+                            PopulateChildNode(ref rootNode, oCNodeData.getNodeID(Conversions.ToShort(iRowInd)).ToString());
+                            TreeView1.Nodes.Add(rootNode);
                         }
                     }
                 }
