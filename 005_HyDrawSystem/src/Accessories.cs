@@ -170,9 +170,9 @@ namespace HyDrawSystem
 			}
 			for (int position = 0, loopTo = count - 1; position <= loopTo; position++)
 			{
-				string position_ItemID = ((Accessory)List[position]).ItemID.Value;
+				string existingItemID = ((Accessory)List[position]).ItemID.Value;
 				
-				if (!PublicModule.IsGreaterInPosition(ItemID, position_ItemID))
+				if (!PublicModule.IsGreaterInPosition(ItemID, existingItemID))
 				{
 					return position;
 				}
@@ -193,8 +193,8 @@ namespace HyDrawSystem
             }
             for (int position = 0, loopTo = count - 1; position <= loopTo; position++)
             {
-                var nameID = ((Accessory)List[position]).NameID.ToString();
-                if (!PublicModule.IsGreaterInPosition(NameID, nameID))
+                var existingNameID = ((Accessory)List[position]).NameID.ToString();
+                if (!PublicModule.IsGreaterInPosition(NameID, existingNameID))
                 {
                     return position;
                 }
@@ -351,8 +351,7 @@ namespace HyDrawSystem
 
 		private AttributeCollection GetAttributes()
 		{
-			AttributeCollection attrs = TypeDescriptor.GetAttributes(this, true);
-			return attrs;
+			return TypeDescriptor.GetAttributes(this, true);
 		}
 
 		AttributeCollection ICustomTypeDescriptor.GetAttributes()
@@ -494,15 +493,15 @@ namespace HyDrawSystem
 		/// </summary>
 		private void HandleModelDataValueChanged(object sender, PropertyValueChangedEventArgs e)
 		{
-			AccesryPropertyChangedEventArgs ee = new AccesryPropertyChangedEventArgs();
+			AccesryPropertyChangedEventArgs args = new AccesryPropertyChangedEventArgs();
 
-            ee.AccessryChanged = (Accessory)sender;
-			ee.PropertyChanged = e.PropertyChanged;
-			ee.OldValue = e.OldValue;
+            args.AccessryChanged = (Accessory)sender;
+			args.PropertyChanged = e.PropertyChanged;
+			args.OldValue = e.OldValue;
 
 			if (MdoelDataValueChanged is not null)
 			{
-				MdoelDataValueChanged(this, ee);
+				MdoelDataValueChanged(this, args);
 			}
 		}
 
@@ -511,15 +510,15 @@ namespace HyDrawSystem
 		// it is caught here where it calls the event for the UI
 		private void HandleModelDataEditValueInvoked(object sender, PropertyValueChangedEventArgs e)
 		{
-			AccesryPropertyChangedEventArgs ee = new AccesryPropertyChangedEventArgs();
+			AccesryPropertyChangedEventArgs args = new AccesryPropertyChangedEventArgs();
 
-            ee.AccessryChanged = (Accessory)sender;
-			ee.PropertyChanged = e.PropertyChanged;
-			ee.OldValue = e.OldValue;
+            args.AccessryChanged = (Accessory)sender;
+			args.PropertyChanged = e.PropertyChanged;
+			args.OldValue = e.OldValue;
 
 			if (MdoelDataEditValueInvoked is not null)
 			{
-				MdoelDataEditValueInvoked(this, ee);
+				MdoelDataEditValueInvoked(this, args);
 			}
 		}
 
@@ -529,15 +528,15 @@ namespace HyDrawSystem
 		/// </summary>
 		private void HandleItemIDChanged(object sender, PropertyValueChangedEventArgs e)
 		{
-			AccesryPropertyChangedEventArgs ee = new AccesryPropertyChangedEventArgs();
+			AccesryPropertyChangedEventArgs args = new AccesryPropertyChangedEventArgs();
 
-            ee.AccessryChanged = (Accessory)sender;
-			ee.PropertyChanged = e.PropertyChanged;
-			ee.OldValue = e.OldValue;
+            args.AccessryChanged = (Accessory)sender;
+			args.PropertyChanged = e.PropertyChanged;
+			args.OldValue = e.OldValue;
 
 			if (ItemIDChanged is not null)
 			{
-				ItemIDChanged(this, ee);
+				ItemIDChanged(this, args);
 			}
 		}
 		#endregion

@@ -114,34 +114,34 @@ namespace HyDrawSystem
 		/// </summary>
 		private int GetIndex(string ItemID)
 		{
-			int num = Count;
+			int count = Count;
 			// The checked block makes any integer overflow in the loop arithmetic throw instead of
 			// wrapping.
 			checked
 			{
 				int result;
-				// An empty list returns 0 at once, so the loop bound num - 1 is never computed as
+				// An empty list returns 0 at once, so the loop bound count - 1 is never computed as
 				// -1.
-				if (num == 0)
+				if (count == 0)
 				{
-					result = num;
+					result = count;
 				}
 				else
 				{
-					int num2 = num - 1;
-					for (int i = 0; i <= num2; i++)
+					int lastIndex = count - 1;
+					for (int i = 0; i <= lastIndex; i++)
 					{
 						// The ID is read through late binding, so an element without
 						// Symbol.ItemID.Value fails at run time with a binder exception, not at
 						// compile time.
-						string Item = Conversions.ToString(((dynamic)List[i]).Symbol.ItemID.Value);
-						if (!PublicModule.IsGreaterInPosition_Component(ItemID, Item))
+						string existingItemID = Conversions.ToString(((dynamic)List[i]).Symbol.ItemID.Value);
+						if (!PublicModule.IsGreaterInPosition_Component(ItemID, existingItemID))
 						{
 							result = i;
 							return result;
 						}
 					}
-					result = num;
+					result = count;
 				}
 				return result;
 			}
@@ -439,34 +439,32 @@ namespace HyDrawSystem
 		/// </summary>
 		private PropertyDescriptorCollection GetProperties(Attribute[] attributes)
 		{
-			PropertyDescriptorCollection propertyDescriptorCollection = new PropertyDescriptorCollection((PropertyDescriptor[])null);
+			PropertyDescriptorCollection propertyDescriptorCollection = new PropertyDescriptorCollection(null);
 			checked
 			{
-				int num = List.Count - 1;
-				for (int i = 0; i <= num; i++)
+				int lastIndex = List.Count - 1;
+				for (int i = 0; i <= lastIndex; i++)
 				{
 					// A new attribute array is made on every pass, so no two descriptors share
 					// one. The description is read from the resource manager under the key
 					// EditComponentProperties. The editor type is named by its assembly-qualified
 					// name and tied to UITypeEditor.
-					Attribute[] attributes2 = new Attribute[3]
+					Attribute[] itemAttributes = new Attribute[3]
 					{
-						(Attribute)new DescriptionAttribute(oResManager.GetString("EditComponentProperties")),
-						(Attribute)new EditorAttribute(typeof(BlockEditorButtons).AssemblyQualifiedName, typeof(System.Drawing.Design.UITypeEditor)),
-						(Attribute)new TypeConverterAttribute(typeof(ComponentConverter))
+						new DescriptionAttribute(oResManager.GetString("EditComponentProperties")),
+						new EditorAttribute(typeof(BlockEditorButtons).AssemblyQualifiedName, typeof(System.Drawing.Design.UITypeEditor)),
+						new TypeConverterAttribute(typeof(ComponentConverter))
 					};
 					IList list = List;
-					int index = i;
 					// The element is passed by reference, so the descriptor's constructor may
 					// replace it. The write-back on the next line stores whatever it ends up as
 					// back in the same slot.
-					HyDrawSystem.Component obj = (HyDrawSystem.Component)list[i];
-					ComponentDescriptor componentDescriptor = new ComponentDescriptor(ref obj, i, attributes2);
+					HyDrawSystem.Component component = (HyDrawSystem.Component)list[i];
+					ComponentDescriptor componentDescriptor = new ComponentDescriptor(ref component, i, itemAttributes);
 					// This write goes straight through List and not through the Item setter, so no
 					// event subscriptions are added here.
-					list[index] = obj;
-					ComponentDescriptor value = componentDescriptor;
-					propertyDescriptorCollection.Add((PropertyDescriptor)(object)value);
+					list[i] = component;
+					propertyDescriptorCollection.Add(componentDescriptor);
 				}
 				return propertyDescriptorCollection;
 			}

@@ -124,16 +124,16 @@ namespace HyDrawSystem
             // Starts empty and receives only the entries added below, in this order, so none of
             // the class's reflected public properties reach the grid.
             PropertyDescriptorCollection pdt = new PropertyDescriptorCollection(null);
-            Attribute[] my_attributeses = new Attribute[] { new EditorAttribute(typeof(BlockEditorButtons).AssemblyQualifiedName, typeof(System.Drawing.Design.UITypeEditor)), null };
-            my_attributeses[1] = new TypeConverterAttribute(typeof(SymbolConverter));
+            Attribute[] symbolAttributes = new Attribute[] { new EditorAttribute(typeof(BlockEditorButtons).AssemblyQualifiedName, typeof(System.Drawing.Design.UITypeEditor)), null };
+            symbolAttributes[1] = new TypeConverterAttribute(typeof(SymbolConverter));
 
             // A property cannot be passed by ref, so the value is copied to a local, handed to the
             // descriptor and written back; if the descriptor assigns a new object through the ref
             // parameter, the component adopts it.
             var mysym = PropSymbol;
-            SymbolDescriptor mysd = new SymbolDescriptor(ref mysym, my_attributeses);
+            SymbolDescriptor symbolDescriptor = new SymbolDescriptor(ref mysym, symbolAttributes);
             PropSymbol = mysym;
-            pdt.Add(mysd);
+            pdt.Add(symbolDescriptor);
             Attribute[] my_attributesmod = new Attribute[] {
                 new EditorAttribute(typeof(BlockEditorButtons).AssemblyQualifiedName, typeof(System.Drawing.Design.UITypeEditor)),
                 new TypeConverterAttribute(typeof(ModelAndDesignDataConverter))
@@ -144,17 +144,17 @@ namespace HyDrawSystem
             if (PropDesignData != null)
             {
                 var mydata = PropDesignData;
-                var desnmod = new DesignDataDescriptor(ref mydata, my_attributesmod);
+                var designDataDescriptor = new DesignDataDescriptor(ref mydata, my_attributesmod);
                 PropDesignData = mydata;
-                pdt.Add(desnmod);
+                pdt.Add(designDataDescriptor);
             }
             {
                 // Unlike the neighbouring sections, model data is added whether or not it is null,
                 // under a caption looked up from the ConnectionData resource key.
                 var mmodel = PropModelData;
-                var coldes = new ModelDataDescriptor(ref mmodel, oresManager.GetString("ConnectionData"), my_attributesmod);
+                var modelDataDescriptor = new ModelDataDescriptor(ref mmodel, oresManager.GetString("ConnectionData"), my_attributesmod);
                 PropModelData = mmodel;
-                pdt.Add(coldes);
+                pdt.Add(modelDataDescriptor);
             }
             // Accessories appear only when present, and they use a converter of their own in place
             // of the model and design data converter.
@@ -165,9 +165,9 @@ namespace HyDrawSystem
                 new TypeConverterAttribute(typeof(AccessoriesColConverter))
             };
                 var myAc = PropAccessories;
-                var coldesAc = new AccessoriesColDescriptor(ref myAc, my_attributesAcc);
+                var accessoriesDescriptor = new AccessoriesColDescriptor(ref myAc, my_attributesAcc);
                 PropAccessories = myAc;
-                pdt.Add(coldesAc);
+                pdt.Add(accessoriesDescriptor);
             }
             if (PropLinkedData.LinkedDocuments != null | PropLinkedData.LinkedGeometries != null)
             {
@@ -178,9 +178,9 @@ namespace HyDrawSystem
                 };
                 // Same copy, pass by ref and write back pattern as the symbol entry above.
                 var myldoc = PropLinkedData;
-                var coldesldoc = new LinkedDataDescriptor(ref myldoc, my_attributesldoc);
+                var linkedDataDescriptor = new LinkedDataDescriptor(ref myldoc, my_attributesldoc);
                 PropLinkedData = myldoc;
-                pdt.Add(coldesldoc);
+                pdt.Add(linkedDataDescriptor);
             }
             return pdt;
         }

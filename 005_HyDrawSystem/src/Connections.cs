@@ -75,7 +75,7 @@ namespace HyDrawSystem {
 		/// </summary>
 		public Connection ItembyNameID(string SymbolNameID) {
 			foreach (dynamic item in base.List) {
-				if (((dynamic)Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(item.Symbol.ShapeID, SymbolNameID, false)))) {
+				if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(item.Symbol.ShapeID, SymbolNameID, false))) {
 					return (Connection)item;
 				}
 			}
@@ -88,7 +88,7 @@ namespace HyDrawSystem {
 		/// </summary>
 		public void RemoveItembyNameID(string SymbolNameID) {
 			foreach (dynamic item in base.List) {
-				if (((dynamic)Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(item.Symbol.ShapeID, SymbolNameID, false)))) {
+				if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(item.Symbol.ShapeID, SymbolNameID, false))) {
 					DetachHandlers((Connection)item);
 					base.List.Remove((object)item);
 					// Leaving the loop right after the removal is required, because the enumerator
@@ -408,12 +408,12 @@ AccesryPropertyChangedEventArgs e)
 				AttrCol[2] = new TypeConverterAttribute(typeof(ConnectionConverter));
 
 				var tempList = base.List;
-				var Connection = (Connection)(tempList[i]);
+				var connection = (Connection)(tempList[i]);
 				// The connection is passed by reference, and whatever the constructor leaves in
 				// the variable is written back to position i. That write goes through base.List
 				// rather than this class's indexer, so no handlers are attached again.
-				var pd = new ConnectionDescriptor(ref Connection, i, AttrCol);
-				tempList[i] = Connection;
+				var pd = new ConnectionDescriptor(ref connection, i, AttrCol);
+				tempList[i] = connection;
 				pdc.Add(pd);
 			}
 			return pdc;
@@ -427,8 +427,7 @@ AccesryPropertyChangedEventArgs e)
 		private PropertyDescriptorCollection GetProperties() {
 			// Delegates to the filtered overload through the interface. The one-slot array has no
 			// effect because that overload never reads its argument.
-			Attribute[] attrs = new Attribute[1];
-			return ((ICustomTypeDescriptor)this).GetProperties(attrs);
+			return ((ICustomTypeDescriptor)this).GetProperties(new Attribute[1]);
 		}
 
 		PropertyDescriptorCollection ICustomTypeDescriptor.GetProperties() {

@@ -60,20 +60,20 @@ public class CustomComparator : IComparer
 
             string str1 = new string(chArrAlpha1), str2 = new string(chArrAlpha2);
 
-            int num;
+            int comparison;
             // Two digit runs compare as numbers, so 9 comes before 10. Any other pair of runs uses
             // string.CompareTo, which follows the current culture.
             if (char.IsDigit(chArrAlpha1[0]) && char.IsDigit(chArrAlpha2[0]))
             {
-                var i1 = new string(chArrAlpha1, 0, k1).TrimStart('0');
-                var i2 = new string(chArrAlpha2, 0, k2).TrimStart('0');
-                num = i1.Length != i2.Length ? i1.Length.CompareTo(i2.Length) : string.CompareOrdinal(i1, i2);         //numerical comparison...
+                var digits1 = new string(chArrAlpha1, 0, k1).TrimStart('0');
+                var digits2 = new string(chArrAlpha2, 0, k2).TrimStart('0');
+                comparison = digits1.Length != digits2.Length ? digits1.Length.CompareTo(digits2.Length) : string.CompareOrdinal(digits1, digits2);         //numerical comparison...
             }
             else
-                num = str1.CompareTo(str2);    //alphabetical comparison
+                comparison = str1.CompareTo(str2);    //alphabetical comparison
 
-            if (num != 0)
-                return num;    // do not traverse further, because strings differ by atleast one non-numeric character...
+            if (comparison != 0)
+                return comparison;    // do not traverse further, because strings differ by atleast one non-numeric character...
         } //end of for loop...
         // For example, abc against abc1 stops after the matching abc run and returns 3 minus 4, so
         // abc comes first.

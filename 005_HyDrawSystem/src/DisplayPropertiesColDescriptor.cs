@@ -43,9 +43,9 @@ namespace HyDrawSystem
         {
             get
             {
-                var DeadDispProp = new System.Text.StringBuilder();
-                DeadDispProp.Append(oResManager.GetString("PropertiesDisplayedInTheDrawng"));
-                return DeadDispProp.ToString();
+                var description = new System.Text.StringBuilder();
+                description.Append(oResManager.GetString("PropertiesDisplayedInTheDrawng"));
+                return description.ToString();
             }
         }
 

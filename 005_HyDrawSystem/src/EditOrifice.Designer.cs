@@ -51,10 +51,10 @@ public class EditOrifice : Form
         if (InputValue is null)
             return;
 
-        var f = new EditOrifice();
-        f.ObjectToEdit = InputValue;
-        if (f.ShowDialog() == DialogResult.OK)
-            InputValue = f.ObjectToEdit;
+        var editor = new EditOrifice();
+        editor.ObjectToEdit = InputValue;
+        if (editor.ShowDialog() == DialogResult.OK)
+            InputValue = editor.ObjectToEdit;
     }
 
     private void OK_Button_Click(object sender, EventArgs e)

@@ -434,19 +434,19 @@ namespace HyDrawSystem
         {
             if ((m_PropertyGridViewEdit.Handle.ToString() ?? "") == (hwnd ?? "") && !m_PropertyGridViewEdit.Text.StartsWith("{"))
             {
-                int i = m_PropertyGridViewEdit.SelectionStart;
-                int j = m_PropertyGridViewEdit.SelectionLength;
+                int selectionStart = m_PropertyGridViewEdit.SelectionStart;
+                int selectionLength = m_PropertyGridViewEdit.SelectionLength;
                 if (m_PropertyGridViewEdit.SelectionLength > 0)
                 {
-                    m_PropertyGridViewEdit.Text = m_PropertyGridViewEdit.Text.Remove(i, j);
-                    if (i > 0)
-                        m_PropertyGridViewEdit.SelectionStart = i;
+                    m_PropertyGridViewEdit.Text = m_PropertyGridViewEdit.Text.Remove(selectionStart, selectionLength);
+                    if (selectionStart > 0)
+                        m_PropertyGridViewEdit.SelectionStart = selectionStart;
                 }
-                else if (i < m_PropertyGridViewEdit.Text.Length)
+                else if (selectionStart < m_PropertyGridViewEdit.Text.Length)
                 {
-                    m_PropertyGridViewEdit.Text = m_PropertyGridViewEdit.Text.Remove(i, 1);
-                    if (i > 0)
-                        m_PropertyGridViewEdit.SelectionStart = i;
+                    m_PropertyGridViewEdit.Text = m_PropertyGridViewEdit.Text.Remove(selectionStart, 1);
+                    if (selectionStart > 0)
+                        m_PropertyGridViewEdit.SelectionStart = selectionStart;
                 }
             }
         }
@@ -928,21 +928,21 @@ namespace HyDrawSystem
                     ographics = CreateGraphics();
                 }
 
-                int x = (int)System.Math.Round(Conversions.ToDouble(ographics.DpiY));
-                double sclind = System.Math.Round(x / 96d, 2);
+                int dpiY = (int)System.Math.Round(Conversions.ToDouble(ographics.DpiY));
+                double dpiScale = System.Math.Round(dpiY / 96d, 2);
 
                 System.Windows.Forms.GridItem gridroot;
                 gridroot = getGridRoot(propgrid.SelectedGridItem);
                 if ((gridroot is object) & !PropSplContainer.Panel2Collapsed)
                 {
-                    int iii = gridroot.GridItems.Count;
+                    int rowCount = gridroot.GridItems.Count;
                     foreach (System.Windows.Forms.GridItem gritem in gridroot.GridItems)
-                        iii += getGridCount(gritem);
-                    Height = (int)System.Math.Round(sclind * 16 * (iii + 1) + sclind * 20 - sclind * 6);
+                        rowCount += getGridCount(gritem);
+                    Height = (int)System.Math.Round(dpiScale * 16 * (rowCount + 1) + dpiScale * 20 - dpiScale * 6);
                 }
                 else
                 {
-                    Height = (int)System.Math.Round(sclind * 16 * 1 + sclind * 20 - sclind * 12);
+                    Height = (int)System.Math.Round(dpiScale * 16 * 1 + dpiScale * 20 - dpiScale * 12);
                 }
             }
             catch (Exception ex)
@@ -1033,26 +1033,26 @@ namespace HyDrawSystem
 
         private int getGridCount(System.Windows.Forms.GridItem Item)
         {
-            int iii = 0;
+            int rowCount = 0;
             if (Item is object)
             {
                 if (Item.Expanded)
                 {
-                    iii += Item.GridItems.Count;
+                    rowCount += Item.GridItems.Count;
                     foreach (System.Windows.Forms.GridItem gritem in Item.GridItems)
-                        iii += getGridCount(gritem);
+                        rowCount += getGridCount(gritem);
                 }
                 else
                 {
-                    iii = 0;
+                    rowCount = 0;
                 }
             }
             else
             {
-                iii = 0;
+                rowCount = 0;
             }
 
-            return iii;
+            return rowCount;
         }
 
         private void NoteButton_Click(object sender, System.EventArgs e)
@@ -1089,10 +1089,9 @@ namespace HyDrawSystem
         {
             try
             {
-                System.Reflection.MethodInfo m;
-                m = t.GetMethod(strMethod, eFlags);
-                var objRet = m.Invoke(objInstance, aobjParams);
-                return objRet;
+                System.Reflection.MethodInfo method;
+                method = t.GetMethod(strMethod, eFlags);
+                return method.Invoke(objInstance, aobjParams);
             }
             catch
             {
@@ -1112,31 +1111,31 @@ namespace HyDrawSystem
 
         private void ChkIncludePartList_CheckedChanged(object sender, System.EventArgs e)
         {
-            bool incllst;
+            bool isIncluded;
             if (ChkIncludePartList.CheckState == System.Windows.Forms.CheckState.Checked)
             {
-                incllst = true;
-                IncludeInPartListClick?.Invoke(incllst);
+                isIncluded = true;
+                IncludeInPartListClick?.Invoke(isIncluded);
             }
             else if (ChkIncludePartList.CheckState == System.Windows.Forms.CheckState.Unchecked)
             {
-                incllst = false;
-                IncludeInPartListClick?.Invoke(incllst);
+                isIncluded = false;
+                IncludeInPartListClick?.Invoke(isIncluded);
             }
         }
 
         public void ChkPluggedPort_CheckedChanged(object sender, System.EventArgs e)
         {
-            bool PlugPort;
+            bool isPlugged;
             if (ChkPlugPort.CheckState == System.Windows.Forms.CheckState.Checked)
             {
-                PlugPort = true;
-                PortPluggedClick?.Invoke(PlugPort);
+                isPlugged = true;
+                PortPluggedClick?.Invoke(isPlugged);
             }
             else if (ChkPlugPort.CheckState == System.Windows.Forms.CheckState.Unchecked)
             {
-                PlugPort = false;
-                PortPluggedClick?.Invoke(PlugPort);
+                isPlugged = false;
+                PortPluggedClick?.Invoke(isPlugged);
             }
         }
 
@@ -1209,9 +1208,9 @@ namespace HyDrawSystem
             string strformTitle = Text;
             resManager.UpdateFromResourceFile(this.Controls, ref strformTitle);
             Text = strformTitle;
-            System.Windows.Forms.ToolTip Tolltip = ToolTip1;
-            resManager.UpdateToolTipFromResourseFile(this.Controls, ref Tolltip);
-            ToolTip1 = Tolltip;
+            System.Windows.Forms.ToolTip toolTip = ToolTip1;
+            resManager.UpdateToolTipFromResourseFile(this.Controls, ref toolTip);
+            ToolTip1 = toolTip;
             m_InitialColumnWidth = (int)System.Math.Round(ChangeDimValueAccordingToDPI(m_InitialColumnWidth, this));
             HighDpiHelper.AdjustControlImagesDpiScale(this);
             PropSplContainer.SplitterDistance = (int)System.Math.Round(ChangeDimValueAccordingToDPI(25, this));

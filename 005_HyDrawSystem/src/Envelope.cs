@@ -100,8 +100,7 @@ namespace HyDrawSystem
         {
             // Events are not customized, so the attribute filter is applied only to the reflected
             // events.
-            EventDescriptorCollection oEventDescriptorCollection=TypeDescriptor.GetEvents(this, attributes, true);
-            return oEventDescriptorCollection;
+            return TypeDescriptor.GetEvents(this, attributes, true);
         }
 
         EventDescriptorCollection ICustomTypeDescriptor.GetEvents(Attribute[] attributes)
@@ -113,8 +112,7 @@ namespace HyDrawSystem
 
         private EventDescriptorCollection GetEvents()
         {
-            EventDescriptorCollection oEventDescriptorCollection = TypeDescriptor.GetEvents(this, true);
-            return oEventDescriptorCollection;
+            return TypeDescriptor.GetEvents(this, true);
         }
         EventDescriptorCollection ICustomTypeDescriptor.GetEvents()
         {
@@ -216,8 +214,7 @@ namespace HyDrawSystem
         {
             // The parameterless overload forwards an array whose single element is null to the
             // filtered overload, which builds the same entries.
-            Attribute[] oattr = new Attribute[1];
-            return GetProperties(oattr);
+            return GetProperties(new Attribute[1]);
         }
         PropertyDescriptorCollection ICustomTypeDescriptor.GetProperties()
         {

@@ -47,11 +47,11 @@ namespace HyDrawSystem
 
             // The id is read before insertion because it chooses the position, and GetIndex
             // measures it against the list as it stands without the new item.
-            string iD = Item.Symbol.ItemID.Value;
+            string itemID = Item.Symbol.ItemID.Value;
 
             // For example, with stored ids A, B, C, where the new id is greater in position than A
             // but not than B, GetIndex returns 1 and the item is placed between A and B.
-            List.Insert(GetIndex(iD), Item);
+            List.Insert(GetIndex(itemID), Item);
         }
 
         /// <summary>
@@ -60,26 +60,26 @@ namespace HyDrawSystem
         private int GetIndex(string ItemID)
         {
             // أول قيمة للفهرس
-            int returnValue = Count;
+            int count = Count;
 
             // An empty list has no ids to compare, so the first item always goes to index 0.
-            if (returnValue == 0)
+            if (count == 0)
             {
-                return returnValue;
+                return count;
             }
 
             // A linear scan from the front, with limit as the last valid index, so the loop runs
             // once per stored item.
-            for (int i = 0, limit = returnValue - 1; i <= limit; i++)
+            for (int i = 0, limit = count - 1; i <= limit; i++)
             {
                 // The dynamic access is resolved at run time, and Conversions.ToString turns the
                 // stored id into a string for the comparison.
-                string r = Conversions.ToString(((dynamic)List[i]).Symbol.ItemID.Value);
+                string existingItemID = Conversions.ToString(((dynamic)List[i]).Symbol.ItemID.Value);
 
                 // The insertion point is the first stored item that the new id is not greater
                 // than, so the new item goes in front of it; this keeps the list ordered as long
                 // as items enter through Add.
-                if (!PublicModule.IsGreaterInPosition(ItemID, r))
+                if (!PublicModule.IsGreaterInPosition(ItemID, existingItemID))
                 {
                     return i;
                 }
@@ -87,7 +87,7 @@ namespace HyDrawSystem
 
             // Reached only when the new id is greater in position than every stored id; returning
             // Count makes List.Insert append the item at the end.
-            return returnValue;
+            return count;
         }
 
         /// <summary>
@@ -122,7 +122,7 @@ namespace HyDrawSystem
                 }
                 // The assignment goes through CollectionBase's List, which replaces the object at
                 // that index in the inner list.
-                List[index] = (object)value;
+                List[index] = value;
             }
         }
 
@@ -201,16 +201,16 @@ namespace HyDrawSystem
         /// </summary>
         private void HandleBalloonTypeChanged(object sender, PropertyValueChangedEventArgs e)
         {
-            ObjectPropertyChangedEventArgs s = new ObjectPropertyChangedEventArgs();
-            s.ObjectChanged = sender;
-            s.PropertyChanged = e.PropertyChanged;
-            s.OldValue = e.OldValue;
+            ObjectPropertyChangedEventArgs args = new ObjectPropertyChangedEventArgs();
+            args.ObjectChanged = sender;
+            args.PropertyChanged = e.PropertyChanged;
+            args.OldValue = e.OldValue;
             // The null test skips raising the event when no listener is attached, which would
             // otherwise throw a NullReferenceException.
             if (BalloonTypeChanged != null)
             {
                 {
-                    BalloonTypeChanged(this, s);
+                    BalloonTypeChanged(this, args);
                 }
             }
         }
@@ -223,14 +223,14 @@ namespace HyDrawSystem
         /// </summary>
         private void HandleSymbolTypeChanged(object sender, PropertyValueChangedEventArgs e)
         {
-            ObjectPropertyChangedEventArgs s = new ObjectPropertyChangedEventArgs();
-            s.ObjectChanged = sender;
-            s.PropertyChanged = e.PropertyChanged;
-            s.OldValue = e.OldValue;
+            ObjectPropertyChangedEventArgs args = new ObjectPropertyChangedEventArgs();
+            args.ObjectChanged = sender;
+            args.PropertyChanged = e.PropertyChanged;
+            args.OldValue = e.OldValue;
             if (SymbolTypeChanged != null)
             {
                 {
-                    SymbolTypeChanged(this, s);
+                    SymbolTypeChanged(this, args);
                 }
             }
         }
@@ -244,14 +244,14 @@ namespace HyDrawSystem
         /// </summary>
         private void HandleAssemblyIDChanged(object sender, PropertyValueChangedEventArgs e)
         {
-            ObjectPropertyChangedEventArgs s = new ObjectPropertyChangedEventArgs();
-            s.ObjectChanged = sender;
-            s.PropertyChanged = e.PropertyChanged;
-            s.OldValue = e.OldValue;
+            ObjectPropertyChangedEventArgs args = new ObjectPropertyChangedEventArgs();
+            args.ObjectChanged = sender;
+            args.PropertyChanged = e.PropertyChanged;
+            args.OldValue = e.OldValue;
             if (AssemblyIDChanged != null)
             {
                 {
-                    AssemblyIDChanged(this, s);
+                    AssemblyIDChanged(this, args);
                 }
             }
         }
@@ -265,13 +265,13 @@ namespace HyDrawSystem
         /// </summary>
         private void HandleItemIDChanged(object sender, PropertyValueChangedEventArgs e)
         {
-            ObjectPropertyChangedEventArgs s = new ObjectPropertyChangedEventArgs();
-            s.ObjectChanged = sender;
-            s.PropertyChanged = e.PropertyChanged;
-            s.OldValue = e.OldValue;
+            ObjectPropertyChangedEventArgs args = new ObjectPropertyChangedEventArgs();
+            args.ObjectChanged = sender;
+            args.PropertyChanged = e.PropertyChanged;
+            args.OldValue = e.OldValue;
             if (ItemIDChanged != null)
             {
-                ItemIDChanged(this, s);
+                ItemIDChanged(this, args);
             }
         }
 
@@ -284,13 +284,13 @@ namespace HyDrawSystem
         /// </summary>
         private void HandleDesignDataValeChanged(object sender, PropertyValueChangedEventArgs e)
         {
-            ObjectPropertyChangedEventArgs s = new ObjectPropertyChangedEventArgs();
-            s.ObjectChanged = sender;
-            s.PropertyChanged = e.PropertyChanged;
-            s.OldValue = e.OldValue;
+            ObjectPropertyChangedEventArgs args = new ObjectPropertyChangedEventArgs();
+            args.ObjectChanged = sender;
+            args.PropertyChanged = e.PropertyChanged;
+            args.OldValue = e.OldValue;
             if (DesignDataValeChanged != null)
             {
-                DesignDataValeChanged(this, s);
+                DesignDataValeChanged(this, args);
             }
         }
 
@@ -303,13 +303,13 @@ namespace HyDrawSystem
         /// </summary>
         private void HandleDisplayStateChanged(object sender, DiaplayStateChangedEventArgs e)
         {
-            ObjectDiaplayStateChangedEventArgs s = new ObjectDiaplayStateChangedEventArgs();
-            s.ObjectChanged = sender;
-            s.PropertyChanged = e.PropertyChanged;
-            s.OldValue = e.OldValue;
+            ObjectDiaplayStateChangedEventArgs args = new ObjectDiaplayStateChangedEventArgs();
+            args.ObjectChanged = sender;
+            args.PropertyChanged = e.PropertyChanged;
+            args.OldValue = e.OldValue;
             if (DisplayStateChanged != null)
             {
-                DisplayStateChanged(this, s);
+                DisplayStateChanged(this, args);
             }
         }
 
@@ -321,13 +321,13 @@ namespace HyDrawSystem
         /// </summary>
         private void HandleModelDataValueChanged(object sender, PropertyValueChangedEventArgs e)
         {
-            ObjectPropertyChangedEventArgs s = new ObjectPropertyChangedEventArgs();
-            s.ObjectChanged = sender;
-            s.PropertyChanged = e.PropertyChanged;
-            s.OldValue = e.OldValue;
+            ObjectPropertyChangedEventArgs args = new ObjectPropertyChangedEventArgs();
+            args.ObjectChanged = sender;
+            args.PropertyChanged = e.PropertyChanged;
+            args.OldValue = e.OldValue;
             if (ModelDataValeChanged != null)
             {
-                ModelDataValeChanged(this, s);
+                ModelDataValeChanged(this, args);
             }
         }
 
@@ -340,14 +340,14 @@ namespace HyDrawSystem
         /// </summary>
         private void HandleAccessoriesItemIDChanged(object sender, AccesryPropertyChangedEventArgs e)
         {
-            ObjectAccesryChangedEventArgs s = new ObjectAccesryChangedEventArgs();
-            s.ObjectChanged = sender;
-            s.PropertyChanged = e.PropertyChanged;
-            s.AccessryChanged = e.AccessryChanged;
-            s.OldValue = e.OldValue;
+            ObjectAccesryChangedEventArgs args = new ObjectAccesryChangedEventArgs();
+            args.ObjectChanged = sender;
+            args.PropertyChanged = e.PropertyChanged;
+            args.AccessryChanged = e.AccessryChanged;
+            args.OldValue = e.OldValue;
             if (AccesryItemIDChanged != null)
             {
-                AccesryItemIDChanged(this, s);
+                AccesryItemIDChanged(this, args);
             }
         }
 
@@ -359,14 +359,14 @@ namespace HyDrawSystem
         /// </summary>
         private void HandleAccessoriesMdoelDataValueChanged(object sender, AccesryPropertyChangedEventArgs e)
         {
-            ObjectAccesryChangedEventArgs s = new ObjectAccesryChangedEventArgs();
-            s.ObjectChanged = sender;
-            s.PropertyChanged = e.PropertyChanged;
-            s.AccessryChanged = e.AccessryChanged;
-            s.OldValue = e.OldValue;
+            ObjectAccesryChangedEventArgs args = new ObjectAccesryChangedEventArgs();
+            args.ObjectChanged = sender;
+            args.PropertyChanged = e.PropertyChanged;
+            args.AccessryChanged = e.AccessryChanged;
+            args.OldValue = e.OldValue;
             if (AccesryModelDataChanged != null)
             {
-                AccesryModelDataChanged(this, s);
+                AccesryModelDataChanged(this, args);
             }
         }
         #endregion
@@ -552,14 +552,14 @@ namespace HyDrawSystem
                     new TypeConverterAttribute(typeof(EnvelopeConverter))};
                     // Each row gets a fresh attribute array with a localized description, the
                     // BlockEditorButtons editor and EnvelopeConverter.
-                    Envelope Obj = (Envelope)List[i];
+                    Envelope envelope = (Envelope)List[i];
                     // The item is passed by reference together with its index, so the descriptor
                     // is tied to the position the item holds at this moment.
-                    var pd = new EnvelopeDescriptor(ref Obj, i, sysAtts);
-                    // Writes back whatever reference EnvelopeDescriptor left in Obj; this goes
+                    var pd = new EnvelopeDescriptor(ref envelope, i, sysAtts);
+                    // Writes back whatever reference EnvelopeDescriptor left in envelope; this goes
                     // through CollectionBase's List and not through this class's indexer, so it
                     // adds no event subscriptions.
-                    List[i] = Obj;
+                    List[i] = envelope;
                     localpdc.Add(pd);
                 }
             }

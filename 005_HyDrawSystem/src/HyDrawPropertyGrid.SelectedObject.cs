@@ -221,9 +221,9 @@ namespace HyDrawSystem
 									string substring = symbolName.Substring(lastIndexOf);
 									substring = substring.Replace("PLUGGED", "OPEN");
 									string[] symboldirFiles = System.IO.Directory.GetFiles(symbolDirectory + symbolcoll2);
-									foreach (string dr in symboldirFiles)
+									foreach (string symbolFile in symboldirFiles)
 									{
-										if (dr.ToUpperInvariant().Contains(substring))
+										if (symbolFile.ToUpperInvariant().Contains(substring))
 										{
 											PropSymbolGrid.ChkPlugPort.Enabled = true;
 											break;
@@ -236,9 +236,9 @@ namespace HyDrawSystem
 									string substring = symbolName.Substring(lastIndexOf);
 									substring = substring.Replace("OPEN", "PLUGGED");
 									string[] symboldirFiles = System.IO.Directory.GetFiles(symbolDirectory + symbolcoll2);
-									foreach (string dr in symboldirFiles)
+									foreach (string symbolFile in symboldirFiles)
 									{
-										if (dr.ToUpperInvariant().Contains(substring))
+										if (symbolFile.ToUpperInvariant().Contains(substring))
 										{
 											PropSymbolGrid.ChkPlugPort.Enabled = true;
 											break;

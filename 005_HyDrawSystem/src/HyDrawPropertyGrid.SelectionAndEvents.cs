@@ -109,7 +109,7 @@ namespace HyDrawSystem
                             bool IsPlugPortPart = false;
                             string IsPlugPortPartOfSel = string.Empty;
 
-                            bool ExitLoop9 = false;
+                            bool foundDifferentValues = false;
                             for (int SelObjCounter = 0, loopTo = varSelectedObjects.Length - 1; SelObjCounter <= loopTo; SelObjCounter++)
                             {
                                 varSelectedObject = varSelectedObjects[SelObjCounter];
@@ -117,23 +117,23 @@ namespace HyDrawSystem
                                 {
                                     var oComp = (Component)varSelectedObject;
                                     CompCount += 1;
-                                    if (!ExitLoop9)
+                                    if (!foundDifferentValues)
                                     {
-                                        bool bVal1 = true;
+                                        bool isInPartsList = true;
                                         if (oComp.InternalProperties.Item("IncludedinPartsList") is object)
                                         {
-                                            bVal1 = (bool)Conversions.ToBoolean(oComp.InternalProperties.Item("IncludedinPartsList").Value.ToUpper(resManager.GetEnCurrentCulture()));
+                                            isInPartsList = Conversions.ToBoolean(oComp.InternalProperties.Item("IncludedinPartsList").Value.ToUpper(resManager.GetEnCurrentCulture()));
                                             if (!string.IsNullOrEmpty(IsInclPartListOfSel))
                                             {
-                                                if (bVal1 != IsInclPartList) // different values    
+                                                if (isInPartsList != IsInclPartList) // different values    
                                                 {
                                                     IsInclPartListOfSel = "Intermediate";
-                                                    ExitLoop9 = true;
+                                                    foundDifferentValues = true;
                                                 }
                                             }
                                             else
                                             {
-                                                IsInclPartList = bVal1;
+                                                IsInclPartList = isInPartsList;
                                                 IsInclPartListOfSel = Conversions.ToString(IsInclPartList);
                                             }
                                         }
@@ -143,31 +143,31 @@ namespace HyDrawSystem
                                 {
                                     var oPort = (Port)varSelectedObject;
                                     PortCount += 1;
-                                    if (!ExitLoop9)
+                                    if (!foundDifferentValues)
                                     {
-                                        bool bVal1 = false;
+                                        bool isPluggedPort = false;
                                         if (oPort.InternalProperties.Item("SymbolName") is object)
                                         {
-                                            string Value = Conversions.ToString((object)oPort.InternalProperties.Item("SymbolName").Value.ToUpperInvariant());
-                                            if (Value.Equals("00148CIRCLE") | Value.Equals("00148D LINE") | Value.Equals("00148ELIPSE") | Value.Equals("00148RECTANGLE") | Value.Equals("00148SQUARE") | Value.Contains("OPEN"))
+                                            string symbolName = Conversions.ToString(oPort.InternalProperties.Item("SymbolName").Value.ToUpperInvariant());
+                                            if (symbolName.Equals("00148CIRCLE") | symbolName.Equals("00148D LINE") | symbolName.Equals("00148ELIPSE") | symbolName.Equals("00148RECTANGLE") | symbolName.Equals("00148SQUARE") | symbolName.Contains("OPEN"))
                                             {
-                                                bVal1 = false;
+                                                isPluggedPort = false;
                                             }
                                             else
                                             {
-                                                bVal1 = true;
+                                                isPluggedPort = true;
                                             }
                                             if (!string.IsNullOrEmpty(IsPlugPortPartOfSel))
                                             {
-                                                if (bVal1 != IsPlugPortPart) // different values    
+                                                if (isPluggedPort != IsPlugPortPart) // different values    
                                                 {
                                                     IsPlugPortPartOfSel = "Intermediate";
-                                                    ExitLoop9 = true;
+                                                    foundDifferentValues = true;
                                                 }
                                             }
                                             else
                                             {
-                                                IsPlugPortPart = bVal1;
+                                                IsPlugPortPart = isPluggedPort;
                                                 IsPlugPortPartOfSel = Conversions.ToString(IsPlugPortPart);
                                             }
                                         }

@@ -114,9 +114,7 @@ namespace HyDrawSystem
 
         private AttributeCollection GetAttributes()
         {
-            AttributeCollection attrs = TypeDescriptor.GetAttributes(this, true);
-
-            return attrs;
+            return TypeDescriptor.GetAttributes(this, true);
         }
 
         AttributeCollection ICustomTypeDescriptor.GetAttributes()

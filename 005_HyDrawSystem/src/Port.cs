@@ -156,7 +156,7 @@ namespace HyDrawSystem
         {
             PropertyDescriptorCollection oPropertyDescriptorCollection = new PropertyDescriptorCollection(null);
             Symbol oSymb;
-            SymbolDescriptor oPropertySpecDescriptor;
+            SymbolDescriptor oSymbolDescriptor;
             ResManager oResManager = new ResManager();
 
 
@@ -170,9 +170,9 @@ namespace HyDrawSystem
             // symbol is copied to a local because a property cannot be passed by ref. The
             // descriptor only stores the reference, so the write-back puts the same object back.
             oSymb = base.PropSymbol;
-            oPropertySpecDescriptor = new SymbolDescriptor(ref oSymb, oAttrSymb);
+            oSymbolDescriptor = new SymbolDescriptor(ref oSymb, oAttrSymb);
             base.PropSymbol = oSymb;
-            oPropertyDescriptorCollection.Add(oPropertySpecDescriptor);
+            oPropertyDescriptorCollection.Add(oSymbolDescriptor);
 
             //****************************Design and Model Data************************//
             Attribute[] oAttrDesignData = { 
@@ -222,13 +222,13 @@ namespace HyDrawSystem
             // here. This entry carries only a converter and no editor attribute.
             if (PropLinkedData.LinkedDocuments != null || PropLinkedData.LinkedGeometries != null)
             { 
-                Attribute[] oLinkedDoc = { 
+                Attribute[] oAttrLinked = { 
                                      new TypeConverterAttribute(typeof(AccessoriesColConverter))
                                      };
                 LinkedData oLinked = PropLinkedData;
-                PropertyDescriptor oLabelDescriptor = new LinkedDataDescriptor(ref oLinked, oLinkedDoc);
+                PropertyDescriptor oLinkedDataDescriptor = new LinkedDataDescriptor(ref oLinked, oAttrLinked);
                 PropLinkedData = oLinked;
-                oPropertyDescriptorCollection.Add(oLabelDescriptor);
+                oPropertyDescriptorCollection.Add(oLinkedDataDescriptor);
             }
 
 

@@ -59,9 +59,9 @@ namespace HyDrawSystem
             // A null ItemID throws NullReferenceException here, and nothing is inserted. The
             // null-forgiving operators on ItemID and Value suppress warnings only; they add no
             // check.
-            string _ItemID = Item.Symbol.ItemID!.Value!.ToString();
+            string itemID = Item.Symbol.ItemID!.Value!.ToString();
             // *** END
-            List.Insert(GetIndex(_ItemID), Item);
+            List.Insert(GetIndex(itemID), Item);
         }
         /// <summary>
         /// Does a linear scan and returns the index of the first port for which
@@ -71,26 +71,26 @@ namespace HyDrawSystem
         /// </summary>
         private int GetIndex(string ItemID)
         {
-            int _Count = Count;
+            int count = Count;
             // An empty list always gives index 0, so the first port needs no comparison.
-            if (_Count == 0)
+            if (count == 0)
             {
-                return _Count;
+                return count;
             }
 
             int i;
-            int _Size = _Count - 1;
-            for (i = 0; i <= _Size; i++)
+            int lastIndex = count - 1;
+            for (i = 0; i <= lastIndex; i++)
             {
                 // Reads each existing port's ID on every call, so each Add costs time proportional
                 // to Count. The order holds only while insertions go through Add.
-                string _SymbolNameID = ((Port)(List[i])).Symbol.ItemID.Value!.ToString()!;
-                if (PublicModule.IsGreaterInPosition(ItemID, _SymbolNameID) == false)  // 找出插入名單之前的部份
+                string existingItemID = ((Port)(List[i])).Symbol.ItemID.Value!.ToString()!;
+                if (PublicModule.IsGreaterInPosition(ItemID, existingItemID) == false)  // 找出插入名單之前的部份
                 {
                     return i;
                 }
             }
-            return _Count;
+            return count;
         }
 
         // 依 Index 索引取值(Default 內定屬性)
@@ -385,8 +385,8 @@ namespace HyDrawSystem
             ResManager res = new ResManager();
             {
                 int i;
-                int UBound = List.Count - 1;
-                for (i = 0; i <= UBound; i++)                           // 把集合的元素數目轉成元件(即回圈一次加入一個元件)到輔助屬性集合
+                int lastIndex = List.Count - 1;
+                for (i = 0; i <= lastIndex; i++)                           // 把集合的元素數目轉成元件(即回圈一次加入一個元件)到輔助屬性集合
                 {
                     // 自訂屬性集合
                     Attribute[] _attributes = new Attribute[3];
@@ -398,14 +398,14 @@ namespace HyDrawSystem
 
                     // 產生自訂屬性
                     {
-                        var withBlock = List;
-                        Port? _item = (Port?)withBlock[i];
+                        var list = List;
+                        Port? port = (Port?)list[i];
                         // The port is passed by ref, so whatever the PortDescriptor constructor
-                        // leaves in _item is what the next line stores back at position i.
-                        PortDescriptor pd = new(ref _item, i, _attributes);                                        // 引用現在元件的物件
+                        // leaves in port is what the next line stores back at position i.
+                        PortDescriptor pd = new(ref port, i, _attributes);                                        // 引用現在元件的物件
                         // The write-back goes through List and not through this[], so the
                         // indexer's event subscriptions are not added a second time.
-                        withBlock[i] = _item;
+                        list[i] = port;
                         // 加入自訂屬性到屬性集合
                         pds.Add(pd);
                     }

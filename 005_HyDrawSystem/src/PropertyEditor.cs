@@ -59,8 +59,8 @@ public class PropertyEditor : Form {
         if (PublicModule.ParentWindow != null) {
             PropertyEditor propertyEditor = new PropertyEditor();
             propertyEditor.Show();
-            int intint = propertyEditor.Handle.ToInt32();
-            PublicModule.SetParent(intint, Conversions.ToInteger(((dynamic)PublicModule.ParentWindow).WindowHandle32));
+            int editorHandle = propertyEditor.Handle.ToInt32();
+            PublicModule.SetParent(editorHandle, Conversions.ToInteger(((dynamic)PublicModule.ParentWindow).WindowHandle32));
             propertyEditor.PropertyGrid.SelectedObject = InputValue;
         }
     }

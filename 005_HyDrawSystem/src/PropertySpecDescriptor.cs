@@ -46,11 +46,10 @@ namespace HyDrawSystem
         {
             get
             {
-                PropertySpec P = Prop;
                 var description = new System.Text.StringBuilder();
                 // Example: for Name "Flow", the text is a leading space, the "Set" string, " Flow
                 // ", then the "OfTheSelectedItem" string.
-                description.Append(" " + oResManager.GetString("Set") + " " + P.Name + " " + oResManager.GetString("OfTheSelectedItem"));
+                description.Append(" " + oResManager.GetString("Set") + " " + Prop.Name + " " + oResManager.GetString("OfTheSelectedItem"));
                 return description.ToString();
             }
         }

@@ -206,17 +206,17 @@ internal static class PublicModule {
                     // The magnitudes are equal here, so the tie is broken on the third character
                     // of each original label. Two digits compare by value, and anything else
                     // compares the uppercased characters by code.
-                    char[] A = StringToComapre.ToCharArray();
-                    char[] B = StringComapreWith.ToCharArray();
-                    if (IsNumeric(Conversions.ToString(A[2])) & IsNumeric(Conversions.ToString(B[2])))
+                    char[] charsToCompare = StringToComapre.ToCharArray();
+                    char[] charsCompareWith = StringComapreWith.ToCharArray();
+                    if (IsNumeric(Conversions.ToString(charsToCompare[2])) & IsNumeric(Conversions.ToString(charsCompareWith[2])))
                     {
-                        if (Math.Abs(Conversions.ToDouble(A[2].ToString())) > Math.Abs(Conversions.ToDouble(B[2].ToString())))
+                        if (Math.Abs(Conversions.ToDouble(charsToCompare[2].ToString())) > Math.Abs(Conversions.ToDouble(charsCompareWith[2].ToString())))
                         {
                             return true;
                         }
                         return false;
                     }
-                    if (Strings.UCase(A[2]) > Strings.UCase(B[2]))
+                    if (Strings.UCase(charsToCompare[2]) > Strings.UCase(charsCompareWith[2]))
                     {
                         return true;
                     }
@@ -261,35 +261,33 @@ internal static class PublicModule {
         }
         if (IsNumeric(Strings.Left(TextToSplit, 1)))
         {
-            int loopTo = LengthOftext;
-            for (int index = 1; index <= loopTo; index++)
+            for (int prefixLength = 1; prefixLength <= LengthOftext; prefixLength++)
             {
-                if (IsNumeric(Strings.Left(TextToSplit, index)))
+                if (IsNumeric(Strings.Left(TextToSplit, prefixLength)))
                 {
-                    FirstPart = Strings.Left(TextToSplit, index);
-                    SecondPart = Strings.Right(TextToSplit, LengthOftext - index);
+                    FirstPart = Strings.Left(TextToSplit, prefixLength);
+                    SecondPart = Strings.Right(TextToSplit, LengthOftext - prefixLength);
                 }
             }
             return;
         }
         if (IsNumeric(Strings.Right(TextToSplit, 1)))
         {
-            int loopTo2 = LengthOftext;
-            for (int index4 = 1; index4 <= loopTo2; index4++)
+            for (int suffixLength = 1; suffixLength <= LengthOftext; suffixLength++)
             {
-                if (IsNumeric(Strings.Right(TextToSplit, index4)))
+                if (IsNumeric(Strings.Right(TextToSplit, suffixLength)))
                 {
-                    SecondPart = Strings.Right(TextToSplit, index4);
-                    FirstPart = Strings.Left(TextToSplit, LengthOftext - index4);
+                    SecondPart = Strings.Right(TextToSplit, suffixLength);
+                    FirstPart = Strings.Left(TextToSplit, LengthOftext - suffixLength);
                 }
             }
             return;
         }
-        char[] array = TextToSplit.ToCharArray();
+        char[] characters = TextToSplit.ToCharArray();
         FirstPart = Strings.Left(TextToSplit, 1);
         if (LengthOftext > 1)
         {
-            SecondPart = Conversions.ToString(array[1]);
+            SecondPart = Conversions.ToString(characters[1]);
         }
     }
 
@@ -320,12 +318,12 @@ internal static class PublicModule {
         if (IsNumeric(TextToSplit.Substring(0, 1)))
         {
             long loopTo = LengthOftext - 1;
-            for (long index = 0L; index <= loopTo; index++)
+            for (long prefixLength = 0L; prefixLength <= loopTo; prefixLength++)
             {
-                if (IsNumeric(TextToSplit.Substring(0, (int)index)))
+                if (IsNumeric(TextToSplit.Substring(0, (int)prefixLength)))
                 {
-                    FirstPart = TextToSplit.Substring(0, (int)index);
-                    SecondPart = TextToSplit.Substring((int)index, TextToSplit.Length - (int)index);
+                    FirstPart = TextToSplit.Substring(0, (int)prefixLength);
+                    SecondPart = TextToSplit.Substring((int)prefixLength, TextToSplit.Length - (int)prefixLength);
                 }
             }
             return;
@@ -336,12 +334,12 @@ internal static class PublicModule {
         if (IsNumeric(TextToSplit.Substring(TextToSplit.Length - 1, 1)))
         {
             long loopTo2 = LengthOftext - 1;
-            for (long index2 = 0L; index2 <= loopTo2; index2++)
+            for (long suffixStart = 0L; suffixStart <= loopTo2; suffixStart++)
             {
-                if (IsNumeric(TextToSplit.Substring((int)index2, TextToSplit.Length - (int)index2)))
+                if (IsNumeric(TextToSplit.Substring((int)suffixStart, TextToSplit.Length - (int)suffixStart)))
                 {
-                    SecondPart = TextToSplit.Substring((int)index2, TextToSplit.Length - (int)index2);
-                    FirstPart = TextToSplit.Substring(0, (int)index2);
+                    SecondPart = TextToSplit.Substring((int)suffixStart, TextToSplit.Length - (int)suffixStart);
+                    FirstPart = TextToSplit.Substring(0, (int)suffixStart);
                     break;
                 }
             }

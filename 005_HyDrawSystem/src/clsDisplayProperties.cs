@@ -64,8 +64,7 @@ namespace HyDrawSystem
                 for (i = 0; i <= List.Count - 1; i++)
 
                 {
-                    dynamic tmpvar = Operators.ConditionalCompareObjectEqual(((dynamic)List[i]).InternalName, InternalName, false);
-                    if (Conversions.ToBoolean(tmpvar))
+                    if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(((dynamic)List[i]).InternalName, InternalName, false)))
                         return Conversions.ToBoolean(((dynamic)List[i]).Visible);
                 }
             }
@@ -90,8 +89,7 @@ namespace HyDrawSystem
 
                 for (i = 0; i <= List.Count - 1; i++)
                 {
-                    dynamic tmpvar = Operators.ConditionalCompareObjectEqual(((dynamic)List[i]).InternalName, InternalName, false);
-                    if (Conversions.ToBoolean(tmpvar))
+                    if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(((dynamic)List[i]).InternalName, InternalName, false)))
                         return (DisplayPropertySpec)List[i];
                 }
                 return null;
@@ -106,8 +104,7 @@ namespace HyDrawSystem
 
                 for (i = 0; i <= List.Count - 1; i++)
                 {
-                    dynamic tmpvar = Operators.ConditionalCompareObjectEqual(((dynamic)List[i]).InternalName, InternalName, false);
-                    if (Conversions.ToBoolean(tmpvar))
+                    if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(((dynamic)List[i]).InternalName, InternalName, false)))
                     {
                         value.DisplayStateChanged += HandleDisplayStateChanged;
                         ((DisplayPropertySpec)List[i]).DisplayStateChanged -= HandleDisplayStateChanged;
@@ -294,11 +291,11 @@ namespace HyDrawSystem
             {
                 {
                     // store the property spec
-                    var withBlock = (DisplayPropertySpec)List[i];
+                    var displaySpec = (DisplayPropertySpec)List[i];
                     var mobjDescription = new DescriptionAttribute(oresManager.GetString("EditDisplayProperties"));
                     var attrs = new Attribute[1] { mobjDescription };
                     // create the propertyspec
-                    var objPropertySpec = new DisplyPropertySpecDescriptor(withBlock, attrs);
+                    var objPropertySpec = new DisplyPropertySpecDescriptor(displaySpec, attrs);
                     // add the object to the collection
                     moPropertySpecs.Add(objPropertySpec);
                 }
