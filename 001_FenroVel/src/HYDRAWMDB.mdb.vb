@@ -74,16 +74,16 @@ Partial Public Class ComponentData
             Select Case subItem
                 Case "H"
                     If isFirstCodeUsed = True Then
-                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES('" & row("GroupInternalName").ToString().Replace("'", "''") & "H','" & row("GroupDisplayName").ToString().Replace("'", "''") & "'," & GetBooleanValue(True) & "," & GetBooleanValue(False) & "," & GetBooleanValue(False) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'H')"
+                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES(" & AddQuotes(row("GroupInternalName").ToString() & "H") & "," & AddQuotes(row("GroupDisplayName").ToString()) & "," & GetBooleanValue(True) & "," & GetBooleanValue(False) & "," & GetBooleanValue(False) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'H')"
                         TransactedCommandExicuteNonQuery(osql)
 
-                        osql = "SELECT ID FROM ComponentTypeGroup WHERE GroupInternalName ='" & row("GroupInternalName").ToString().Replace("'", "''") & "H'"
+                        osql = "SELECT ID FROM ComponentTypeGroup WHERE GroupInternalName =" & AddQuotes(row("GroupInternalName").ToString() & "H")
                         newGroupID = CType(GetValueUsingCommandExecuteScalar(osql), Integer)
 
                         osql = "UPDATE ComponentTypes SET ComponentTypeGroupID=" & CStr(newGroupID) & " WHERE ComponentTypeGroupID=" & row("ID") & " AND ApplicationID= 1"
                         TransactedCommandExicuteNonQuery(osql)
                     Else
-                        osql = "UPDATE ComponentTypeGroup Set MediumCode='H', " & "IsPneumatic=" & GetBooleanValue(False) & ", IsElectrical=" & GetBooleanValue(False) & " WHERE GroupInternalName='" & row("GroupInternalName").ToString().Replace("'", "''") & "'"
+                        osql = "UPDATE ComponentTypeGroup Set MediumCode='H', " & "IsPneumatic=" & GetBooleanValue(False) & ", IsElectrical=" & GetBooleanValue(False) & " WHERE GroupInternalName=" & AddQuotes(row("GroupInternalName").ToString())
                         TransactedCommandExicuteNonQuery(osql)
                         isFirstCodeUsed = True
 
@@ -93,16 +93,16 @@ Partial Public Class ComponentData
 
 
                     If isFirstCodeUsed = True Then
-                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES('" & row("GroupInternalName").ToString().Replace("'", "''") & "P','" & row("GroupDisplayName").ToString().Replace("'", "''") & "'," & GetBooleanValue(False) & "," & GetBooleanValue(True) & "," & GetBooleanValue(False) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'P')"
+                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES(" & AddQuotes(row("GroupInternalName").ToString() & "P") & "," & AddQuotes(row("GroupDisplayName").ToString()) & "," & GetBooleanValue(False) & "," & GetBooleanValue(True) & "," & GetBooleanValue(False) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'P')"
                         TransactedCommandExicuteNonQuery(osql)
 
-                        osql = "SELECT ID FROM ComponentTypeGroup WHERE GroupInternalName ='" & row("GroupInternalName").ToString().Replace("'", "''") & "P'"
+                        osql = "SELECT ID FROM ComponentTypeGroup WHERE GroupInternalName =" & AddQuotes(row("GroupInternalName").ToString() & "P")
                         newGroupID = CType(GetValueUsingCommandExecuteScalar(osql), Integer)
 
                         osql = "UPDATE ComponentTypes SET ComponentTypeGroupID=" & CStr(newGroupID) & " WHERE ComponentTypeGroupID=" & row("ID") & " AND ApplicationID= 2"
                         TransactedCommandExicuteNonQuery(osql)
                     Else
-                        osql = "UPDATE ComponentTypeGroup Set MediumCode='P', " & "IsHydraulic=" & GetBooleanValue(False) & ", IsElectrical=" & GetBooleanValue(False) & " WHERE GroupInternalName='" & row("GroupInternalName").ToString().Replace("'", "''") & "'"
+                        osql = "UPDATE ComponentTypeGroup Set MediumCode='P', " & "IsHydraulic=" & GetBooleanValue(False) & ", IsElectrical=" & GetBooleanValue(False) & " WHERE GroupInternalName=" & AddQuotes(row("GroupInternalName").ToString())
                         TransactedCommandExicuteNonQuery(osql)
                         isFirstCodeUsed = True
 
@@ -113,16 +113,16 @@ Partial Public Class ComponentData
 
 
                     If isFirstCodeUsed = True Then
-                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES('" & row("GroupInternalName").ToString().Replace("'", "''") & "E','" & row("GroupDisplayName").ToString().Replace("'", "''") & "'," & GetBooleanValue(False) & "," & GetBooleanValue(False) & "," & GetBooleanValue(True) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'E')"
+                        osql = "INSERT INTO ComponentTypeGroup (GroupInternalName,GroupDisplayName,IsHydraulic,IsPneumatic,IsElectrical,IsAccessory,IsSubSystems,MediumCode) VALUES(" & AddQuotes(row("GroupInternalName").ToString() & "E") & "," & AddQuotes(row("GroupDisplayName").ToString()) & "," & GetBooleanValue(False) & "," & GetBooleanValue(False) & "," & GetBooleanValue(True) & "," & GetBooleanValue(CBool(row("IsAccessory"))) & "," & GetBooleanValue(CBool(row("IsSubSystems"))) & ",'E')"
                         TransactedCommandExicuteNonQuery(osql)
 
-                        osql = "SELECT ID FROM ComponentTypeGroup WHERE GroupInternalName ='" & row("GroupInternalName").ToString().Replace("'", "''") & "E'"
+                        osql = "SELECT ID FROM ComponentTypeGroup WHERE GroupInternalName =" & AddQuotes(row("GroupInternalName").ToString() & "E")
                         newGroupID = CType(GetValueUsingCommandExecuteScalar(osql), Integer)
 
                         osql = "UPDATE ComponentTypes SET ComponentTypeGroupID=" & CStr(newGroupID) & " WHERE ComponentTypeGroupID=" & row("ID") & " AND ApplicationID= 3"
                         TransactedCommandExicuteNonQuery(osql)
                     Else
-                        osql = "UPDATE ComponentTypeGroup Set MediumCode='e', " & "IsHydraulic=" & GetBooleanValue(False) & ", IsPneumatic=" & GetBooleanValue(False) & " WHERE GroupInternalName='" & row("GroupInternalName").ToString().Replace("'", "''") & "'"
+                        osql = "UPDATE ComponentTypeGroup Set MediumCode='e', " & "IsHydraulic=" & GetBooleanValue(False) & ", IsPneumatic=" & GetBooleanValue(False) & " WHERE GroupInternalName=" & AddQuotes(row("GroupInternalName").ToString())
                         TransactedCommandExicuteNonQuery(osql)
                         isFirstCodeUsed = True
                     End If
