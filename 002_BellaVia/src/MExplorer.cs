@@ -659,22 +659,13 @@ namespace BellaVia
                     if (File.Exists(strImagePath))
                     {
 
-                        var fsImage = new FileStream(strImagePath, FileMode.Open, FileAccess.Read);
-
                         System.Drawing.Image noWhiteSpaceImage;
-                        try
+                        using (var fsImage = new FileStream(strImagePath, FileMode.Open, FileAccess.Read))
+                        using (System.Drawing.Image mainImage = System.Drawing.Image.FromStream(fsImage))
                         {
-                            using (System.Drawing.Image mainImage = System.Drawing.Image.FromStream(fsImage))
-                            {
-                                // RemoveWhiteSpaceFromImage copies the image into a new Bitmap, so the
-                                // stream can be closed after this call.
-                                noWhiteSpaceImage = RemoveWhiteSpaceFromImage(mainImage);
-                            }
-                        }
-                        finally
-                        {
-                            fsImage.Close();
-                            fsImage.Dispose();
+                            // RemoveWhiteSpaceFromImage copies the image into a new Bitmap, so the
+                            // stream can be closed after this call.
+                            noWhiteSpaceImage = RemoveWhiteSpaceFromImage(mainImage);
                         }
 
                         iImageWidth = noWhiteSpaceImage.Width;
@@ -734,20 +725,11 @@ namespace BellaVia
                     if (File.Exists(strImagePath))
                     {
 
-                        var fsImage = new FileStream(strImagePath, FileMode.Open, FileAccess.Read);
-
                         System.Drawing.Image noWhiteSpaceImage;
-                        try
+                        using (var fsImage = new FileStream(strImagePath, FileMode.Open, FileAccess.Read))
+                        using (System.Drawing.Image mainImage = System.Drawing.Image.FromStream(fsImage))
                         {
-                            using (System.Drawing.Image mainImage = System.Drawing.Image.FromStream(fsImage))
-                            {
-                                noWhiteSpaceImage = RemoveWhiteSpaceFromImage(mainImage);
-                            }
-                        }
-                        finally
-                        {
-                            fsImage.Close();
-                            fsImage.Dispose();
+                            noWhiteSpaceImage = RemoveWhiteSpaceFromImage(mainImage);
                         }
 
                         // An image that fits is drawn at its own size at the top-left. A larger
