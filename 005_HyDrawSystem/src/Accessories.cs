@@ -73,10 +73,7 @@ namespace HyDrawSystem
 
 			// Handlers are subscribed before storing, so the grid's edits of the new item reach
 			// this collection's events.
-			Accessory oldItem = (Accessory)this.List[index];
-			oldItem.MdoelDataValueChanged -= this.HandleModelDataValueChanged;
-			oldItem.MdoelDataEditValueInvoked -= this.HandleModelDataEditValueInvoked;
-			oldItem.ItemIDChanged -= this.HandleItemIDChanged;
+			DetachHandlers((Accessory)this.List[index]);
 			value.MdoelDataValueChanged += this.HandleModelDataValueChanged;
 			value.MdoelDataEditValueInvoked += this.HandleModelDataEditValueInvoked;
 			value.ItemIDChanged += this.HandleItemIDChanged;
@@ -111,14 +108,18 @@ namespace HyDrawSystem
             {
                 throw new ArgumentOutOfRangeException(nameof(nameID), "NameID was not found.");
             }
-            var oldItem = (Accessory)this.List[index];
-            oldItem.MdoelDataValueChanged -= this.HandleModelDataValueChanged;
-            oldItem.MdoelDataEditValueInvoked -= this.HandleModelDataEditValueInvoked;
-            oldItem.ItemIDChanged -= this.HandleItemIDChanged;
+            DetachHandlers((Accessory)this.List[index]);
             value.MdoelDataValueChanged += this.HandleModelDataValueChanged;
             value.MdoelDataEditValueInvoked += this.HandleModelDataEditValueInvoked;
             value.ItemIDChanged += this.HandleItemIDChanged;
             this.List[index] = value;
+        }
+
+        private void DetachHandlers(Accessory oldItem)
+        {
+            oldItem.MdoelDataValueChanged -= this.HandleModelDataValueChanged;
+            oldItem.MdoelDataEditValueInvoked -= this.HandleModelDataEditValueInvoked;
+            oldItem.ItemIDChanged -= this.HandleItemIDChanged;
         }
 
         /// <summary>
