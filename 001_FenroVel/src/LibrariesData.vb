@@ -13,7 +13,7 @@ Public Class LibrariesData
     Implements IDisposable
     Public oConn As OleDbConnection
     Private mvarHyDrawGenData As HyDrawGenData
-    Private oResManager As VestLocalization.ResManager
+    Private oResManager As VestLocalization.ResManager = New VestLocalization.ResManager
     Private disposed As Boolean = False
     Private IsDisplayOrderChecked As Boolean = False
 

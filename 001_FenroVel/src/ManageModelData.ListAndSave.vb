@@ -360,8 +360,8 @@ Partial Public Class ManageModelData
                 Dim propertiesType As HyDrawSystem.Properties = Me.EditModelPropertiesctl.PropGridType.SelectedObject
 
                 ' The prompt appears only when the trimmed type differs from its initial value and
-                ' symbols are linked. Cancel abandons the whole save, and No saves the model but
-                ' leaves the symbols unchanged.
+                ' symbols are linked. Cancel abandons the whole save and keeps the edited row, as a
+                ' failed save does, and No saves the model but leaves the symbols unchanged.
                 If (propertiesType("ComponentType").Value.Trim <> propertiesType("ComponentType").InitalValue.Trim) Then
                     If LinkdedSymbols IsNot Nothing Then
                         If LinkdedSymbols.Rows.Count > 0 Then
@@ -377,6 +377,8 @@ Partial Public Class ManageModelData
                             Dim result As Microsoft.VisualBasic.MsgBoxResult
                             result = MsgBox(msg, MsgBoxStyle.YesNoCancel, Me.Text)
                             If result = MsgBoxResult.Cancel Then
+                                oSave = False
+                                oLeaveRow = True
                                 Exit Sub
                             ElseIf result = MsgBoxResult.Yes Then
                                 ' The application comes from the edited properties rather than the

@@ -325,11 +325,17 @@ Public Class fAddDocuments
     Private Sub PopulateFileList(ByVal folderPath As String, ByVal IncludeSubFolders As Boolean)
         Dim dir As New System.IO.DirectoryInfo(folderPath)
         Dim files As System.IO.FileInfo()
-        If IncludeSubFolders = True Then
-            files = dir.GetFiles("*", SearchOption.AllDirectories)
-        Else
-            files = dir.GetFiles("*", SearchOption.TopDirectoryOnly)
-        End If
+        ' A folder that was removed since the scan, or one with a subfolder that cannot be read,
+        ' lists no files, as ScanFolderForSubFolder gives such a folder no children.
+        Try
+            If IncludeSubFolders = True Then
+                files = dir.GetFiles("*", SearchOption.AllDirectories)
+            Else
+                files = dir.GetFiles("*", SearchOption.TopDirectoryOnly)
+            End If
+        Catch exp As Exception
+            Return
+        End Try
         For Each file As System.IO.FileInfo In files
             Dim newItem As ListViewItem = ListView1.Items.Add(file.Name)
             newItem.SubItems.Add(CStr(file.CreationTime))

@@ -278,8 +278,19 @@ namespace BellaVia
             GeneralData_Addin.Dispose();
             GeneralData_Addin = null;
 
-            // RENAME LIBRARY DIRECTORY
-            System.IO.Directory.Move(strLibraryDirectoryPath + @"\" + strSelectedLibrary, strLibraryDirectoryPath + @"\" + strNewLibrary);
+            // RENAME LIBRARY DIRECTORY. When the folder cannot be moved, the record gets its old
+            // name back, so it still names the folder.
+            try
+            {
+                System.IO.Directory.Move(strLibraryDirectoryPath + @"\" + strSelectedLibrary, strLibraryDirectoryPath + @"\" + strNewLibrary);
+            }
+            catch (Exception ex)
+            {
+                using (var generalData = new FenroVel.HyDrawGenData())
+                    generalData.EditLibrary(Conversions.ToInteger(LibraryID), strSelectedLibrary);
+                MessageBox.Show(ex.Message, this.Text);
+                return;
+            }
 
             Close();
             mIsOKClicked = true;

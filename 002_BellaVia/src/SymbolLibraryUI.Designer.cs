@@ -174,6 +174,10 @@ namespace BellaVia
                 // Drop from nodes or folder
                 else if (node is not null && Conversions.ToBoolean(Operators.ConditionalCompareObjectNotEqual(nodeFolderId, node.Tag, false)) && Interaction.MsgBox(oResManager.GetString("AreYouSureYouWantToMoveThe") + " " + node.Text + " " + oResManager.GetString("Folder"), MsgBoxStyle.YesNo, DIALOUGEMESSAGE) == MsgBoxResult.Yes)
                 {
+                    // A folder may not go into its own subtree, at any depth below it.
+                    var ancestor = targetNode.Parent;
+                    while (ancestor is not null && ancestor.Tag.ToString().Trim() != node.Tag.ToString().Trim())
+                        ancestor = ancestor.Parent;
                     // Move node to root folder 
                     if (targetNode.Parent is null)
                     {
@@ -181,7 +185,7 @@ namespace BellaVia
                         targetNode.Nodes.Add(node);
                         oLibraryData.ChangeParentFolder(nodeFolderId, Conversions.ToString(node.Tag));
                     }
-                    else if ((targetNode.Parent.Tag.ToString().Trim() ?? "") != (node.Tag.ToString().Trim()))
+                    else if (ancestor is null)
                     {
                         // Move node to sub folder 
                         node.Remove();

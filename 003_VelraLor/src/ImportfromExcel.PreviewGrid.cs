@@ -202,10 +202,11 @@ public partial class ImportfromExcel : Form
 
                 // The component type is chosen in this order: the sheet's own value when that
                 // option is set, then the symbol's type when linking to a symbol, then the type
-                // the library already holds for the model code.
+                // the library already holds for the model code. A sheet with no component type
+                // column has no cell to set.
                 foreach (DataGridViewRow row in dgvModelList.Rows)
                 {
-                    if (!row.IsNewRow)
+                    if (!row.IsNewRow && componentTypeColumnIndex >= 0)
                     {
                         string modelCodeValue = "";
                         if (modelCodeColumnIndex >= 0 && row.Cells[modelCodeColumnIndex].Value != null)

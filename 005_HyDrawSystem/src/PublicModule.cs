@@ -205,9 +205,14 @@ internal static class PublicModule {
                     }
                     // The magnitudes are equal here, so the tie is broken on the third character
                     // of each original label. Two digits compare by value, and anything else
-                    // compares the uppercased characters by code.
+                    // compares the uppercased characters by code. A label without a third
+                    // character ties, and a tie is not greater.
                     char[] charsToCompare = StringToComapre.ToCharArray();
                     char[] charsCompareWith = StringComapreWith.ToCharArray();
+                    if (charsToCompare.Length < 3 || charsCompareWith.Length < 3)
+                    {
+                        return false;
+                    }
                     if (IsNumeric(Conversions.ToString(charsToCompare[2])) & IsNumeric(Conversions.ToString(charsCompareWith[2])))
                     {
                         if (Math.Abs(Conversions.ToDouble(charsToCompare[2].ToString())) > Math.Abs(Conversions.ToDouble(charsCompareWith[2].ToString())))

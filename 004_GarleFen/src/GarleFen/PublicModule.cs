@@ -219,6 +219,9 @@ namespace GarleFen
 			{
 				SaveSelectedImageFiles(DrgNamesColl, ref SelectedImageColl);
 				SaveDwgFiles(DrgNamesColl);
+				// A file that could not be written stops the update before the date and rows.
+				if (ExceptionOccurred)
+					return;
 				oLibraryData.UpdateDateInLastUpdateInfoForDWG(System.DateTime.Now);
 				UpdateMenuDataTable(DrgNamesColl);
 				UpdatePageDataTable(LocalPAGEDATA, DrgNamesColl);
@@ -235,6 +238,9 @@ namespace GarleFen
 			{
 				SaveImageFiles(DrgNamesColl);
 				SaveDwgFiles(DrgNamesColl);
+				// A file that could not be written stops the update before the date and rows.
+				if (ExceptionOccurred)
+					return;
 				oLibraryData.UpdateDateInLastUpdateInfoForDWG(System.DateTime.Now);
 				UpdateMenuDataTable(DrgNamesColl);
 				UpdatePageDataTable(LocalPAGEDATA, DrgNamesColl);
@@ -372,9 +378,9 @@ namespace GarleFen
 		}
 
 		/// <summary>
-		/// FileMode.Create overwrites an existing file. Every exception is swallowed, so a failed
-		/// write leaves no trace for callers. The DoEvents calls keep the form responsive between
-		/// writes.
+		/// FileMode.Create overwrites an existing file. A failed write sets ExceptionOccurred and
+		/// ServiceEx, which stop the update before its database writes. The DoEvents calls keep the
+		/// form responsive between writes.
 		/// </summary>
 		private static void SaveFiles(string filePath, byte[] imgOrVisio)
 		{
@@ -395,6 +401,8 @@ namespace GarleFen
 			}
 			catch (Exception ex)
 			{
+				ExceptionOccurred = true;
+				ServiceEx = ex;
 			}
 		}
 

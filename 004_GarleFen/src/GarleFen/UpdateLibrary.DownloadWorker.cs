@@ -129,7 +129,10 @@ public partial class UpdateLibrary : Form
                 int lastIndex = checked(PublicModule.RepDrNameColl.Count - 1);
                 while (nameIndex <= lastIndex)
                 {
-                    CollDrgNames.Remove(PublicModule.RepDrNameColl[nameIndex]);
+                    // A replaced name may be missing here (already updated, or excluded); the
+                    // names after it are still taken off.
+                    if (CollDrgNames.Contains(PublicModule.RepDrNameColl[nameIndex]))
+                        CollDrgNames.Remove(PublicModule.RepDrNameColl[nameIndex]);
                     checked
                     {
                         nameIndex++;
@@ -354,7 +357,8 @@ public partial class UpdateLibrary : Form
                             checked
                             {
                                 int imageIndex = 0;
-                                int lastImageIndex = PublicModule.ImageDataCollection.Count - 1;
+                                // A failed fetch gives no collection; the check below then ends the run.
+                                int lastImageIndex = (PublicModule.ImageDataCollection?.Count ?? 0) - 1;
                                 while (imageIndex <= lastImageIndex)
                                 {
                                     if (!PublicModule.ImageDataCollection[imageIndex].IsNewSymbols)

@@ -32,6 +32,8 @@ namespace GarleFen
             try
             {
 
+            // Starts clear, as Compare's replace does, so only this replace's failures count below.
+            PublicModule.ExceptionOccurred = false;
             if (PublicFunctionsObj.OpenClient(ref PublicModule.ExceptionOccurred, ref PublicModule.ServiceEx))
             {
                 ResManager localres = new ResManager();
@@ -70,6 +72,13 @@ namespace GarleFen
                 // SaveFilesAndUpdateDatabaseModule.
                 PublicModule.PageDataTableWithUpdates = PublicFunctionsObj.FetchDatabaseForModifiedSymbolsAndServerDate_new(PublicModule.HyDrawSerialNo, ref PublicModule.ExceptionOccurred, ref PublicModule.ServiceEx, ComLibrary.Text, paramarry, false, PublicModule.DiskID, PublicModule.ModifiedSymbolDT);
                 PublicModule.SaveFilesAndUpdateDatabaseModule(DrgNamesColl);
+                // A failed fetch or file write is shown, and the symbol stays listed.
+                if (PublicModule.ExceptionOccurred)
+                {
+                    if (PublicModule.ServiceEx != null)
+                        GetException(PublicModule.ServiceEx);
+                    return;
+                }
                 // A nonzero RepCount, set during the save, means the symbol was replaced, so its
                 // entry is taken off the list view.
                 if (PublicModule.RepCount != 0)
@@ -482,6 +491,10 @@ namespace GarleFen
 					for (int i = 1; i <= ModifiedRowIndices.Count; i++)
 					{
 						int modifiedIndex = Conversions.ToInteger(ModifiedRowIndices[i]);
+						// The indices hold rows of every application; only this one's rows are
+						// looked up in its type table.
+						if (Conversions.ToInteger(PublicModule.PageDataTableWithUpdates.Rows[modifiedIndex]["ApplicationID"]) != 1)
+							continue;
 						int oldCompTypeID = Conversions.ToInteger(PublicModule.PageDataTableWithUpdates.Rows[modifiedIndex]["ComponentTypeID"]);
 						System.Data.DataRow typeRow = (System.Data.DataRow)PublicModule.HydComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
 						string CompType;
@@ -517,6 +530,8 @@ namespace GarleFen
 					for (int i = 1; i <= ModifiedRowIndices.Count; i++)
 					{
 						int modifiedIndex = Conversions.ToInteger(ModifiedRowIndices[i]);
+						if (Conversions.ToInteger(PublicModule.PageDataTableWithUpdates.Rows[modifiedIndex]["ApplicationID"]) != 2)
+							continue;
 						int oldCompTypeID = Conversions.ToInteger(PublicModule.PageDataTableWithUpdates.Rows[modifiedIndex]["ComponentTypeID"]);
 						System.Data.DataRow typeRow = (System.Data.DataRow)PublicModule.PneumComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
 						string CompType;
@@ -552,6 +567,8 @@ namespace GarleFen
 					for (int i = 1; i <= ModifiedRowIndices.Count; i++)
 					{
 						int modifiedIndex = Conversions.ToInteger(ModifiedRowIndices[i]);
+						if (Conversions.ToInteger(PublicModule.PageDataTableWithUpdates.Rows[modifiedIndex]["ApplicationID"]) != 3)
+							continue;
 						int oldCompTypeID = Conversions.ToInteger(PublicModule.PageDataTableWithUpdates.Rows[modifiedIndex]["ComponentTypeID"]);
 						System.Data.DataRow typeRow = (System.Data.DataRow)PublicModule.ElectComponentTypes.Select("ComponentTypeID='" + oldCompTypeID.ToString() + "'").GetValue(0);
 						string CompType;
@@ -598,9 +615,10 @@ namespace GarleFen
 			}
 			catch (Exception ex)
 			{
-				// A failed write is logged and not rethrown, and the completion line below is
-				// still logged.
+				// A failed write is logged and rethrown, so the save's catch reports it and the
+				// last-update date and rows are not written.
 				PublicModule.log("File is not saved");
+				throw;
 			}
 			PublicModule.log(" completd SaveFiles : " + logCnt[3] + " " + Conversions.ToString(DateTime.Now));
 		}
