@@ -189,6 +189,74 @@ namespace GarleFen.Tests
             var form = new UpdateLibrary();
             Assert.True((bool)typeof(UpdateLibrary).GetMethod("CheckAndUpdateComponentTypes", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form, null));
             Assert.Equal(3, Convert.ToInt32(rows.Rows[0]["ComponentTypeID"]));
+
+            // A hydraulic and a pneumatic type that the library lacks: in the hydraulic library the user assigns the
+            // hydraulic one, and the pneumatic row keeps its server ID.
+            Set("PneumComponentTypes", Strings("ComponentTypes", new[] { "ComponentTypeID", "ComponentType" }, new[] { "30", "Rotary Actuator" }));
+            Set("HydComponentTypes", Strings("ComponentTypes", new[] { "ComponentTypeID", "ComponentType" }, new[] { "21", "Ram" }));
+            rows = Strings("GN_PAGEDATA", PageColumns,
+                new[] { "Ram", "9", "Cylinders", "21", "1", "False", "2025-02-01 10:00:00", "2025-02-01 10:00:00", "1", "2025-02-01 10:00:00", "VEST" },
+                new[] { "Actuator", "9", "Actuators", "30", "2", "False", "2025-02-01 10:00:00", "2025-02-01 10:00:00", "1", "2025-02-01 10:00:00", "VEST" });
+            Set("PageDataTableWithUpdates", rows);
+            Set("LibraryName", "Hydraulic Symbols");
+            UpdateLibrary.SetResourceManager(new VestLocalization.ResManager());
+            var assign = new System.Windows.Forms.Timer { Interval = 100 };
+            assign.Tick += (sender, e) =>
+            {
+                var dialog = System.Windows.Forms.Application.OpenForms.OfType<AssignComponentType>().FirstOrDefault();
+                if (dialog == null)
+                    return;
+                assign.Stop();
+                ((System.Windows.Forms.DataGridView)typeof(AssignComponentType).GetField("dgvComponentTypes", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(dialog)).Rows[0].Cells[1].Value = "Cylinder";
+                dialog.DialogResult = System.Windows.Forms.DialogResult.OK;
+            };
+            assign.Start();
+            form = new UpdateLibrary();
+            // Load creates the assignments.
+            foreach (string name in new[] { "AssignedComponnentTypesHyd", "AssignedComponnentTypesPneum" })
+            {
+                var assigned = typeof(UpdateLibrary).GetField(name, BindingFlags.NonPublic | BindingFlags.Instance);
+                assigned.SetValue(form, Activator.CreateInstance(assigned.FieldType));
+            }
+            Assert.True((bool)typeof(UpdateLibrary).GetMethod("CheckAndUpdateComponentTypes", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form, null));
+            assign.Dispose();
+            Assert.Equal(new[] { 3, 30 }, rows.Rows.Cast<DataRow>().Select(r => Convert.ToInt32(r["ComponentTypeID"])));
+        }
+
+        /// <summary>The symbols to update leave out those replaced one by one, also after a replaced name that is not among them.</summary>
+        [Fact]
+        public void SymbolsReplacedOneByOneAreLeftOutOfTheUpdate()
+        {
+            Set("LocalPAGEDATA", null);
+            Set("ModifiedImageDataCollection", new BindingList<HyDrawOnlineService.ImageData>(new[] { "V1", "V2", "V3" }.Select(name => new HyDrawOnlineService.ImageData { DrawingName = name }).ToList()));
+            Set("RepCount", 1);
+            Set("RepDrNameColl", new System.Collections.Generic.List<string> { "V9", "V2" });
+            var names = (System.Collections.IEnumerable)typeof(UpdateLibrary).GetMethod("GetTotItemsTobeUpdated", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(new UpdateLibrary(), null);
+            Set("RepCount", 0);
+            Assert.Equal(new object[] { "V1", "V3" }, names.Cast<object>());
+        }
+
+        /// <summary>A symbol's image that cannot be written stops the replace before the library's last-update date.</summary>
+        [Fact]
+        public void ImageThatCannotBeWrittenStopsTheReplaceBeforeTheDate()
+        {
+            var library = new LibrariesData(Path.Combine(fixture.Local, "Symbol Library", Library, "MenuData", Library + ".mdb"), Path.Combine(fixture.Local, "Data"), null, 0);
+            Set("oLibraryData", library);
+            Set("strSymbolLibraryPath", Path.Combine(fixture.Root, "Replace"));
+            // The image's place is taken by a folder.
+            Directory.CreateDirectory(Path.Combine(fixture.Root, "Replace", "Valves", "Valvesgif", "Gate.gif"));
+            Set("PageDataTableWithUpdates", Strings("GN_PAGEDATA", PageColumns));
+            Set("VisioDataCollection", new BindingList<HyDrawOnlineService.VisioFilesData>());
+            Set("ExceptionOccurred", false);
+            var images = new BindingList<HyDrawOnlineService.ImageData> { new HyDrawOnlineService.ImageData { DrawingName = "Gate", Path = "Valves", Image = new byte[] { 1 } } };
+            DateTime before = library.GetLastUpdateDate(false);
+
+            typeof(UpdateLibrary).Assembly.GetType("GarleFen.PublicModule").GetMethod("SaveFilesAndUpdateDatabaseModuleForSelected").Invoke(null, new object[] { new System.Collections.Generic.List<string> { "Gate" }, images });
+
+            Assert.True((bool)Get("ExceptionOccurred"));
+            Set("ExceptionOccurred", false);
+            Assert.Equal(before, library.GetLastUpdateDate(false));
+            library.Dispose();
         }
     }
 }
