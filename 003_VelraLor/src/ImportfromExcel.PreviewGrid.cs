@@ -202,11 +202,10 @@ public partial class ImportfromExcel : Form
 
                 // The component type is chosen in this order: the sheet's own value when that
                 // option is set, then the symbol's type when linking to a symbol, then the type
-                // the library already holds for the model code. A sheet with no component type
-                // column has no cell to set.
+                // the library already holds for the model code.
                 foreach (DataGridViewRow row in dgvModelList.Rows)
                 {
-                    if (!row.IsNewRow && componentTypeColumnIndex >= 0)
+                    if (!row.IsNewRow)
                     {
                         string modelCodeValue = "";
                         if (modelCodeColumnIndex >= 0 && row.Cells[modelCodeColumnIndex].Value != null)

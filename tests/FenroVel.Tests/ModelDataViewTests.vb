@@ -26,7 +26,8 @@ Public Class ModelDataViewTests
 
     ''' <summary>
     ''' New, Pump chosen in the Type grid (which then shows the Pump's model properties), Save without a model code is
-    ''' refused with a message, Save with one stores the model as a Pump in the one new row.
+    ''' refused with a message, Save with one stores the model as a Pump in the one new row; a type change cancelled at
+    ''' the linked-symbols prompt keeps the row and its edit.
     ''' </summary>
     <Fact>
     Public Sub NewModelOfTheTypeChosenInTheTypeGridSaved()
@@ -48,6 +49,18 @@ Public Class ModelDataViewTests
                 model("ModelCode").Value = "P-100"
                 save.PerformButtonClick()
                 Assert.Equal({"P-100"}, Shown(grid))
+
+                Using data As New ComponentData(DataFolder)
+                    data.LinkComponentToSymbol("Gear Pump", data.getModelCodeIDbyModelCode("P-100"), 1)
+                End Using
+                grid.Rows(0).Selected = True
+                Dim asked As Integer = Messages
+                CType(typeGrid.SelectedObject, HyDrawSystem.Properties)("ComponentType").Value = "Cylinder"
+                Answer = DialogResult.Cancel
+                save.PerformButtonClick()
+                Assert.Equal(asked + 1, Messages)
+                Assert.Equal(1, grid.SelectedRows.Count)
+                Assert.Equal("Cylinder", CType(typeGrid.SelectedObject, HyDrawSystem.Properties)("ComponentType").Value)
             End Sub)
         Using data As New ComponentData(DataFolder)
             Assert.Equal(2, data.GetCompTypeIdByModelCodeID(data.getModelCodeIDbyModelCode("P-100")))
