@@ -285,6 +285,20 @@ Public Class ScreenJobsTests
                                         DialogJobs(GetType(fAddDocuments)) = Sub(dialog) AddFromValves(dialog, "seal.pdf", True, "Manuals")
                                         Click(screen, "tbsAddNew")
                                         Assert.Equal({"seal.pdf", "valve.pdf"}, Listed(screen))
+                                        ' A folder removed since the dialog read the tree lists no files.
+                                        Dim files As Integer = -1
+                                        DialogJobs(GetType(fAddDocuments)) = Sub(dialog)
+                                                                                 Directory.Delete(Path.Combine(root, "Valves"), True)
+                                                                                 Try
+                                                                                     Dim tree As TreeView = Find(Of TreeView)(dialog, "trvSubFolder")
+                                                                                     GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, {New TreeNodeMouseClickEventArgs(tree.Nodes.Cast(Of TreeNode).Single(Function(node) node.Text = "Valves"), MouseButtons.Left, 1, 0, 0)})
+                                                                                     files = Find(Of ListView)(dialog, "ListView1").Items.Count
+                                                                                 Finally
+                                                                                     dialog.Close()
+                                                                                 End Try
+                                                                             End Sub
+                                        Click(screen, "tbsAddNew")
+                                        Assert.Equal(0, files)
                                     End Sub)
         Assert.Equal(1, Messages)
         Using data As New ComponentData(DataFolder)
