@@ -1,7 +1,7 @@
 /*
  * The symbol library window (002: ComponentLibraryManager hosting SymbolLibraryUI) on a library laid
  * out by library/make-library.sh: the folder tree and symbol list it shows, a folder made with
- * New Folder, a symbol copied and pasted, a model linked to a symbol and unlinked, clicks on symbols after a reorder, a search by model
+ * New Folder, a folder dropped on another, a symbol copied and pasted, a model linked to a symbol and unlinked, clicks on symbols after a reorder, a search by model
  * code and day, and a library added and renamed in Manage Libraries (the
  * new library's template is made beside the program, the test folder). HYDRAW_LIBRARY points the program at the library; the settings file is kept in a
  * folder of the tests' own (XDG_DATA_HOME).
@@ -313,6 +313,61 @@ namespace HyDraw.Tests
                 Find<ToolStrip>(form, "tbLinkedModels").Items["tsbDeleteLink"].PerformClick();
             }
             Assert.Equal("0", Sqlite(links));
+        }
+
+        /// <summary>A folder dropped on another goes under it; one dropped on a folder deeper in its own subtree stays.</summary>
+        [Fact]
+        public void FolderDroppedOnAnotherGoesUnderItButNotIntoItsOwnSubtree()
+        {
+            int pipes, elbows;
+            using (var data = new FenroVel.LibrariesData(SymbolDatabase, DataFolder))
+            {
+                Assert.True(data.AddMenuItem(0, "Pipes"));
+                pipes = data.GetMenuItemID(0, "Pipes");
+                Assert.True(data.AddMenuItem(pipes, "Bends"));
+                Assert.True(data.AddMenuItem(data.GetMenuItemID(pipes, "Bends"), "Elbows"));
+                elbows = data.GetMenuItemID(data.GetMenuItemID(pipes, "Bends"), "Elbows");
+                Assert.True(data.AddMenuItem(0, "Hoses"));
+            }
+
+            using (var form = OpenWindow())
+            using (var timer = new Timer { Interval = 100 })
+            {
+                var tree = Find<TreeView>(form, "TreeViewHyDwExplorer");
+                var ui = Find<SymbolLibraryUI>(form, "SymbolLibraryUI1");
+                int messages = 0;
+                // Each question is answered Yes.
+                timer.Tick += (sender, e) =>
+                {
+                    Form message = Application.OpenForms.Cast<Form>().FirstOrDefault(f => f != form && f.Visible);
+                    if (message == null)
+                        return;
+                    messages++;
+                    message.DialogResult = DialogResult.Yes;
+                };
+                timer.Start();
+                Action<string, TreeNode> drop = (name, target) =>
+                {
+                    TreeNode folder = tree.Nodes.Cast<TreeNode>().Single(node => node.Text == name);
+                    Point at = tree.PointToScreen(new Point(target.Bounds.X + 2, target.Bounds.Y + target.Bounds.Height / 2));
+                    typeof(SymbolLibraryUI).GetMethod("TreeViewHyDwExplorer_DragDrop", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic)
+                        .Invoke(ui, new object[] { tree, new DragEventArgs(new DataObject(folder), 0, at.X, at.Y, DragDropEffects.Move, DragDropEffects.Move) });
+                };
+                tree.ExpandAll();
+                TreeNode elbowsNode = tree.Nodes.Cast<TreeNode>().Single(node => node.Text == "Pipes").Nodes[0].Nodes[0];
+
+                drop("Pipes", elbowsNode);
+                Assert.Equal(2, messages);
+                Assert.Contains(tree.Nodes.Cast<TreeNode>(), node => node.Text == "Pipes");
+                drop("Hoses", elbowsNode);
+                Assert.Equal("Hoses", elbowsNode.Nodes.Cast<TreeNode>().Single().Text);
+            }
+            using (var data = new FenroVel.LibrariesData(SymbolDatabase, DataFolder))
+            {
+                DataRow[] rows = data.FetchMenuData().Select();
+                Assert.Equal(0, Convert.ToInt32(rows.Single(row => row["NodeName"].ToString() == "Pipes")["ParentID"]));
+                Assert.Equal(elbows, Convert.ToInt32(rows.Single(row => row["NodeName"].ToString() == "Hoses")["ParentID"]));
+            }
         }
 
         [Fact]
