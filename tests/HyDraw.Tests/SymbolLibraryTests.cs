@@ -327,7 +327,7 @@ namespace HyDraw.Tests
                 Assert.True(data.AddMenuItem(pipes, "Bends"));
                 Assert.True(data.AddMenuItem(data.GetMenuItemID(pipes, "Bends"), "Elbows"));
                 elbows = data.GetMenuItemID(data.GetMenuItemID(pipes, "Bends"), "Elbows");
-                Assert.True(data.AddMenuItem(0, "Hoses"));
+                Assert.True(data.AddMenuItem(0, "Tubes"));
             }
 
             using (var form = OpenWindow())
@@ -359,14 +359,14 @@ namespace HyDraw.Tests
                 drop("Pipes", elbowsNode);
                 Assert.Equal(2, messages);
                 Assert.Contains(tree.Nodes.Cast<TreeNode>(), node => node.Text == "Pipes");
-                drop("Hoses", elbowsNode);
-                Assert.Equal("Hoses", elbowsNode.Nodes.Cast<TreeNode>().Single().Text);
+                drop("Tubes", elbowsNode);
+                Assert.Equal("Tubes", elbowsNode.Nodes.Cast<TreeNode>().Single().Text);
             }
             using (var data = new FenroVel.LibrariesData(SymbolDatabase, DataFolder))
             {
                 DataRow[] rows = data.FetchMenuData().Select();
                 Assert.Equal(0, Convert.ToInt32(rows.Single(row => row["NodeName"].ToString() == "Pipes")["ParentID"]));
-                Assert.Equal(elbows, Convert.ToInt32(rows.Single(row => row["NodeName"].ToString() == "Hoses")["ParentID"]));
+                Assert.Equal(elbows, Convert.ToInt32(rows.Single(row => row["NodeName"].ToString() == "Tubes")["ParentID"]));
             }
         }
 
