@@ -248,11 +248,16 @@ Public Class ScreenJobsTests
                                     End Sub)
     End Sub
 
-    ''' <summary>Clicks Valves in Select folder as the tree raises the click, ticks the file, picks the category, OK.</summary>
-    Private Shared Sub AddFromValves(ByVal dialog As Form, ByVal file As String, ByVal includeSubFolders As Boolean, ByVal category As String)
+    ''' <summary>Clicks Valves in Select folder as the tree raises the click.</summary>
+    Private Shared Sub ClickValves(ByVal dialog As Form)
         Dim tree As TreeView = Find(Of TreeView)(dialog, "trvSubFolder")
         Dim valves As TreeNode = tree.Nodes.Cast(Of TreeNode).Single(Function(node) node.Text = "Valves")
         GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, {New TreeNodeMouseClickEventArgs(valves, MouseButtons.Left, 1, 0, 0)})
+    End Sub
+
+    ''' <summary>Clicks Valves, ticks the file, picks the category, OK.</summary>
+    Private Shared Sub AddFromValves(ByVal dialog As Form, ByVal file As String, ByVal includeSubFolders As Boolean, ByVal category As String)
+        ClickValves(dialog)
         Find(Of CheckBox)(dialog, "cbIncludeSubFolders").Checked = includeSubFolders
         Find(Of ListView)(dialog, "ListView1").Items.Cast(Of ListViewItem).Single(Function(item) item.Text = file).Checked = True
         Find(Of ComboBox)(dialog, "cmbCategory").Text = category
@@ -290,8 +295,7 @@ Public Class ScreenJobsTests
                                         DialogJobs(GetType(fAddDocuments)) = Sub(dialog)
                                                                                  Directory.Delete(Path.Combine(root, "Valves"), True)
                                                                                  Try
-                                                                                     Dim tree As TreeView = Find(Of TreeView)(dialog, "trvSubFolder")
-                                                                                     GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, {New TreeNodeMouseClickEventArgs(tree.Nodes.Cast(Of TreeNode).Single(Function(node) node.Text = "Valves"), MouseButtons.Left, 1, 0, 0)})
+                                                                                     ClickValves(dialog)
                                                                                      files = Find(Of ListView)(dialog, "ListView1").Items.Count
                                                                                  Finally
                                                                                      dialog.Close()
